@@ -1,0 +1,17 @@
+Imports femap
+Module MelvarelInputRequests
+    Public input_file As String = ""
+    Public Sub zalmeria_input_req()
+        'gets input from user data for Input
+        Dim App As femap.model
+        Dim UserData As femap.UserData
+        Dim UDSet As Integer
+        Dim InputReqTitle As String
+
+        App = GetObject(, "femap.model")
+        UserData = App.feUserData
+        InputReqTitle = "input_req_set_f"
+        UDSet = UserData.GetTitle(InputReqTitle)
+        UserData.ReadString(input_file)
+    End Sub
+End Module

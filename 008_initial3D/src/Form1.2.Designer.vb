@@ -1,0 +1,52 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox_velocity_1 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox_velocity_3 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox_velocity_2 As System.Windows.Forms.GroupBox
+    Friend WithEvents DataGridView_velocity_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_velocity_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_velocity_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox_velocity_2 As System.Windows.Forms.TextBox
+    Friend WithEvents Pick_Button_velocity As System.Windows.Forms.Button
+    Friend WithEvents TextBox_velocity_1 As System.Windows.Forms.TextBox
+    Friend WithEvents initial_condition_type As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents initial_condition_number As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Cancal_Button As System.Windows.Forms.Button
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Delete_Button As System.Windows.Forms.Button
+    Friend WithEvents Save_Button As System.Windows.Forms.Button
+    Friend WithEvents Add_Button As System.Windows.Forms.Button
+    Friend WithEvents GroupBox_pressure_1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox_pressure_2 As System.Windows.Forms.GroupBox
+    Friend WithEvents DataGridView_pressure_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_pressure_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_pressure_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Pick_Button_pressure As System.Windows.Forms.Button
+    Friend WithEvents TextBox_pressure_1 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox_temperature_1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox_temperature_2 As System.Windows.Forms.GroupBox
+    Friend WithEvents DataGridView_temperature_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_temperature_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_temperature_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Pick_Button_temperature As System.Windows.Forms.Button
+    Friend WithEvents TextBox_temperature_1 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox_turbulence_1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_turbulence_2 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox_turbulence_2 As System.Windows.Forms.GroupBox
+    Friend WithEvents DataGridView_turbulence_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_turbulence_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+End Class

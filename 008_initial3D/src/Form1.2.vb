@@ -1,0 +1,435 @@
+Imports femap
+Imports Microsoft.Win32
+Imports System.Globalization
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim mod_melvarel As femap.model
+        Dim tag As Integer
+        Dim sort_f, sort_th, sort_p, sort_t, sort_v, bulk As femap.UserData
+
+        ' Numbers are read and shown with en-US conventions ("." as the decimal mark), whatever
+        ' the machine's regional settings are.
+        Dim culture As CultureInfo = New CultureInfo("en-US")
+        CultureInfo.DefaultThreadCurrentCulture = culture
+        CultureInfo.DefaultThreadCurrentUICulture = culture
+
+        ' From here on, any failing call is skipped silently. Only the session lookup below checks
+        ' Err.
+        On Error Resume Next
+        mod_melvarel = GetObject(, "femap.model")
+        If Err.Number Then Exit Sub
+
+        bulk = mod_melvarel.feUserData
+        tag = bulk.GetTitle("zalmeria_general_set")
+        bulk.ReadString(fcbi)
+
+        ' "YES" takes Element out of every target list, and "CENTER" adds it. Any other value
+        ' leaves the lists as designed.
+        If fcbi = "YES" Then
+            ComboBox_velocity_1.Items.Remove("Element")
+            ComboBox_pressure_1.Items.Remove("Element")
+            ComboBox_temperature_1.Items.Remove("Element")
+            ComboBox_turbulence_1.Items.Remove("Element")
+        ElseIf fcbi = "CENTER" Then
+            ComboBox_velocity_1.Items.Add("Element")
+            ComboBox_pressure_1.Items.Add("Element")
+            ComboBox_temperature_1.Items.Add("Element")
+            ComboBox_turbulence_1.Items.Add("Element")
+        End If
+
+
+        ' Each record type gets its own UserData object. Opening a per-type title then moves only
+        ' that object's read position, and bulk and sort_f stay where they are.
+        sort_f = mod_melvarel.feUserData
+        sort_v = mod_melvarel.feUserData
+        sort_p = mod_melvarel.feUserData
+        sort_t = mod_melvarel.feUserData
+        sort_th = mod_melvarel.feUserData
+
+        ' Each table has one ID column. Tables _1 hold solids, _2 volumes and _3 elements, for
+        ' each of the four quantities.
+        data_table_velocity_1.Columns.Add("Solid Number")
+        data_table_velocity_2.Columns.Add("Volume Number")
+        data_table_velocity_3.Columns.Add("Element Number")
+
+        data_table_pressure_1.Columns.Add("Solid Number")
+        data_table_pressure_2.Columns.Add("Volume Number")
+        data_table_pressure_3.Columns.Add("Element Number")
+
+        data_table_temperature_1.Columns.Add("Solid Number")
+        data_table_temperature_2.Columns.Add("Volume Number")
+        data_table_temperature_3.Columns.Add("Element Number")
+
+        data_table_turbulence_1.Columns.Add("Solid Number")
+        data_table_turbulence_2.Columns.Add("Volume Number")
+        data_table_turbulence_3.Columns.Add("Element Number")
+
+        ' Header layout: record count, last condition number, then a (classId, type) pair per
+        ' record. OK_Button_Click writes it in the same order.
+        tag = sort_f.GetTitle("initial_data_3D")
+        Dim rec_count As Integer
+        sort_f.ReadLong(rec_count)
+        Dim initial_type As Integer
+
+        sort_f.ReadLong(index)
+        ' -1 is FEMAP's success code, so entries load only when the header title exists and holds
+        ' at least one record.
+        If tag = -1 And rec_count > 0 Then
+            For i = 1 To rec_count
+                Dim classId As Integer
+                Dim SolidId As Integer()
+                Dim VolumeId As Integer()
+                Dim ElementId As Integer()
+                Dim ApplyTo As Integer
+                Dim Nelement As Integer
+                Dim X, Y, Z As Double
+                sort_f.ReadLong(classId)
+                ' Type codes are 1 velocity, 2 pressure, 3 temperature and 4 turbulence. An
+                ' unknown code is read but adds no entry, which shifts later positions against the
+                ' "_" & i titles.
+                sort_f.ReadLong(initial_type)
+                If initial_type = 1 Then
+                    tag = sort_v.GetTitle("initial_velocity_3D_" & i)
+                    SolidId = Nothing
+                    VolumeId = Nothing
+                    ElementId = Nothing
+                    ' Each target list is stored as a count followed by that many IDs, in the
+                    ' order solids, volumes, elements. The count variable is reused for all three.
+                    sort_v.ReadLong(Nelement)
+                    sort_v.ReadLongArray(Nelement, SolidId)
+                    sort_v.ReadLong(Nelement)
+                    sort_v.ReadLongArray(Nelement, VolumeId)
+                    sort_v.ReadLong(Nelement)
+                    sort_v.ReadLongArray(Nelement, ElementId)
+                    sort_v.ReadDouble(X)
+                    sort_v.ReadDouble(Y)
+                    sort_v.ReadDouble(Z)
+                    sort_v.ReadLong(ApplyTo)
+                    initial.Add(New initial_velocity(classId, SolidId, VolumeId, ElementId, X, Y, Z, ApplyTo))
+                    initial_condition_number.Items.Add(classId)
+                    ' Only the last record is selected, so the dialog opens on the most recent
+                    ' entry.
+                    If i = rec_count Then
+                        initial_condition_number.SelectedItem = classId
+                    End If
+                ElseIf initial_type = 2 Then
+                    tag = sort_p.GetTitle("initial_pressure_3D_" & i)
+                    Dim Magnitude As Double
+                    Dim SolidId_p As Integer()
+                    Dim VolumeId_p As Integer()
+                    Dim ElementId_p As Integer()
+                    Dim ApplyTo_p As Integer
+                    Dim Nelement_p As Integer
+                    SolidId_p = Nothing
+                    VolumeId_p = Nothing
+                    ElementId_p = Nothing
+                    sort_p.ReadLong(Nelement_p)
+                    sort_p.ReadLongArray(Nelement_p, SolidId_p)
+                    sort_p.ReadLong(Nelement_p)
+                    sort_p.ReadLongArray(Nelement_p, VolumeId_p)
+                    sort_p.ReadLong(Nelement_p)
+                    sort_p.ReadLongArray(Nelement_p, ElementId_p)
+                    sort_p.ReadDouble(Magnitude)
+                    sort_p.ReadLong(ApplyTo_p)
+                    initial.Add(New initial_pressure(classId, SolidId_p, VolumeId_p, ElementId_p, Magnitude, ApplyTo_p))
+                    initial_condition_number.Items.Add(classId)
+                    If i = rec_count Then
+                        initial_condition_number.SelectedItem = classId
+                    End If
+                ElseIf initial_type = 3 Then
+                    tag = sort_t.GetTitle("initial_temperature_3D_" & i)
+                    Dim Magnitude_t As Double
+                    Dim SolidId_t As Integer()
+                    Dim VolumeId_t As Integer()
+                    Dim ElementId_t As Integer()
+                    Dim ApplyTo_t As Integer
+                    Dim Nelement_t As Integer
+                    SolidId_t = Nothing
+                    VolumeId_t = Nothing
+                    ElementId_t = Nothing
+                    sort_t.ReadLong(Nelement_t)
+                    sort_t.ReadLongArray(Nelement_t, SolidId_t)
+                    sort_t.ReadLong(Nelement_t)
+                    sort_t.ReadLongArray(Nelement_t, VolumeId_t)
+                    sort_t.ReadLong(Nelement_t)
+                    sort_t.ReadLongArray(Nelement_t, ElementId_t)
+                    sort_t.ReadDouble(Magnitude_t)
+                    sort_t.ReadLong(ApplyTo_t)
+                    initial.Add(New initial_temperature(classId, SolidId_t, VolumeId_t, ElementId_t, Magnitude_t, ApplyTo_t))
+                    initial_condition_number.Items.Add(classId)
+                    If i = rec_count Then
+                        initial_condition_number.SelectedItem = classId
+                    End If
+                ElseIf initial_type = 4 Then
+                    tag = sort_th.GetTitle("initial_turbulence_3D_" & i)
+                    Dim E_dissipation, K_energy As Double
+                    Dim SolidId_th As Integer()
+                    Dim VolumeId_th As Integer()
+                    Dim ElementId_th As Integer()
+                    Dim ApplyTo_th As Integer
+                    Dim Nelement_th As Integer
+                    SolidId_th = Nothing
+                    VolumeId_th = Nothing
+                    ElementId_th = Nothing
+                    sort_th.ReadLong(Nelement_th)
+                    sort_th.ReadLongArray(Nelement_th, SolidId_th)
+                    sort_th.ReadLong(Nelement_th)
+                    sort_th.ReadLongArray(Nelement_th, VolumeId_th)
+                    sort_th.ReadLong(Nelement_th)
+                    sort_th.ReadLongArray(Nelement_th, ElementId_th)
+                    ' Turbulence stores K before E. Write order must match this read order.
+                    sort_th.ReadDouble(K_energy)
+                    sort_th.ReadDouble(E_dissipation)
+                    sort_th.ReadLong(ApplyTo_th)
+                    initial.Add(New initial_turbulence(classId, SolidId_th, VolumeId_th, ElementId_th, K_energy, E_dissipation, ApplyTo_th))
+                    initial_condition_number.Items.Add(classId)
+                    If i = rec_count Then
+                        initial_condition_number.SelectedItem = classId
+                    End If
+                End If
+
+            Next
+        Else
+            ' With nothing stored, every editing control stays disabled until Add is pressed.
+            initial_condition_number.Enabled = False
+            initial_condition_type.Enabled = False
+
+            GroupBox_velocity_1.Enabled = False
+            GroupBox_pressure_1.Enabled = False
+            GroupBox_temperature_1.Enabled = False
+            GroupBox_turbulence_1.Enabled = False
+
+            Delete_Button.Enabled = False
+            Save_Button.Enabled = False
+            ' Zero makes OK skip the pending save of the current entry.
+            index = 0
+        End If
+
+
+    End Sub
+
+    Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
+        On Error Resume Next
+        Dim femap As femap.model
+
+        Dim sort_th, sort_p, sort_t, sort_v, bulk As UserData
+
+        Dim viewTag As Integer
+
+        ' Attach to an active FEMAP session.
+        femap = GetObject(, "femap.model")
+        If Err.Number Then Me.Close()
+
+        ' Before writing the set, OK first stores the edits shown on screen. The selected list
+        ' position + 1 is the 1-based collection position.
+        If index <> 0 Then
+            ' Type combo indexes 0 to 3 are the stored type codes minus one. For example, index 2
+            ' means type 3, temperature.
+            Select Case initial_condition_type.SelectedIndex
+                Case 0
+                    initial_velocity_save(initial_condition_number.SelectedIndex + 1)
+                Case 1
+                    initial_pressure_save(initial_condition_number.SelectedIndex + 1)
+                Case 2
+                    initial_temperature_save(initial_condition_number.SelectedIndex + 1)
+                Case 3
+                    initial_turbulence_save(initial_condition_number.SelectedIndex + 1)
+            End Select
+        End If
+
+
+        bulk = femap.feUserData
+
+        sort_v = femap.feUserData
+        sort_p = femap.feUserData
+        sort_t = femap.feUserData
+        sort_th = femap.feUserData
+
+        Dim rec_count As Integer
+        Dim classId As Integer
+        Dim initial_type As Integer
+        rec_count = initial.Count
+        ' The header values are buffered in bulk here. They are titled only after the loop, so
+        ' each record's (classId, type) pair lands behind them in order.
+        bulk.WriteLong((rec_count))
+        bulk.WriteLong((index))
+
+        ' Titles are rebuilt from position 1 to Count. After a delete, entry 3 becomes entry 2 and
+        ' is saved under "_3D_2".
+        For i = 1 To rec_count
+            classId = CType(initial(i), initial).getID()
+            initial_type = CType(initial(i), initial).getInitialType()
+
+            bulk.WriteLong(classId)
+            bulk.WriteLong(initial_type)
+
+            If initial_type = 1 Then
+                Dim SolidId, VolumeId, ElementId As Integer()
+                Dim X, Y, Z As Double
+                Dim ApplyTo As Integer
+                SolidId = CType(initial(i), initial_velocity).getSolid()
+                VolumeId = CType(initial(i), initial_velocity).getVolume()
+                ElementId = CType(initial(i), initial_velocity).getElement()
+                X = CType(initial(i), initial_velocity).getX()
+                Y = CType(initial(i), initial_velocity).getY()
+                Z = CType(initial(i), initial_velocity).getZ()
+                ApplyTo = CType(initial(i), initial_velocity).getApply_to
+
+                ' A length is written before each array, because Form1_Load reads the count first
+                ' and then that many IDs.
+                sort_v.WriteLong(SolidId.Length)
+                sort_v.WriteLongArray(SolidId.Length, SolidId)
+                sort_v.WriteLong(VolumeId.Length)
+                sort_v.WriteLongArray(VolumeId.Length, VolumeId)
+                sort_v.WriteLong(ElementId.Length)
+                sort_v.WriteLongArray(ElementId.Length, ElementId)
+                sort_v.WriteDouble(X)
+                sort_v.WriteDouble(Y)
+                sort_v.WriteDouble(Z)
+                sort_v.WriteLong(ApplyTo)
+                ' PutTitle stores everything buffered so far under this title.
+                viewTag = sort_v.PutTitle("initial_velocity_3D_" & i)
+                ' The buffer is cleared so the next record of the same type does not carry this
+                ' record's values in front of its own.
+                sort_v.Truncate(0)
+            ElseIf initial_type = 2 Then
+                Dim SolidId, VolumeId, ElementId As Integer()
+                Dim Magnitude As Double
+                Dim ApplyTo As Integer
+                SolidId = CType(initial(i), initial_pressure).getSolid()
+                VolumeId = CType(initial(i), initial_pressure).getVolume()
+                ElementId = CType(initial(i), initial_pressure).getElement()
+                Magnitude = CType(initial(i), initial_pressure).getMagnitude()
+                ApplyTo = CType(initial(i), initial_pressure).getApply_to
+                sort_p.WriteLong(SolidId.Length)
+                sort_p.WriteLongArray(SolidId.Length, SolidId)
+                sort_p.WriteLong(VolumeId.Length)
+                sort_p.WriteLongArray(VolumeId.Length, VolumeId)
+                sort_p.WriteLong(ElementId.Length)
+                sort_p.WriteLongArray(ElementId.Length, ElementId)
+                sort_p.WriteDouble(Magnitude)
+                sort_p.WriteLong(ApplyTo)
+                viewTag = sort_p.PutTitle("initial_pressure_3D_" & i)
+                sort_p.Truncate(0)
+            ElseIf initial_type = 3 Then
+                Dim SolidId, VolumeId, ElementId As Integer()
+                Dim Magnitude As Double
+                Dim ApplyTo As Integer
+                SolidId = CType(initial(i), initial_temperature).getSolid()
+                VolumeId = CType(initial(i), initial_temperature).getVolume()
+                ElementId = CType(initial(i), initial_temperature).getElement()
+                Magnitude = CType(initial(i), initial_temperature).getMagnitude()
+                ApplyTo = CType(initial(i), initial_temperature).getApply_to
+                sort_t.WriteLong(SolidId.Length)
+                sort_t.WriteLongArray(SolidId.Length, SolidId)
+                sort_t.WriteLong(VolumeId.Length)
+                sort_t.WriteLongArray(VolumeId.Length, VolumeId)
+                sort_t.WriteLong(ElementId.Length)
+                sort_t.WriteLongArray(ElementId.Length, ElementId)
+                sort_t.WriteDouble(Magnitude)
+                sort_t.WriteLong(ApplyTo)
+                viewTag = sort_t.PutTitle("initial_temperature_3D_" & i)
+                sort_t.Truncate(0)
+            ElseIf initial_type = 4 Then
+                Dim SolidId, VolumeId, ElementId As Integer()
+                Dim E_dissipation, K_energy As Double
+                Dim ApplyTo As Integer
+                SolidId = CType(initial(i), initial_turbulence).getSolid()
+                VolumeId = CType(initial(i), initial_turbulence).getVolume()
+                ElementId = CType(initial(i), initial_turbulence).getElement()
+                K_energy = CType(initial(i), initial_turbulence).getK_energy()
+                E_dissipation = CType(initial(i), initial_turbulence).getE_dissipation()
+                ApplyTo = CType(initial(i), initial_turbulence).getApply_to
+
+                sort_th.WriteLong(SolidId.Length)
+                sort_th.WriteLongArray(SolidId.Length, SolidId)
+                sort_th.WriteLong(VolumeId.Length)
+                sort_th.WriteLongArray(VolumeId.Length, VolumeId)
+                sort_th.WriteLong(ElementId.Length)
+                sort_th.WriteLongArray(ElementId.Length, ElementId)
+                sort_th.WriteDouble(K_energy)
+                sort_th.WriteDouble(E_dissipation)
+                sort_th.WriteLong(ApplyTo)
+                viewTag = sort_th.PutTitle("initial_turbulence_3D_" & i)
+                sort_th.Truncate(0)
+            End If
+        Next
+
+        ' Titled last, so the header carries all per-record pairs written during the loop.
+        viewTag = bulk.PutTitle("initial_data_3D")
+
+
+        Me.Close()
+
+    End Sub
+
+    Private Sub Cancal_Button_Click(sender As Object, e As EventArgs) Handles Cancal_Button.Click
+        Me.Close()
+    End Sub
+
+    Private Sub Add_Button_Click(sender As Object, e As EventArgs) Handles Add_Button.Click
+        ' The four blocks only switch on controls that the empty-model load turned off. When
+        ' controls are already enabled, nothing changes.
+        If Not GroupBox_velocity_1.Enabled Then
+            initial_condition_number.Enabled = True
+            initial_condition_type.Enabled = True
+            GroupBox_velocity_1.Enabled = True
+            Delete_Button.Enabled = True
+            Save_Button.Enabled = True
+        End If
+
+        If Not GroupBox_pressure_1.Enabled Then
+            initial_condition_number.Enabled = True
+            initial_condition_type.Enabled = True
+            GroupBox_pressure_1.Enabled = True
+            Delete_Button.Enabled = True
+            Save_Button.Enabled = True
+        End If
+
+        If Not GroupBox_temperature_1.Enabled Then
+            initial_condition_number.Enabled = True
+            initial_condition_type.Enabled = True
+            GroupBox_temperature_1.Enabled = True
+            Delete_Button.Enabled = True
+            Save_Button.Enabled = True
+        End If
+
+        If Not GroupBox_turbulence_1.Enabled Then
+            initial_condition_number.Enabled = True
+            initial_condition_type.Enabled = True
+            GroupBox_turbulence_1.Enabled = True
+            Delete_Button.Enabled = True
+            Save_Button.Enabled = True
+        End If
+
+
+        ' A new entry gets the next number after the highest issued, including numbers read from
+        ' the model. Numbers are not reused after a delete.
+        index += 1
+        indexAdded = True
+        initial_condition_number.Items.Add(index)
+        initial_condition_number.SelectedItem = index
+        Save_Button.Enabled = True
+
+
+    End Sub
+
+    Private Sub Save_Button_Click(sender As Object, e As EventArgs) Handles Save_Button.Click
+        ' Saves into selectedIndex, the position field, not the selected list index that
+        ' OK_Button_Click uses.
+        Select Case initial_condition_type.SelectedIndex
+            Case 0
+                initial_velocity_save(selectedIndex)
+            Case 1
+                initial_pressure_save(selectedIndex)
+            Case 2
+                initial_temperature_save(selectedIndex)
+            Case 3
+                initial_turbulence_save(selectedIndex)
+        End Select
+    End Sub
+
+End Class

@@ -1,0 +1,846 @@
+Imports femap
+Imports System.Math
+Imports System.Text.RegularExpressions
+Imports System.Runtime.InteropServices
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Fills the static-analysis controls from the "melvarel_statics" record, or from fixed defaults
+    ''' when there is none. The reads must stay in exactly the order melvarel_statics_save writes them:
+    ''' string, long, double, double, string, long, long, double, four doubles, string, double,
+    ''' double, string, double, string, double, double, 20 fields in all. Adding, removing or
+    ''' reordering a field on one side shifts every later value on load.
+    ''' </summary>
+    Private Sub melvarel_statics_load()
+
+        ' From here on, any runtime error skips only the failing statement and execution
+        ' continues. A failed read or conversion therefore leaves a variable holding its preset
+        ' value instead of stopping the load.
+        On Error Resume Next
+
+
+        Dim myModel As femap.model
+        ' The empty first argument attaches to an already running instance. When none is running,
+        ' Err is set and the method returns without touching the form.
+        myModel = GetObject(, "femap.model") 'get the current model
+        If Err.Number <> 0 Then
+            Exit Sub 'error probably no model currently active
+        End If
+
+        Dim theUserData As femap.UserData 'Create a new UserData object
+        theUserData = myModel.feUserData()
+
+
+        'retriave data from title
+        Dim Large_input As Integer
+        ' GetTitle positions the record for reading. Only -1 is taken as "found". Any other
+        ' return, including a failed call skipped by On Error Resume Next, falls through to the
+        ' defaults branch.
+        Large_input = theUserData.GetTitle("melvarel_statics")
+
+
+        If Large_input = -1 Then
+            ' The title was found retrieve all the data from the title and reassign it to the form
+            Dim ANALYSIS_TYPE As String
+            ANALYSIS_TYPE = "ATS"
+            ' The preset is what the form uses if the read leaves the variable unchanged.
+            theUserData.ReadString(ANALYSIS_TYPE)
+
+            ' A stored keyword not listed here leaves the combo box text as it was.
+            Select Case ANALYSIS_TYPE
+                Case "OFF"
+                    ' Each text must match a combo box item exactly, so that the display text and
+                    ' SelectedIndex stay in step with the keyword chosen on save.
+                    ComboBox_melvarel_statics1.Text = "None"
+                Case "ATS"
+                    ComboBox_melvarel_statics1.Text = "Automatic Time Stepping (ATS)"
+                Case "TLA"
+                    ComboBox_melvarel_statics1.Text = "Total Load Application (TLA)"
+                Case "TLA-S"
+                    ComboBox_melvarel_statics1.Text = "TLA with Stabilization (TLA-S)"
+            End Select
+
+            Dim NUMBER_OF_TIME_STEP As Integer
+            Dim INITIAL_TIME_STEP, MINIMUM_TIME_STEP As Double
+            Dim MODIFY_TIME_STEP As String
+            NUMBER_OF_TIME_STEP = 10
+            INITIAL_TIME_STEP = 3
+            MINIMUM_TIME_STEP = 2.0
+            MODIFY_TIME_STEP = "AUTOMATIC"
+            theUserData.ReadLong(NUMBER_OF_TIME_STEP)
+            theUserData.ReadDouble(INITIAL_TIME_STEP)
+            theUserData.ReadDouble(MINIMUM_TIME_STEP)
+            theUserData.ReadString(MODIFY_TIME_STEP)
+
+            TextBox_melvarel_statics1.Text = NUMBER_OF_TIME_STEP
+            TextBox_melvarel_statics2.Text = INITIAL_TIME_STEP
+            TextBox_melvarel_statics3.Text = MINIMUM_TIME_STEP
+
+            Select Case MODIFY_TIME_STEP
+                Case "AUTOMATIC"
+                    ComboBox_melvarel_statics2.Text = "Determined by MELVAREL"
+                Case "NO"
+                    ComboBox_melvarel_statics2.Text = "Match Convergence"
+                Case "YES"
+                    ComboBox_melvarel_statics2.Text = "Match Solution Time"
+                Case "ORIGINAL"
+                    ComboBox_melvarel_statics2.Text = "Return to Original"
+            End Select
+
+
+            Dim MAX_NUMBER_OF_LOAD_TIME_BISECTION As Integer
+            Dim MAX_NUMBER_OF_EQ_ITERTAIONS As Integer
+            Dim VALIDATES As Double
+            MAX_NUMBER_OF_LOAD_TIME_BISECTION = 50
+            MAX_NUMBER_OF_EQ_ITERTAIONS = 30
+            VALIDATES = 0.05
+            theUserData.ReadLong(MAX_NUMBER_OF_LOAD_TIME_BISECTION)
+            theUserData.ReadLong(MAX_NUMBER_OF_EQ_ITERTAIONS)
+            theUserData.ReadDouble(VALIDATES)
+
+            TextBox_melvarel_statics4.Text = MAX_NUMBER_OF_LOAD_TIME_BISECTION
+            TextBox_melvarel_statics5.Text = MAX_NUMBER_OF_EQ_ITERTAIONS
+            TextBox_melvarel_statics6.Text = VALIDATES
+
+
+            Dim UNBALANCED_LOAD_TOLERANCE_NORM_MIN, UNBALANCED_LOAD_TOLERANCE_NORM_MAX, INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN, INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX As Double
+
+            UNBALANCED_LOAD_TOLERANCE_NORM_MIN = 0.0000000001
+            UNBALANCED_LOAD_TOLERANCE_NORM_MAX = 0.0001
+            INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN = 1
+            INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX = 0.001
+            theUserData.ReadDouble(UNBALANCED_LOAD_TOLERANCE_NORM_MIN)
+            theUserData.ReadDouble(UNBALANCED_LOAD_TOLERANCE_NORM_MAX)
+            theUserData.ReadDouble(INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN)
+            theUserData.ReadDouble(INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX)
+
+            TextBox_melvarel_statics7.Text = UNBALANCED_LOAD_TOLERANCE_NORM_MIN
+            TextBox_melvarel_statics8.Text = UNBALANCED_LOAD_TOLERANCE_NORM_MAX
+            TextBox_melvarel_statics9.Text = INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN
+            TextBox_melvarel_statics10.Text = INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX
+
+            Dim WRITE_RESTART_FILES As String
+            Dim STABILIZATION_CONSTANT_MIN, STABILIZATION_CONSTANT_MAX As Double
+            Dim STABILIZATION_ENERGY_TOLERANCE As String
+            Dim STABILIZATION_ENERGY_TOLERANCE_VALUE As Double
+            WRITE_RESTART_FILES = "NO"
+            STABILIZATION_CONSTANT_MIN = 0.0001
+            STABILIZATION_CONSTANT_MAX = 1
+            STABILIZATION_ENERGY_TOLERANCE = "AUTOMATIC"
+            STABILIZATION_ENERGY_TOLERANCE_VALUE = 0.0000000001
+            theUserData.ReadString(WRITE_RESTART_FILES)
+            theUserData.ReadDouble(STABILIZATION_CONSTANT_MIN)
+            theUserData.ReadDouble(STABILIZATION_CONSTANT_MAX)
+            theUserData.ReadString(STABILIZATION_ENERGY_TOLERANCE)
+            theUserData.ReadDouble(STABILIZATION_ENERGY_TOLERANCE_VALUE)
+
+
+            ' Restart output is shown as on only for ATS. The two stabilization text boxes are
+            ' enabled together with the checkbox so their state follows it.
+            If WRITE_RESTART_FILES = "YES" And ANALYSIS_TYPE = "ATS" Then
+                CheckBox_melvarel_statics1.CheckState = CheckState.Checked
+                TextBox_melvarel_statics11.Enabled = True
+                TextBox_melvarel_statics12.Enabled = True
+            Else
+                CheckBox_melvarel_statics1.CheckState = CheckState.Unchecked
+                TextBox_melvarel_statics11.Enabled = False
+                TextBox_melvarel_statics12.Enabled = False
+            End If
+            ' The values are filled in even when the boxes are disabled, so they survive a later
+            ' save unchanged.
+            TextBox_melvarel_statics11.Text = STABILIZATION_CONSTANT_MIN
+            TextBox_melvarel_statics12.Text = STABILIZATION_CONSTANT_MAX
+
+            Select Case STABILIZATION_ENERGY_TOLERANCE
+                Case "NO"
+                    ComboBox_melvarel_statics3.Text = "No"
+                Case "YES"
+                    ComboBox_melvarel_statics3.Text = "Yes"
+                Case "AUTOMATIC"
+                    ComboBox_melvarel_statics3.Text = "Automatic"
+            End Select
+
+            TextBox_melvarel_statics13.Text = STABILIZATION_ENERGY_TOLERANCE_VALUE
+
+            Dim ARC_LENGTH_METHOD As String
+            Dim STEP_SIZE_ABSOLUTE, STEP_SIZE_RELATIVE As Double
+            ARC_LENGTH_METHOD = "NO"
+            STEP_SIZE_ABSOLUTE = 0.0
+            STEP_SIZE_RELATIVE = 0.0
+            theUserData.ReadString(ARC_LENGTH_METHOD)
+            theUserData.ReadDouble(STEP_SIZE_ABSOLUTE)
+            theUserData.ReadDouble(STEP_SIZE_RELATIVE)
+
+
+            Select Case ARC_LENGTH_METHOD
+                Case "NO"
+                    ComboBox_melvarel_statics4.Text = "No"
+                Case "INITIAL"
+                    ComboBox_melvarel_statics4.Text = "First Step Only"
+                Case "CONSTANT"
+                    ComboBox_melvarel_statics4.Text = "For All Steps"
+            End Select
+
+            TextBox_melvarel_statics14.Text = STEP_SIZE_ABSOLUTE
+            TextBox_melvarel_statics15.Text = STEP_SIZE_RELATIVE
+
+        Else
+            'Title doesn't exist -> assign default values
+            ComboBox_melvarel_statics1.Text = "Automatic Time Stepping (ATS)"
+            ' Only this default branch sets the group boxes' enabled state. The found-record
+            ' branch leaves them as they are.
+            GroupBox_melvarel_statics2.Enabled = True
+            GroupBox_melvarel_statics3.Enabled = False
+            GroupBox_melvarel_statics4.Enabled = False
+            GroupBox_melvarel_statics5.Enabled = True
+            TextBox_melvarel_statics1.Text = "10"
+            TextBox_melvarel_statics2.Text = "3"
+            TextBox_melvarel_statics3.Text = "2"
+            ComboBox_melvarel_statics2.Text = "Determined by MELVAREL"
+            TextBox_melvarel_statics4.Text = "50"
+            TextBox_melvarel_statics5.Text = "30"
+            TextBox_melvarel_statics6.Text = "0.05"
+            ' Written in a form Val reads back exactly, so saving an untouched form stores 1E-10.
+            TextBox_melvarel_statics7.Text = "1.0e-10"
+            TextBox_melvarel_statics8.Text = "0.0001"
+            TextBox_melvarel_statics9.Text = "1.0"
+            TextBox_melvarel_statics10.Text = "0.001"
+            CheckBox_melvarel_statics1.CheckState = CheckState.Unchecked
+            TextBox_melvarel_statics11.Enabled = False
+            TextBox_melvarel_statics12.Enabled = False
+            TextBox_melvarel_statics11.Text = "0.0001"
+            TextBox_melvarel_statics12.Text = "1.0"
+            ComboBox_melvarel_statics3.Text = "No"
+            TextBox_melvarel_statics13.Text = "1.0e-10"
+            ComboBox_melvarel_statics4.Text = "No"
+            TextBox_melvarel_statics14.Text = "0.0"
+            TextBox_melvarel_statics15.Text = "0.0"
+        End If
+
+
+    End Sub
+
+    ''' <summary>
+    ''' Writes the static-analysis controls to the "melvarel_statics" record. The field order here is
+    ''' the layout that melvarel_statics_load reads back, so both methods must change together.
+    ''' </summary>
+    Private Sub melvarel_statics_save()
+
+        ' Errors are skipped statement by statement. If a Val result overflows the Integer it is
+        ' assigned to, that assignment is skipped and the preset value above is written instead.
+        ' For example, "9999999999" leaves NUMBER_OF_TIME_STEP at 10.
+        On Error Resume Next
+
+        Dim myModel As femap.model
+        ' With no running instance, nothing is written and the existing record is left as it was.
+        myModel = GetObject(, "femap.model") 'get the current model
+        If Err.Number <> 0 Then
+            Exit Sub 'error probably no model currently active
+        End If
+
+        Dim theUserData As femap.UserData 'Create a new UserData object
+        theUserData = myModel.feUserData()
+
+        ' define the analysis_type
+        Dim analysis_type As String
+        analysis_type = "ATS"
+
+        ' The index-to-keyword order must match the item order in the combo box and the keyword
+        ' cases in melvarel_statics_load. A SelectedIndex of -1, with nothing selected, keeps "ATS".
+        Select Case ComboBox_melvarel_statics1.SelectedIndex
+            Case 0
+                analysis_type = "OFF"
+            Case 1
+                analysis_type = "ATS"
+            Case 2
+                analysis_type = "TLA"
+            Case 3
+                analysis_type = "TLA-S"
+        End Select
+        theUserData.WriteString(analysis_type)
+
+        ' define Time Control
+        Dim NUMBER_OF_TIME_STEP As Integer
+        Dim INITIAL_TIME_STEP, MINIMUM_TIME_STEP As Double
+        Dim MODIFY_TIME_STEP As String
+
+        NUMBER_OF_TIME_STEP = 10
+        INITIAL_TIME_STEP = 3
+        MINIMUM_TIME_STEP = 2.0
+        MODIFY_TIME_STEP = "AUTOMATIC"
+
+        ' Val reads the leading numeric part and ignores the rest, with "." as the decimal point.
+        ' "12abc" gives 12, "abc" or an empty box gives 0, and "1.0e-10" gives 1E-10. Assigning
+        ' the Double to an Integer rounds to the nearest even value, so "2.5" gives 2 and "3.5"
+        ' gives 4.
+        NUMBER_OF_TIME_STEP = Val(TextBox_melvarel_statics1.Text)
+        INITIAL_TIME_STEP = Val(TextBox_melvarel_statics2.Text)
+        MINIMUM_TIME_STEP = Val(TextBox_melvarel_statics3.Text)
+
+        ' Index order AUTOMATIC, NO, YES, ORIGINAL must match both the combo box items and the
+        ' keyword cases in the load method.
+        Select Case ComboBox_melvarel_statics2.SelectedIndex
+            Case 0
+                MODIFY_TIME_STEP = "AUTOMATIC"
+            Case 1
+                MODIFY_TIME_STEP = "NO"
+            Case 2
+                MODIFY_TIME_STEP = "YES"
+            Case 3
+                MODIFY_TIME_STEP = "ORIGINAL"
+        End Select
+
+        ' WriteLong takes a 32-bit value, which matches the VB.NET Integer used here.
+        theUserData.WriteLong(NUMBER_OF_TIME_STEP)
+        theUserData.WriteDouble(INITIAL_TIME_STEP)
+        theUserData.WriteDouble(MINIMUM_TIME_STEP)
+        theUserData.WriteString(MODIFY_TIME_STEP)
+
+        ' define Equilibrium Control
+        Dim MAX_NUMBER_OF_LOAD_TIME_BISECTION As Integer
+        Dim MAX_NUMBER_OF_EQ_ITERTAIONS As Integer
+        Dim VALIDATES As Double
+
+        MAX_NUMBER_OF_LOAD_TIME_BISECTION = 50
+        MAX_NUMBER_OF_EQ_ITERTAIONS = 30
+        VALIDATES = 0.05
+
+        ' Same Val rules apply: fractional counts are rounded and non-numeric text becomes 0.
+        MAX_NUMBER_OF_LOAD_TIME_BISECTION = Val(TextBox_melvarel_statics4.Text)
+        MAX_NUMBER_OF_EQ_ITERTAIONS = Val(TextBox_melvarel_statics5.Text)
+        VALIDATES = Val(TextBox_melvarel_statics6.Text)
+
+        theUserData.WriteLong(MAX_NUMBER_OF_LOAD_TIME_BISECTION)
+        theUserData.WriteLong(MAX_NUMBER_OF_EQ_ITERTAIONS)
+        theUserData.WriteDouble(VALIDATES)
+
+
+        ' define Convergence Tolerance Limits
+        Dim UNBALANCED_LOAD_TOLERANCE_NORM_MIN, UNBALANCED_LOAD_TOLERANCE_NORM_MAX, INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN, INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX As Double
+
+        UNBALANCED_LOAD_TOLERANCE_NORM_MIN = 0.0000000001
+        UNBALANCED_LOAD_TOLERANCE_NORM_MAX = 0.0001
+        INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN = 1
+        INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX = 0.001
+
+        UNBALANCED_LOAD_TOLERANCE_NORM_MIN = Val(TextBox_melvarel_statics7.Text)
+        UNBALANCED_LOAD_TOLERANCE_NORM_MAX = Val(TextBox_melvarel_statics8.Text)
+        INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN = Val(TextBox_melvarel_statics9.Text)
+        INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX = Val(TextBox_melvarel_statics10.Text)
+
+
+        theUserData.WriteDouble(UNBALANCED_LOAD_TOLERANCE_NORM_MIN)
+        theUserData.WriteDouble(UNBALANCED_LOAD_TOLERANCE_NORM_MAX)
+        theUserData.WriteDouble(INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN)
+        theUserData.WriteDouble(INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX)
+
+        'define Other
+        Dim WRITE_RESTART_FILES As String
+        Dim STABILIZATION_CONSTANT_MIN, STABILIZATION_CONSTANT_MAX As Double
+        Dim STABILIZATION_ENERGY_TOLERANCE As String
+        Dim STABILIZATION_ENERGY_TOLERANCE_VALUE As Double
+
+        WRITE_RESTART_FILES = "NO"
+        STABILIZATION_CONSTANT_MIN = 0.0001
+        STABILIZATION_CONSTANT_MAX = 1
+        STABILIZATION_ENERGY_TOLERANCE = "NO"
+        STABILIZATION_ENERGY_TOLERANCE_VALUE = 0.0000000001
+
+        ' The checkbox alone decides the flag here, whatever the analysis type. On load, however,
+        ' it is shown checked only when the type is also "ATS".
+        If CheckBox_melvarel_statics1.CheckState = CheckState.Checked Then
+            WRITE_RESTART_FILES = "YES"
+        Else
+            WRITE_RESTART_FILES = "NO"
+        End If
+
+        ' These two are written even when their text boxes are disabled, so the record always
+        ' keeps all 20 fields.
+        STABILIZATION_CONSTANT_MIN = Val(TextBox_melvarel_statics11.Text)
+        STABILIZATION_CONSTANT_MAX = Val(TextBox_melvarel_statics12.Text)
+
+
+        ' Index order No, Yes, Automatic must match the item order and the keyword cases in
+        ' melvarel_statics_load.
+        Select Case ComboBox_melvarel_statics3.SelectedIndex
+            Case 0
+                STABILIZATION_ENERGY_TOLERANCE = "NO"
+            Case 1
+                STABILIZATION_ENERGY_TOLERANCE = "YES"
+            Case 2
+                STABILIZATION_ENERGY_TOLERANCE = "AUTOMATIC"
+        End Select
+
+        STABILIZATION_ENERGY_TOLERANCE_VALUE = Val(TextBox_melvarel_statics13.Text)
+
+
+        theUserData.WriteString(WRITE_RESTART_FILES)
+        theUserData.WriteDouble(STABILIZATION_CONSTANT_MIN)
+        theUserData.WriteDouble(STABILIZATION_CONSTANT_MAX)
+        theUserData.WriteString(STABILIZATION_ENERGY_TOLERANCE)
+        theUserData.WriteDouble(STABILIZATION_ENERGY_TOLERANCE_VALUE)
+
+        'define Arc_length
+        Dim ARC_LENGTH_METHOD As String
+        Dim STEP_SIZE_ABSOLUTE, STEP_SIZE_RELATIVE As Double
+        ARC_LENGTH_METHOD = "NO"
+        STEP_SIZE_ABSOLUTE = 0.0
+        STEP_SIZE_RELATIVE = 0.0
+
+        ' Index order No, First Step Only, For All Steps must match the item order and the keyword
+        ' cases in melvarel_statics_load.
+        Select Case ComboBox_melvarel_statics4.SelectedIndex
+            Case 0
+                ARC_LENGTH_METHOD = "NO"
+            Case 1
+                ARC_LENGTH_METHOD = "INITIAL"
+            Case 2
+                ARC_LENGTH_METHOD = "CONSTANT"
+        End Select
+
+        STEP_SIZE_ABSOLUTE = Val(TextBox_melvarel_statics14.Text)
+        STEP_SIZE_RELATIVE = Val(TextBox_melvarel_statics15.Text)
+
+        theUserData.WriteString(ARC_LENGTH_METHOD)
+        theUserData.WriteDouble(STEP_SIZE_ABSOLUTE)
+        theUserData.WriteDouble(STEP_SIZE_RELATIVE)
+
+        'save the data
+        Dim mReturnCode As Integer
+        ' The record is stored under this title only after every field has been written. The title
+        ' string must match the one passed to GetTitle in melvarel_statics_load.
+        mReturnCode = theUserData.puttitle("melvarel_statics")
+
+
+    End Sub
+
+    ''' <summary>
+    ''' Fills the implicit-dynamics controls from the "melvarel_implicit" record, or from defaults when
+    ''' there is none. The read order must match melvarel_implicit_save: string, long, double, double,
+    ''' string, string, three doubles, string, double, string, double, double, 14 fields.
+    ''' </summary>
+    Private Sub melvarel_implicit_load()
+
+        On Error Resume Next
+
+        Dim myModel As femap.model
+        myModel = GetObject(, "femap.model") 'get the current model
+        If Err.Number <> 0 Then
+            Exit Sub 'error probably no model currently active
+        End If
+
+        Dim theUserData As femap.UserData 'Create a new UserData object
+        theUserData = myModel.feUserData()
+
+
+        'retriave data from title
+        Dim Large_input As Integer
+        ' Only -1 counts as found, as in the statics load.
+        Large_input = theUserData.GetTitle("melvarel_implicit")
+
+
+        If Large_input = -1 Then
+            ' The title was found retrieve all the data from the title and reassign it to the form
+            Dim ANALYSIS_TYPE As String
+            ANALYSIS_TYPE = "ATS"
+            theUserData.ReadString(ANALYSIS_TYPE)
+
+            ' Only "OFF" and "ATS" are handled, because the implicit save writes only these two
+            ' keywords.
+            Select Case ANALYSIS_TYPE
+                Case "OFF"
+                    ComboBox_melvarel_implicit1.Text = "None"
+                Case "ATS"
+                    ComboBox_melvarel_implicit1.Text = "Automatic Time Stepping (ATS)"
+            End Select
+
+            Dim NUMBER_OF_TIME_STEP As Integer
+            Dim INITIAL_TIME_STEP, MINIMUM_TIME_STEP As Double
+            Dim MODIFY_TIME_STEP As String
+            NUMBER_OF_TIME_STEP = 15
+            INITIAL_TIME_STEP = 3
+            MINIMUM_TIME_STEP = 2.0
+            MODIFY_TIME_STEP = "AUTOMATIC"
+
+            theUserData.ReadLong(NUMBER_OF_TIME_STEP)
+            theUserData.ReadDouble(INITIAL_TIME_STEP)
+            theUserData.ReadDouble(MINIMUM_TIME_STEP)
+            theUserData.ReadString(MODIFY_TIME_STEP)
+
+            TextBox_melvarel_implicit1.Text = NUMBER_OF_TIME_STEP
+            TextBox_melvarel_implicit2.Text = INITIAL_TIME_STEP
+            TextBox_melvarel_implicit3.Text = MINIMUM_TIME_STEP
+
+            Select Case MODIFY_TIME_STEP
+                Case "AUTOMATIC"
+                    ComboBox_melvarel_implicit2.Text = "Determined by MELVAREL"
+                Case "NO"
+                    ComboBox_melvarel_implicit2.Text = "Match Convergence"
+                Case "YES"
+                    ComboBox_melvarel_implicit2.Text = "Match Solution Time"
+                Case "ORIGINAL"
+                    ComboBox_melvarel_implicit2.Text = "Return to Original"
+            End Select
+
+            ' The method keyword sits between the time-control fields and the three method
+            ' parameters, and is read in that position.
+            Dim MTHOD As String
+            Dim Gamma, B, YITA As Double
+
+            MTHOD = "COMPOSITE"
+            Gamma = 0.5
+            B = 0.25
+            YITA = 0.5
+            theUserData.ReadString(MTHOD)
+            theUserData.ReadDouble(Gamma)
+            theUserData.ReadDouble(B)
+            theUserData.ReadDouble(YITA)
+
+            ' Only the two keywords written by melvarel_implicit_save are recognised. Anything else
+            ' leaves the combo box text unchanged.
+            Select Case MTHOD
+                Case "NEWMARK"
+                    ComboBox_melvarel_implicit3.Text = "Newmark"
+                Case "COMPOSITE"
+                    ComboBox_melvarel_implicit3.Text = "Bathe"
+            End Select
+
+            TextBox_melvarel_implicit4.Text = Gamma
+            TextBox_melvarel_implicit5.Text = B
+            TextBox_melvarel_implicit6.Text = YITA
+
+            Dim ENG As String
+            Dim Energy_Param As Double
+            ENG = "NO"
+            Energy_Param = 0.0000000001
+            theUserData.ReadString(ENG)
+            theUserData.ReadDouble(Energy_Param)
+
+            Select Case ENG
+                Case "NO"
+                    ComboBox_melvarel_implicit4.Text = "No"
+                Case "YES"
+                    ComboBox_melvarel_implicit4.Text = "Yes"
+                Case "AUTOMATIC"
+                    ComboBox_melvarel_implicit4.Text = "Automatic"
+            End Select
+
+            TextBox_melvarel_implicit7.Text = Energy_Param
+
+            Dim ARC_LENGTH_METHOD As String
+            Dim STEP_SIZE_ABSOLUTE, STEP_SIZE_RELATIVE As Double
+            ARC_LENGTH_METHOD = "NO"
+            STEP_SIZE_ABSOLUTE = 0.0
+            STEP_SIZE_RELATIVE = 0.0
+            theUserData.ReadString(ARC_LENGTH_METHOD)
+            theUserData.ReadDouble(STEP_SIZE_ABSOLUTE)
+            theUserData.ReadDouble(STEP_SIZE_RELATIVE)
+
+
+            Select Case ARC_LENGTH_METHOD
+                Case "NO"
+                    ComboBox_melvarel_implicit5.Text = "No"
+                Case "INITIAL"
+                    ComboBox_melvarel_implicit5.Text = "First Step Only"
+                Case "CONSTANT"
+                    ComboBox_melvarel_implicit5.Text = "For All Steps"
+            End Select
+
+            TextBox_melvarel_implicit8.Text = STEP_SIZE_ABSOLUTE
+            TextBox_melvarel_implicit9.Text = STEP_SIZE_RELATIVE
+
+        Else
+            'Title doesn't exist -> assign default values
+            ComboBox_melvarel_implicit1.Text = "Automatic Time Stepping (ATS)"
+            GroupBox_melvarel_implicit2.Enabled = True
+            TextBox_melvarel_implicit1.Text = "10"
+            TextBox_melvarel_implicit2.Text = "3"
+            TextBox_melvarel_implicit3.Text = "2"
+            ComboBox_melvarel_implicit2.Text = "Determined by MELVAREL"
+            ComboBox_melvarel_implicit3.Text = "Bathe"
+            TextBox_melvarel_implicit4.Text = "0.5"
+            TextBox_melvarel_implicit5.Text = "0.25"
+            TextBox_melvarel_implicit6.Text = "0.5"
+            ComboBox_melvarel_implicit4.Text = "Automatic"
+            TextBox_melvarel_implicit7.Text = "1.0e-10"
+            ComboBox_melvarel_implicit5.Text = "No"
+            TextBox_melvarel_implicit8.Text = "0.0"
+            TextBox_melvarel_implicit9.Text = "0.0"
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' Writes the implicit-dynamics controls to the "melvarel_implicit" record, in the field order
+    ''' that melvarel_implicit_load reads.
+    ''' </summary>
+    Private Sub melvarel_implicit_save()
+
+        On Error Resume Next
+
+        Dim myModel As femap.model
+        myModel = GetObject(, "femap.model") 'get the current model
+        If Err.Number <> 0 Then
+            Exit Sub 'error probably no model currently active
+        End If
+
+        Dim theUserData As femap.UserData 'Create a new UserData object
+        theUserData = myModel.feUserData()
+
+        ' define the analysis_type
+        Dim analysis_type As String
+        analysis_type = "ATS"
+
+        ' Index 0 and 1 must match the item order in the combo box. Any other index, including -1,
+        ' keeps "ATS".
+        Select Case ComboBox_melvarel_implicit1.SelectedIndex
+            Case 0
+                analysis_type = "OFF"
+            Case 1
+                analysis_type = "ATS"
+        End Select
+        theUserData.WriteString(analysis_type)
+
+        ' define Time Control
+        Dim NUMBER_OF_TIME_STEP As Integer
+        Dim INITIAL_TIME_STEP, MINIMUM_TIME_STEP As Double
+        Dim MODIFY_TIME_STEP As String
+
+        NUMBER_OF_TIME_STEP = 15
+        INITIAL_TIME_STEP = 3
+        MINIMUM_TIME_STEP = 2.0
+        MODIFY_TIME_STEP = "AUTOMATIC"
+
+        ' Val rules apply: the step count is rounded to an Integer, and an overflowing value keeps
+        ' the preset 15.
+        NUMBER_OF_TIME_STEP = Val(TextBox_melvarel_implicit1.Text)
+        INITIAL_TIME_STEP = Val(TextBox_melvarel_implicit2.Text)
+        MINIMUM_TIME_STEP = Val(TextBox_melvarel_implicit3.Text)
+
+        Select Case ComboBox_melvarel_implicit2.SelectedIndex
+            Case 0
+                MODIFY_TIME_STEP = "AUTOMATIC"
+            Case 1
+                MODIFY_TIME_STEP = "NO"
+            Case 2
+                MODIFY_TIME_STEP = "YES"
+            Case 3
+                MODIFY_TIME_STEP = "ORIGINAL"
+        End Select
+
+        theUserData.WriteLong(NUMBER_OF_TIME_STEP)
+        theUserData.WriteDouble(INITIAL_TIME_STEP)
+        theUserData.WriteDouble(MINIMUM_TIME_STEP)
+        theUserData.WriteString(MODIFY_TIME_STEP)
+
+        ' define Method
+        Dim MTHOD As String
+        Dim Gamma, B, YITA As Double
+        MTHOD = "COMPOSITE"
+        Gamma = 0.5
+        B = 0.25
+        YITA = 0.5
+
+        ' Index 0 is "NEWMARK" and 1 is "COMPOSITE". The load shows "COMPOSITE" as "Bathe", so the
+        ' item order must keep Newmark first.
+        Select Case ComboBox_melvarel_implicit3.SelectedIndex
+            Case 0
+                MTHOD = "NEWMARK"
+            Case 1
+                MTHOD = "COMPOSITE"
+        End Select
+        ' The three parameters are saved whichever method is selected, so the record layout does
+        ' not depend on the choice.
+        Gamma = Val(TextBox_melvarel_implicit4.Text)
+        B = Val(TextBox_melvarel_implicit5.Text)
+        YITA = Val(TextBox_melvarel_implicit6.Text)
+        theUserData.WriteString(MTHOD)
+        theUserData.WriteDouble(Gamma)
+        theUserData.WriteDouble(B)
+        theUserData.WriteDouble(YITA)
+
+        ' define Energy Balance
+        Dim ENG As String
+        Dim Energy_Param As Double
+        ENG = "NO"
+        Energy_Param = 0.0000000001
+        ' Index order No, Yes, Automatic must match the item order and the keyword cases in
+        ' melvarel_implicit_load.
+        Select Case ComboBox_melvarel_implicit4.SelectedIndex
+            Case 0
+                ENG = "NO"
+            Case 1
+                ENG = "YES"
+            Case 2
+                ENG = "AUTOMATIC"
+        End Select
+        Energy_Param = Val(TextBox_melvarel_implicit7.Text)
+        theUserData.WriteString(ENG)
+        theUserData.WriteDouble(Energy_Param)
+
+        ' define Arc_length
+        Dim ARC_LENGTH_METHOD As String
+        Dim STEP_SIZE_ABSOLUTE, STEP_SIZE_RELATIVE As Double
+        ARC_LENGTH_METHOD = "NO"
+        STEP_SIZE_ABSOLUTE = 0.0
+        STEP_SIZE_RELATIVE = 0.0
+
+        Select Case ComboBox_melvarel_implicit5.SelectedIndex
+            Case 0
+                ARC_LENGTH_METHOD = "NO"
+            Case 1
+                ARC_LENGTH_METHOD = "INITIAL"
+            Case 2
+                ARC_LENGTH_METHOD = "CONSTANT"
+        End Select
+
+        STEP_SIZE_ABSOLUTE = Val(TextBox_melvarel_implicit8.Text)
+        STEP_SIZE_RELATIVE = Val(TextBox_melvarel_implicit9.Text)
+
+        theUserData.WriteString(ARC_LENGTH_METHOD)
+        theUserData.WriteDouble(STEP_SIZE_ABSOLUTE)
+        theUserData.WriteDouble(STEP_SIZE_RELATIVE)
+
+        'save the data
+        Dim mReturnCode As Integer
+        ' Must match the title read in melvarel_implicit_load.
+        mReturnCode = theUserData.puttitle("melvarel_implicit")
+
+
+    End Sub
+    ''' <summary>
+    ''' Fills the explicit controls from the "melvarel_explicit" record, or from defaults. The record
+    ''' is six fields: the stop-criterion string first, then one long and four doubles, matching
+    ''' melvarel_explicit_save.
+    ''' </summary>
+    Private Sub melvarel_explicit_load()
+
+        On Error Resume Next
+
+        Dim myModel As femap.model
+        myModel = GetObject(, "femap.model") 'get the current model
+        If Err.Number <> 0 Then
+            Exit Sub 'error probably no model currently active
+        End If
+
+        Dim theUserData As femap.UserData 'Create a new UserData object
+        theUserData = myModel.feUserData()
+
+
+        'retriave data from title
+        Dim Large_input As Integer
+        ' Only -1 counts as found, as in the other loads.
+        Large_input = theUserData.GetTitle("melvarel_explicit")
+
+
+        If Large_input = -1 Then
+            ' The title was found retrieve all the data from the title and reassign it to the form
+            Dim NUMBER_OF_TIME_STEP As Integer
+            Dim INITIAL_TIME_STEP, STOP_TIME, EXPECTED_STAGNATION_TIME, KEOFF As Double
+            Dim STOP_CRITERION As String
+
+            NUMBER_OF_TIME_STEP = 1
+            INITIAL_TIME_STEP = 0.0
+            STOP_TIME = 1.0
+            EXPECTED_STAGNATION_TIME = 0.0
+            KEOFF = 0.0
+            STOP_CRITERION = "TOTALTIME"
+
+            ' The string is read first because melvarel_explicit_save writes it ahead of the numbers.
+            theUserData.ReadString(STOP_CRITERION)
+            theUserData.ReadLong(NUMBER_OF_TIME_STEP)
+            theUserData.ReadDouble(INITIAL_TIME_STEP)
+            theUserData.ReadDouble(STOP_TIME)
+            theUserData.ReadDouble(EXPECTED_STAGNATION_TIME)
+            theUserData.ReadDouble(KEOFF)
+
+            ' A stored keyword not listed here leaves the combo box text as it was.
+            Select Case STOP_CRITERION
+                Case "USER"
+                    ComboBox_melvarel_explicit1.Text = "As Specified in the Time Step Control"
+                Case "AUTOMATIC"
+                    ComboBox_melvarel_explicit1.Text = "Automatic (Use Number of Steps Specified)"
+                Case "TOTALTIME"
+                    ComboBox_melvarel_explicit1.Text = "Automatic (Use Total Time Specified)"
+            End Select
+
+            TextBox_melvarel_explicit1.Text = NUMBER_OF_TIME_STEP
+            TextBox_melvarel_explicit2.Text = INITIAL_TIME_STEP
+            TextBox_melvarel_explicit3.Text = STOP_TIME
+            TextBox_melvarel_explicit4.Text = EXPECTED_STAGNATION_TIME
+            TextBox_melvarel_explicit5.Text = KEOFF
+        Else
+            'Title doesn't exist -> assign default values
+            ComboBox_melvarel_explicit1.Text = "Automatic (Use Total Time Specified)"
+            TextBox_melvarel_explicit1.Text = "1"
+            TextBox_melvarel_explicit2.Text = "0.0"
+            TextBox_melvarel_explicit3.Text = "1.0"
+            TextBox_melvarel_explicit4.Text = "0.0"
+            TextBox_melvarel_explicit5.Text = "0.0"
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' Writes the explicit controls to the "melvarel_explicit" record. The stop-criterion string goes
+    ''' first, ahead of the step count, so melvarel_explicit_load must read it first too.
+    ''' </summary>
+    Private Sub melvarel_explicit_save()
+
+        On Error Resume Next
+
+        Dim myModel As femap.model
+        myModel = GetObject(, "femap.model") 'get the current model
+        If Err.Number <> 0 Then
+            Exit Sub 'error probably no model currently active
+        End If
+
+        Dim theUserData As femap.UserData 'Create a new UserData object
+        theUserData = myModel.feUserData()
+
+        ' define the Time Step Control
+        Dim NUMBER_OF_TIME_STEP As Integer
+        Dim INITIAL_TIME_STEP, STOP_TIME, EXPECTED_STAGNATION_TIME, KEOFF As Double
+        Dim STOP_CRITERION As String
+
+        STOP_CRITERION = "TOTALTIME"
+        NUMBER_OF_TIME_STEP = 1
+        INITIAL_TIME_STEP = 0.0
+        STOP_TIME = 1.0
+        EXPECTED_STAGNATION_TIME = 0.0
+        KEOFF = 0.0
+
+        ' Index order USER, AUTOMATIC, TOTALTIME must match the item order and the keyword cases
+        ' in melvarel_explicit_load. An index of -1 keeps "TOTALTIME".
+        Select Case ComboBox_melvarel_explicit1.SelectedIndex
+            Case 0
+                STOP_CRITERION = "USER"
+            Case 1
+                STOP_CRITERION = "AUTOMATIC"
+            Case 2
+                STOP_CRITERION = "TOTALTIME"
+        End Select
+
+        ' Val rules apply: the count is rounded to an Integer, and non-numeric text becomes 0.
+        NUMBER_OF_TIME_STEP = Val(TextBox_melvarel_explicit1.Text)
+        INITIAL_TIME_STEP = Val(TextBox_melvarel_explicit2.Text)
+        STOP_TIME = Val(TextBox_melvarel_explicit3.Text)
+        EXPECTED_STAGNATION_TIME = Val(TextBox_melvarel_explicit4.Text)
+        KEOFF = Val(TextBox_melvarel_explicit5.Text)
+
+        theUserData.WriteString(STOP_CRITERION)
+        theUserData.WriteLong(NUMBER_OF_TIME_STEP)
+        theUserData.WriteDouble(INITIAL_TIME_STEP)
+        theUserData.WriteDouble(STOP_TIME)
+        theUserData.WriteDouble(EXPECTED_STAGNATION_TIME)
+        theUserData.WriteDouble(KEOFF)
+
+
+        'save the data
+        Dim mReturnCode As Integer
+        ' Must match the title read in melvarel_explicit_load.
+        mReturnCode = theUserData.puttitle("melvarel_explicit")
+
+    End Sub
+
+End Class

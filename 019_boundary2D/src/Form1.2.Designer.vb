@@ -1,0 +1,50 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox_fsi_6 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton_fsi_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_fsi_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox_fsi_4 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox_fsi_5 As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_fsi_4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_fsi_3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox_fsi_3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Button_fsi_1 As System.Windows.Forms.Button
+    Friend WithEvents ComboBox_fsi_3 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_fsi_2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_fsi_2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Pick_Button_fsi As System.Windows.Forms.Button
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_fsi_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox_fsi_2 As System.Windows.Forms.GroupBox
+    Friend WithEvents DataGridView_fsi_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_fsi_1 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox_fsi_1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_boundary_pressure_2 As System.Windows.Forms.ComboBox
+    Friend WithEvents DataGridView_boundary_pressure_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents GroupBox_fixed_pressure_1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox_fixed_pressure_2 As System.Windows.Forms.GroupBox
+    Friend WithEvents DataGridView_fixed_pressure_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_fixed_pressure_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_fixed_pressure_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox_fixed_pressure_1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Pick_Button_fixed_pressure As System.Windows.Forms.Button
+    Friend WithEvents ComboBox_fixed_pressure_2 As System.Windows.Forms.ComboBox
+    Friend WithEvents DataGridView_fsi_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_wall_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_wall_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_fixed_pressure_3 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_fixed_pressure_4 As System.Windows.Forms.DataGridView
+    Friend WithEvents GroupBox_inlet_velocity_1 As System.Windows.Forms.GroupBox
+End Class
