@@ -1,0 +1,16 @@
+' Stand-in for FEMAP's Matl entity, read from <matl ID ...> elements of the model file.
+Public Class Matl
+    Inherits Entity
+
+    Public Sub New()
+        MyBase.New("matl")
+    End Sub
+End Class
+
+Partial Public Class model
+    Public ReadOnly Property feMatl As Matl
+        Get
+            Return New Matl()
+        End Get
+    End Property
+End Class

@@ -1,0 +1,50 @@
+' Stand-in for FEMAP's entity sets. Select stands for FEMAP's pick dialog: a plain prompt
+' for the IDs, of which only those present in the model count. Each set has an ID that
+' other calls resolve back to its contents.
+Public Class [Set]
+    Private Shared ReadOnly sets As New Dictionary(Of Integer, [Set])
+    Private ReadOnly ids As New SortedSet(Of Integer)
+    Public ReadOnly ID As Integer
+    Public CurrentID As Integer
+
+    Public Sub New()
+        SyncLock sets
+            ID = sets.Count + 1
+            sets(ID) = Me
+        End SyncLock
+    End Sub
+
+    Friend Shared Function Find(setID As Integer) As [Set]
+        Dim s As [Set] = Nothing
+        sets.TryGetValue(setID, s)
+        Return s
+    End Function
+
+    Friend Function Contains(entID As Integer) As Boolean
+        Return ids.Contains(entID)
+    End Function
+
+    Public Function [Select](entityTYPE As Integer, clear As Boolean, title As String) As Integer
+        Dim tag = ModelFile.TagOf(entityTYPE)
+        If ModelFile.Entities(tag).Count = 0 Then Return zReturnCode.FE_NOT_EXIST
+        If clear Then Me.Clear()
+        For Each i In ModelFile.Prompt(title & " (" & tag & " IDs)")
+            If ModelFile.Find(tag, i) IsNot Nothing Then ids.Add(i)
+        Next
+        CurrentID = 0
+        Return If(ids.Count > 0, zReturnCode.FE_OK, zReturnCode.FE_FAIL)
+    End Function
+
+    ' The next ID in the set, 0 at the end.
+    Public Function [Next]() As Integer
+        Dim current = CurrentID
+        CurrentID = ids.FirstOrDefault(Function(i) i > current)
+        Return CurrentID
+    End Function
+
+    Public Function Clear() As Integer
+        ids.Clear()
+        CurrentID = 0
+        Return zReturnCode.FE_OK
+    End Function
+End Class
