@@ -42,6 +42,17 @@ Public Class [Set]
         Return CurrentID
     End Function
 
+    ' Adds the elements with property nID (FGD_ELEM_BYPROP) or of element type nID (FGD_ELEM_BYTYPE).
+    Public Function AddRule(nID As Integer, ruleID As Integer) As Integer
+        Dim e As New Elem()
+        For Each x In ModelFile.Entities("elem")
+            e.Load(x)
+            If (ruleID = zGroupDefinitionType.FGD_ELEM_BYPROP AndAlso e.propID = nID) OrElse
+               (ruleID = zGroupDefinitionType.FGD_ELEM_BYTYPE AndAlso e.type = nID) Then ids.Add(e.ID)
+        Next
+        Return zReturnCode.FE_OK
+    End Function
+
     Public Function Clear() As Integer
         ids.Clear()
         CurrentID = 0
