@@ -34,6 +34,12 @@ Public Class Form2
     ''' </summary>
     Dim indexAdded As Boolean = False
 
+    ' Mono's Form.Close validates every box, hidden and empty ones too, and would keep the
+    ' dialog open; a bad entry still gets its message when the user leaves the box.
+    Public Overrides Function ValidateChildren() As Boolean
+        Return True
+    End Function
+
     ''' <summary>
     ''' Reads the header record, then one record per material, from the model's user data. It fills
     ''' the list and the boxes and leaves the last material selected. If no FEMAP model can be
@@ -249,8 +255,9 @@ Public Class Form2
     ''' record are saved first; loading first would overwrite them before they are kept.
     ''' </summary>
     Private Sub material_id_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles material_id.SelectedIndexChanged
-        ' Converts the 0-based list index to the 1-based collection position. A cleared selection
-        ' (-1) gives 0.
+        ' A cleared selection (-1), raised while an entry is removed, has no record to show.
+        If material_id.SelectedIndex < 0 Then Exit Sub
+        ' Converts the 0-based list index to the 1-based collection position.
         selectedIndex = material_id.SelectedIndex + 1
         ' Zero means nothing to write back: either the first selection, or the one right after a
         ' delete.
