@@ -23,7 +23,7 @@ Partial Public Class Form1
         If Err.Number Then Exit Sub
 
         bulk = mod_melvarel.feUserData
-        tag = bulk.GetTitle("zalmeria_general_set")
+        tag = bulk.GetTitle("zalmeria_solver")
         bulk.ReadString(fcbi)
 
         ' "YES" takes Element out of every target list, and "CENTER" adds it. Any other value

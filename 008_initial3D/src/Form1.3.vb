@@ -114,7 +114,7 @@ Partial Public Class Form1
             End Select
 
             ' indexAdded is cleared only here, after the save at the top has run. The save
-            ' routines read it to pick the id and to skip the stored-type check.
+            ' routines read it to pick the id.
             indexAdded = False
         Else
             ' Stored types 1 to 4 are velocity, pressure, temperature and turbulence, one above
@@ -536,10 +536,8 @@ Partial Public Class Form1
                 initial.Add(New initial_velocity(index, Nothing, Nothing, Nothing, 0.0, 0.0, 0.0, 0))
             End If
         End If
-        ' The stored-type check runs only when indexAdded is False; while it is True the entry is
-        ' written as it stands.
-        If indexAdded = False Then
-            'if index added has not been added already we want to store the id
+        ' The stored type is checked on every save, also right after Add: the entry being left
+        ' may have had its type changed on screen.
             Dim save_id As Integer = CType(initial(saveIndex), initial).getID
             'first we want to remove whatever is at this index so that we can save over it if there is a different type stored there
             Select Case CType(initial(saveIndex), initial).getInitialType
@@ -552,7 +550,6 @@ Partial Public Class Form1
                     initial.Remove(saveIndex)
                     initial.Add(New initial_velocity(save_id, Nothing, Nothing, Nothing, 0.0, 0.0, 0.0, 0), Before:=saveIndex)
             End Select
-        End If
 
         'the following handles saving the solid values of the datatable into the array for the selected index and converts the values to int
         Dim var As Object = Nothing

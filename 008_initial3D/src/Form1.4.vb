@@ -18,12 +18,7 @@ Partial Public Class Form1
             End If
         End If
 
-        ' When indexAdded is set, no type check or swap happens. The entry at saveIndex is
-        ' used as it stands, and the casts below only succeed if it is already a pressure
-        ' entry.
-        If (indexAdded) Then
-
-        Else
+        ' The stored type is checked on every save, also right after Add.
             Dim ID As Integer = CType(initial.Item(saveIndex), initial).getID()
             Dim initialType As Integer = CType(initial.Item(saveIndex), initial).getInitialType()
 
@@ -37,7 +32,6 @@ Partial Public Class Form1
                 initial.Add(New initial_pressure(ID, Nothing, Nothing, Nothing, 0.0, 0), Nothing, saveIndex)
             End If
 
-        End If
         Dim dataRow As Object = Nothing
 
         '-------------------------------------------------------------------------
@@ -141,9 +135,6 @@ Partial Public Class Form1
 
 
 
-        If (indexAdded) Then
-
-        Else
             Dim ID As Integer = CType(initial.Item(saveIndex), initial).getID()
             Dim initialType As Integer = CType(initial.Item(saveIndex), initial).getInitialType()
 
@@ -154,7 +145,6 @@ Partial Public Class Form1
                 initial.Add(New initial_temperature(ID, Nothing, Nothing, Nothing, 0.0, 0), Nothing, saveIndex)
             End If
 
-        End If
         Dim dataRow As Object = Nothing
 
         '-------------------------------------------------------------------------
@@ -247,9 +237,6 @@ Partial Public Class Form1
         End If
 
 
-        If (indexAdded) Then
-
-        Else
             Dim ID As Integer = CType(initial.Item(saveIndex), initial).getID()
             Dim initialType As Integer = CType(initial.Item(saveIndex), initial).getInitialType()
 
@@ -260,7 +247,6 @@ Partial Public Class Form1
                 initial.Add(New initial_turbulence(ID, Nothing, Nothing, Nothing, 0.0, 0.0, 0), Nothing, saveIndex)
             End If
 
-        End If
         Dim dataRow As Object = Nothing
 
         '-------------------------------------------------------------------------

@@ -799,6 +799,28 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
             Me.TextBox_turbulence_1.Select(0, Me.TextBox_turbulence_1.Text.Length)
         End If
     End Sub
+
+    ''' <summary>
+    ''' Same numeric check and range for the E-Dissipation box.
+    ''' </summary>
+    Private Sub TextBox_turbulence_2_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) _
+                                        Handles TextBox_turbulence_2.Validating
+        If Not IsNumeric(Me.TextBox_turbulence_2.Text) Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+            Me.TextBox_turbulence_2.Select(0, Me.TextBox_turbulence_2.Text.Length)
+            Exit Sub
+        End If
+
+        If Val(Me.TextBox_turbulence_2.Text) < -9.99E+30 Or
+            Val(Me.TextBox_turbulence_2.Text) > 9.99E+30 Then
+            MsgBox("Specified value " & Me.TextBox_turbulence_2.Text _
+                & " is not within allowable range ( -9.99E+30 to 9.99E+30 )",
+                MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+            Me.TextBox_turbulence_2.Select(0, Me.TextBox_turbulence_2.Text.Length)
+        End If
+    End Sub
 #End Region
 
 End Class
