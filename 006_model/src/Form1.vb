@@ -1048,4 +1048,9 @@ Public Class Form1
         End If
 
     End Sub
+    ' Mono's Form.Close validates every child, hidden and disabled ones too; a bad entry still
+    ' gets its message when the user leaves the box.
+    Public Overrides Function ValidateChildren() As Boolean
+        Return True
+    End Function
 End Class

@@ -117,6 +117,7 @@ Public Class Form1
                 Case "DEFAULT"
                     ComboBox3.Text = "Same As Structure Analysis"
                 Case Else
+                    ComboBox3.SelectedIndex = -1
                     ComboBox3.Text = solution_start_time
             End Select
 
@@ -150,9 +151,9 @@ Public Class Form1
             '---Get number of time step data pairs
             ent.ReadLong(num_of_steps)
             '---Pass data from FEMAP database to data array for later process
-            ent.ReadLongArray(num_of_steps - 1, obj)
+            ent.ReadLongArray(num_of_steps, obj)
             ' Both arrays are read with the same count, so row i pairs obj(i) with mag_obj(i).
-            ent.ReadDoubleArray(num_of_steps - 1, mag_obj)
+            ent.ReadDoubleArray(num_of_steps, mag_obj)
 
             t.Clear()
             For i = 0 To num_of_steps - 1
@@ -1069,4 +1070,9 @@ Public Class Form1
 
 #End Region
 
+    ' Mono's Form.Close validates every child, hidden and disabled ones too; a bad entry still
+    ' gets its message when the user leaves the box.
+    Public Overrides Function ValidateChildren() As Boolean
+        Return True
+    End Function
 End Class
