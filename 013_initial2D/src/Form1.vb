@@ -39,7 +39,7 @@ Public Class Form1
     Private data_table_turbulence_1 As New DataTable
     Private data_table_turbulence_2 As New DataTable
     ''' <summary>
-    ''' Read in Form1_Load from the first string of "zalmeria_general_set". "CENTER" enables the
+    ''' Read in Form1_Load from the first string of "zalmeria_solver". "CENTER" enables the
     ''' Element apply-to choice. It starts as "YES".
     ''' </summary>
     Private fcbi As String = "YES"
@@ -76,7 +76,7 @@ Public Class Form1
         End If
 
         With app.feUserData
-            label = .GetTitle("zalmeria_general_set")
+            label = .GetTitle("zalmeria_solver")
             .ReadString(fcbi)
 
             ' Element targets are offered only for "CENTER", and "YES" removes them. Any other
@@ -910,9 +910,8 @@ Public Class Form1
 
         ' When the stored type differs from the type combo, the entry is removed and a blank one
         ' of this type with the same ID is inserted before position saveIndex. Switching type
-        ' therefore discards the old values. This check is skipped right after Add, when the entry
-        ' was just created above.
-        If Not (indexAdded) Then
+        ' therefore discards the old values. The check also runs right after Add, where the entry
+        ' being left may have had its type changed on screen.
             Dim initialID As Integer = CType(initial(saveIndex), initial).getID()
             Dim initialType As Integer = CType(initial(saveIndex), initial).getInitialType()
 
@@ -920,7 +919,6 @@ Public Class Form1
                 initial.Remove(saveIndex)
                 initial.Add(New initial_velocity(initialID, Nothing, Nothing, 0.0, 0.0, 0.0, 0), Before:=saveIndex)
             End If
-        End If
 
         Dim comp_surface As Object = Nothing
         Dim surface_variables As New ArrayList
@@ -1000,7 +998,6 @@ Public Class Form1
             End If
         End If
 
-        If Not (indexAdded) Then
             Dim initialID As Integer = CType(initial(saveIndex), initial).getID()
             Dim initialType As Integer = CType(initial(saveIndex), initial).getInitialType()
 
@@ -1008,7 +1005,6 @@ Public Class Form1
                 initial.Remove(saveIndex)
                 initial.Add(New initial_pressure(initialID, Nothing, Nothing, 0.0, 0), Before:=saveIndex)
             End If
-        End If
 
         Dim comp_surface As Object = Nothing
         Dim surface_variables As New ArrayList
@@ -1076,7 +1072,6 @@ Public Class Form1
             End If
         End If
 
-        If Not (indexAdded) Then
             Dim initialID As Integer = CType(initial(saveIndex), initial).getID()
             Dim initialType As Integer = CType(initial(saveIndex), initial).getInitialType()
 
@@ -1084,7 +1079,6 @@ Public Class Form1
                 initial.Remove(saveIndex)
                 initial.Add(New initial_temperature(initialID, Nothing, Nothing, 0.0, 0), Before:=saveIndex)
             End If
-        End If
 
         Dim comp_surface As Object = Nothing
         Dim surface_variables As New ArrayList
@@ -1151,7 +1145,6 @@ Public Class Form1
             End If
         End If
 
-        If Not (indexAdded) Then
             Dim initialID As Integer = CType(initial(saveIndex), initial).getID()
             Dim initialType As Integer = CType(initial(saveIndex), initial).getInitialType()
 
@@ -1159,7 +1152,6 @@ Public Class Form1
                 initial.Remove(saveIndex)
                 initial.Add(New initial_turbulence(initialID, Nothing, Nothing, 0.0, 0.0, 0), Before:=saveIndex)
             End If
-        End If
 
         Dim comp_surface As Object = Nothing
         Dim surface_variables As New ArrayList
@@ -1550,7 +1542,7 @@ Public Class Form1
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
-    Private Sub DataGridView_velocity_2_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub DataGridView_velocity_2_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles DataGridView_velocity_2.CellValidating
         If String.IsNullOrEmpty(e.FormattedValue.ToString()) Then
             Exit Sub
         End If
@@ -1568,11 +1560,11 @@ Public Class Form1
         MsgBox("Element number must not be empty", MsgBoxStyle.Critical, "Error")
     End Sub
 
-    Private Sub DataGridView_velocity_2_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView_velocity_2_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView_velocity_2.CellEndEdit
         DataGridView_velocity_2.Rows(e.RowIndex).ErrorText = String.Empty
     End Sub
 
-    Private Sub DataGridView_velocity_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub DataGridView_velocity_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_velocity_2.EditingControlShowing
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1602,7 +1594,7 @@ Public Class Form1
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
-    Private Sub DataGridView_pressure_2_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub DataGridView_pressure_2_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles DataGridView_pressure_2.CellValidating
         If String.IsNullOrEmpty(e.FormattedValue.ToString()) Then
             Exit Sub
         End If
@@ -1620,11 +1612,11 @@ Public Class Form1
         MsgBox("Element number must not be empty", MsgBoxStyle.Critical, "Error")
     End Sub
 
-    Private Sub DataGridView_pressure_2_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView_pressure_2_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView_pressure_2.CellEndEdit
         DataGridView_pressure_2.Rows(e.RowIndex).ErrorText = String.Empty
     End Sub
 
-    Private Sub DataGridView_pressure_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub DataGridView_pressure_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_pressure_2.EditingControlShowing
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1654,7 +1646,7 @@ Public Class Form1
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
-    Private Sub DataGridView_temperature_2_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub DataGridView_temperature_2_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles DataGridView_temperature_2.CellValidating
         If String.IsNullOrEmpty(e.FormattedValue.ToString()) Then
             Exit Sub
         End If
@@ -1672,11 +1664,11 @@ Public Class Form1
         MsgBox("Element number must not be empty", MsgBoxStyle.Critical, "Error")
     End Sub
 
-    Private Sub DataGridView_temperature_2_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView_temperature_2_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView_temperature_2.CellEndEdit
         DataGridView_temperature_2.Rows(e.RowIndex).ErrorText = String.Empty
     End Sub
 
-    Private Sub DataGridView_temperature_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub DataGridView_temperature_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_temperature_2.EditingControlShowing
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1706,7 +1698,7 @@ Public Class Form1
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
-    Private Sub DataGridView_turbulence_2_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub DataGridView_turbulence_2_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles DataGridView_turbulence_2.CellValidating
         If String.IsNullOrEmpty(e.FormattedValue.ToString()) Then
             Exit Sub
         End If
@@ -1724,11 +1716,11 @@ Public Class Form1
         MsgBox("Element number must not be empty", MsgBoxStyle.Critical, "Error")
     End Sub
 
-    Private Sub DataGridView_turbulence_2_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView_turbulence_2_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView_turbulence_2.CellEndEdit
         DataGridView_turbulence_2.Rows(e.RowIndex).ErrorText = String.Empty
     End Sub
 
-    Private Sub DataGridView_turbulence_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub DataGridView_turbulence_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turbulence_2.EditingControlShowing
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
