@@ -89,10 +89,6 @@ Partial Public Class Form1
             AppData.ReadString(flow_assumption)
             AppData.ReadString(incompressible)
             AppData.ReadString(turbulence)
-            AppData.ReadString(thermal_model)
-            AppData.ReadLong(heat_generation)
-            AppData.ReadString(compute_radiation)
-            AppData.ReadString(gravity_in_incomp)
 
 
             Select Case flow_assumption
@@ -205,7 +201,7 @@ Partial Public Class Form1
             End If
 
 
-            ' This read continues the same flow-assumption block after gravity_in_incomp. The UI
+            ' This read continues the same flow-assumption block after turbulence. The UI
             ' code above does not touch AppData, so the read position is unchanged.
             Dim energy_type As String = "HEAT-TRANSFER"
             AppData.ReadString(energy_type)
@@ -516,6 +512,14 @@ Partial Public Class Form1
 
         End If
 
+        ' Only time functions (FTB_TIME) are added to the restart function list.
+        While feFunction.Next() = femap.zReturnCode.FE_OK
+            Select Case feFunction.type
+                Case femap.zFunctionType.FTB_TIME
+                    Tab5_ComboBox4.Items.Add(feFunction.ID & ".." & feFunction.title)
+            End Select
+        End While
+
         AppData = app.feUserData
         rc = AppData.GetTitle("zalmeria_miscellaneous")
 
@@ -589,17 +593,7 @@ Partial Public Class Form1
             End If
             Tab5_TextBox3.Text = max_normal
 
-            ' Only time functions (FTB_TIME) are added to the restart function list.
-            While feFunction.Next() = femap.zReturnCode.FE_OK
-                Select Case feFunction.type
-                    Case femap.zFunctionType.FTB_TIME
-                        Tab5_ComboBox4.Items.Add(feFunction.ID & ".." & feFunction.title)
-                End Select
-            End While
-
-
-            ' Read last in the block, after the function loop. That loop uses only feFunction, so
-            ' the AppData read position still follows max_normal.
+            ' Read last in the block, after max_normal.
             Dim check_dir As String = "YES"
             AppData.ReadString(check_dir)
             If check_dir = "YES" Then

@@ -378,7 +378,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The value must be at least 1, with 1 itself allowed.
     ''' </summary>
-    Private Sub Tab4_GroupBox2a_TextBox1_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub Tab4_GroupBox2a_TextBox1_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2a_TextBox1.Validating
         If IsNumeric(Tab4_GroupBox2a_TextBox1.Text) = False Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
@@ -393,7 +393,7 @@ Partial Public Class Form1
     ''' The range comes from the material chosen in Tab4_GroupBox2_ComboBox1 at the moment of
     ''' validation.
     ''' </summary>
-    Private Sub Tab4_GroupBox2a_TextBox2_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub Tab4_GroupBox2a_TextBox2_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2a_TextBox2.Validating
         Dim matIndex As Integer = Tab4_GroupBox2_ComboBox1.SelectedIndex
         If IsNumeric(Tab4_GroupBox2a_TextBox2.Text) = False Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
@@ -421,7 +421,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The ranges here match Tab4_GroupBox2a_TextBox2 and depend on the same material index.
     ''' </summary>
-    Private Sub Tab4_GroupBox2a_TextBox3_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub Tab4_GroupBox2a_TextBox3_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2a_TextBox3.Validating
         Dim matIndex As Integer = Tab4_GroupBox2_ComboBox1.SelectedIndex
         If IsNumeric(Tab4_GroupBox2a_TextBox3.Text) = False Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
@@ -448,7 +448,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The ranges here match Tab4_GroupBox2a_TextBox2 and depend on the same material index.
     ''' </summary>
-    Private Sub Tab4_GroupBox2a_TextBox4_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub Tab4_GroupBox2a_TextBox4_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2a_TextBox4.Validating
         Dim matIndex As Integer = Tab4_GroupBox2_ComboBox1.SelectedIndex
         If IsNumeric(Tab4_GroupBox2a_TextBox4.Text) = False Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
@@ -475,7 +475,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The ranges here match Tab4_GroupBox2a_TextBox2 and depend on the same material index.
     ''' </summary>
-    Private Sub Tab4_GroupBox2a_TextBox5_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub Tab4_GroupBox2a_TextBox5_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2a_TextBox5.Validating
         Dim matIndex As Integer = Tab4_GroupBox2_ComboBox1.SelectedIndex
         If IsNumeric(Tab4_GroupBox2a_TextBox5.Text) = False Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
@@ -502,7 +502,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The ranges here match Tab4_GroupBox2a_TextBox2 and depend on the same material index.
     ''' </summary>
-    Private Sub Tab4_GroupBox2a_TextBox6_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub Tab4_GroupBox2a_TextBox6_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2a_TextBox6.Validating
         Dim matIndex As Integer = Tab4_GroupBox2_ComboBox1.SelectedIndex
         If IsNumeric(Tab4_GroupBox2a_TextBox6.Text) = False Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
@@ -524,6 +524,250 @@ Partial Public Class Form1
                         e.Cancel = True
                     End If
             End Select
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Prints every n outer iterations; 0 (no printing) is accepted, only negatives are rejected.
+    ''' </summary>
+    Private Sub Tab4_GroupBox2b_TextBox1_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox1.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox1.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            If Val(Tab4_GroupBox2b_TextBox1.Text) < 0.0 Then
+                MsgBox("Specified value " & Tab4_GroupBox2b_TextBox1.Text & " is less than 0", MsgBoxStyle.Critical, "Error")
+                e.Cancel = True
+            End If
+        End If
+    End Sub
+    ''' <summary>
+    ''' The range comes from the row chosen in Tab4_GroupBox2_ComboBox2: rows 0 and 1 (reduction
+    ''' numbers) allow 1.0E-8 to 1.0, rows 2 and 3 (minimum/maximum number of inner iterations)
+    ''' must be at least 1. The same holds for Tab4_GroupBox2b_TextBox3 to 10 below.
+    ''' </summary>
+    Private Sub Tab4_GroupBox2b_TextBox2_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox2.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox2.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            Select Case Tab4_GroupBox2_ComboBox2.SelectedIndex
+                Case 0, 1
+                    If Val(Tab4_GroupBox2b_TextBox2.Text) < 1.0E-8 Or Val(Tab4_GroupBox2b_TextBox2.Text) > 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox2.Text & " is not within allowable range ( 1.0E-8 to 1.0 )", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+                Case 2, 3
+                    If Val(Tab4_GroupBox2b_TextBox2.Text) < 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox2.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+            End Select
+        End If
+    End Sub
+    Private Sub Tab4_GroupBox2b_TextBox3_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox3.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox3.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            Select Case Tab4_GroupBox2_ComboBox2.SelectedIndex
+                Case 0, 1
+                    If Val(Tab4_GroupBox2b_TextBox3.Text) < 1.0E-8 Or Val(Tab4_GroupBox2b_TextBox3.Text) > 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox3.Text & " is not within allowable range ( 1.0E-8 to 1.0 )", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+                Case 2, 3
+                    If Val(Tab4_GroupBox2b_TextBox3.Text) < 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox3.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+            End Select
+        End If
+    End Sub
+    Private Sub Tab4_GroupBox2b_TextBox4_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox4.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox4.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            Select Case Tab4_GroupBox2_ComboBox2.SelectedIndex
+                Case 0, 1
+                    If Val(Tab4_GroupBox2b_TextBox4.Text) < 1.0E-8 Or Val(Tab4_GroupBox2b_TextBox4.Text) > 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox4.Text & " is not within allowable range ( 1.0E-8 to 1.0 )", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+                Case 2, 3
+                    If Val(Tab4_GroupBox2b_TextBox4.Text) < 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox4.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+            End Select
+        End If
+    End Sub
+    Private Sub Tab4_GroupBox2b_TextBox5_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox5.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox5.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            Select Case Tab4_GroupBox2_ComboBox2.SelectedIndex
+                Case 0, 1
+                    If Val(Tab4_GroupBox2b_TextBox5.Text) < 1.0E-8 Or Val(Tab4_GroupBox2b_TextBox5.Text) > 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox5.Text & " is not within allowable range ( 1.0E-8 to 1.0 )", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+                Case 2, 3
+                    If Val(Tab4_GroupBox2b_TextBox5.Text) < 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox5.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+            End Select
+        End If
+    End Sub
+    Private Sub Tab4_GroupBox2b_TextBox6_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox6.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox6.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            Select Case Tab4_GroupBox2_ComboBox2.SelectedIndex
+                Case 0, 1
+                    If Val(Tab4_GroupBox2b_TextBox6.Text) < 1.0E-8 Or Val(Tab4_GroupBox2b_TextBox6.Text) > 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox6.Text & " is not within allowable range ( 1.0E-8 to 1.0 )", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+                Case 2, 3
+                    If Val(Tab4_GroupBox2b_TextBox6.Text) < 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox6.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+            End Select
+        End If
+    End Sub
+    Private Sub Tab4_GroupBox2b_TextBox7_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox7.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox7.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            Select Case Tab4_GroupBox2_ComboBox2.SelectedIndex
+                Case 0, 1
+                    If Val(Tab4_GroupBox2b_TextBox7.Text) < 1.0E-8 Or Val(Tab4_GroupBox2b_TextBox7.Text) > 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox7.Text & " is not within allowable range ( 1.0E-8 to 1.0 )", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+                Case 2, 3
+                    If Val(Tab4_GroupBox2b_TextBox7.Text) < 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox7.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+            End Select
+        End If
+    End Sub
+    Private Sub Tab4_GroupBox2b_TextBox8_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox8.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox8.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            Select Case Tab4_GroupBox2_ComboBox2.SelectedIndex
+                Case 0, 1
+                    If Val(Tab4_GroupBox2b_TextBox8.Text) < 1.0E-8 Or Val(Tab4_GroupBox2b_TextBox8.Text) > 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox8.Text & " is not within allowable range ( 1.0E-8 to 1.0 )", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+                Case 2, 3
+                    If Val(Tab4_GroupBox2b_TextBox8.Text) < 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox8.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+            End Select
+        End If
+    End Sub
+    Private Sub Tab4_GroupBox2b_TextBox9_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox9.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox9.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            Select Case Tab4_GroupBox2_ComboBox2.SelectedIndex
+                Case 0, 1
+                    If Val(Tab4_GroupBox2b_TextBox9.Text) < 1.0E-8 Or Val(Tab4_GroupBox2b_TextBox9.Text) > 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox9.Text & " is not within allowable range ( 1.0E-8 to 1.0 )", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+                Case 2, 3
+                    If Val(Tab4_GroupBox2b_TextBox9.Text) < 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox9.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+            End Select
+        End If
+    End Sub
+    Private Sub Tab4_GroupBox2b_TextBox10_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2b_TextBox10.Validating
+        If IsNumeric(Tab4_GroupBox2b_TextBox10.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            Select Case Tab4_GroupBox2_ComboBox2.SelectedIndex
+                Case 0, 1
+                    If Val(Tab4_GroupBox2b_TextBox10.Text) < 1.0E-8 Or Val(Tab4_GroupBox2b_TextBox10.Text) > 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox10.Text & " is not within allowable range ( 1.0E-8 to 1.0 )", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+                Case 2, 3
+                    If Val(Tab4_GroupBox2b_TextBox10.Text) < 1.0 Then
+                        MsgBox("Specified value " & Tab4_GroupBox2b_TextBox10.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                        e.Cancel = True
+                    End If
+            End Select
+        End If
+    End Sub
+    ''' <summary>
+    ''' CPU limit in seconds: at least 1.
+    ''' </summary>
+    Private Sub Tab4_GroupBox2d_TextBox1_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2d_TextBox1.Validating
+        If IsNumeric(Tab4_GroupBox2d_TextBox1.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            If Val(Tab4_GroupBox2d_TextBox1.Text) < 1.0 Then
+                MsgBox("Specified value " & Tab4_GroupBox2d_TextBox1.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                e.Cancel = True
+            End If
+        End If
+    End Sub
+    ''' <summary>
+    ''' Minimum turbulence K and epsilon: zero is accepted and only negatives are rejected.
+    ''' </summary>
+    Private Sub Tab4_GroupBox2d_TextBox2_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2d_TextBox2.Validating
+        If IsNumeric(Tab4_GroupBox2d_TextBox2.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            If Val(Tab4_GroupBox2d_TextBox2.Text) < 0.0 Then
+                MsgBox("Specified value " & Tab4_GroupBox2d_TextBox2.Text & " is less than 0", MsgBoxStyle.Critical, "Error")
+                e.Cancel = True
+            End If
+        End If
+    End Sub
+    Private Sub Tab4_GroupBox2d_TextBox3_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2d_TextBox3.Validating
+        If IsNumeric(Tab4_GroupBox2d_TextBox3.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            If Val(Tab4_GroupBox2d_TextBox3.Text) < 0.0 Then
+                MsgBox("Specified value " & Tab4_GroupBox2d_TextBox3.Text & " is less than 0", MsgBoxStyle.Critical, "Error")
+                e.Cancel = True
+            End If
+        End If
+    End Sub
+    ''' <summary>
+    ''' Turbulence viscosity limit factor: at least 1.
+    ''' </summary>
+    Private Sub Tab4_GroupBox2d_TextBox4_Validating(sender As Object, e As CancelEventArgs) Handles Tab4_GroupBox2d_TextBox4.Validating
+        If IsNumeric(Tab4_GroupBox2d_TextBox4.Text) = False Then
+            MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+        Else
+            If Val(Tab4_GroupBox2d_TextBox4.Text) < 1.0 Then
+                MsgBox("Specified value " & Tab4_GroupBox2d_TextBox4.Text & " is less than 1", MsgBoxStyle.Critical, "Error")
+                e.Cancel = True
+            End If
         End If
     End Sub
 
