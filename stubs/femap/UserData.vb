@@ -3,11 +3,13 @@
 Public Class UserData
     Private ReadOnly values As New List(Of Object)
     Private pos As Integer
+    Private titled As Boolean   ' the last GetTitle found its record
 
     Public Function GetTitle(title As String) As Integer
         values.Clear()
         pos = 0
         Dim rec = ModelFile.Load().Root.Elements("userdata").FirstOrDefault(Function(r) r.@title = title)
+        titled = rec IsNot Nothing
         If rec Is Nothing Then Return zReturnCode.FE_FAIL
         For Each v In rec.Elements()
             Select Case v.Name.LocalName
@@ -64,9 +66,10 @@ Public Class UserData
         Return zReturnCode.FE_OK
     End Function
 
-    ' The next n values as type t; Nothing (nothing read) past the end or on a string/number mismatch.
+    ' The next n values as type t; Nothing (nothing read) after a failed GetTitle, past the end or
+    ' on a string/number mismatch.
     Private Function Take(n As Integer, t As Type) As Object()
-        If n < 0 OrElse pos + n > values.Count Then Return Nothing
+        If Not titled OrElse n < 0 OrElse pos + n > values.Count Then Return Nothing
         Dim result(n - 1) As Object
         For i = 0 To n - 1
             Dim v = values(pos + i)
