@@ -46,9 +46,9 @@ Partial Module ZalmeriaBoundaryCondition
             ufo.ReadDouble(Factor)
             ufo.ReadLong(bs)
 
-            ' Codes outside 0-2 fall back to PARALLEL.
+            ' The follower type (id) gives LFTYPE; codes outside 0-2 fall back to PARALLEL.
             Type = "PARALLEL"
-            Select Case nf
+            Select Case id
                 Case 0
                     Type = "PARALLEL"
                 Case 1
@@ -57,7 +57,7 @@ Partial Module ZalmeriaBoundaryCondition
                     Type = "CONE"
             End Select
 
-            ' The same code also chooses the source: 0 reads stored node lists, 1 reads point
+            ' The define type chooses the source: 0 reads stored node lists, 1 reads point
             ' lists.
             Select Case nf
                 Case 0

@@ -77,6 +77,8 @@ Partial Module BelveNo
 
         End Try
 
+        ' The file is closed however the translation ends, an early Exit Sub included.
+        Try
 
         '==========================================================================
         ' Write Out Model Summary
@@ -712,12 +714,16 @@ Partial Module BelveNo
             w.WriteLine("*")
         End If
 
+        ' Functions used by the translation (raw FEMAP IDs); the others are deleted at the end.
+        Dim ftarray As ArrayList = New ArrayList
+
         ' Written when a datum node is set or the datum type is MODEL.
         If CalneVotings.datum_node <> 0 Or CalneVotings.datum_type = "MODEL" Then
 
             ' A nonzero function ID is shifted by one to match the TIMEFUNCTION names, and 0 stays
             ' 0. This changes the shared setting itself.
             If CalneVotings.datum_function <> 0 Then
+                ftarray.Add(CalneVotings.datum_function)
                 CalneVotings.datum_function += 1
             End If
 
@@ -960,7 +966,7 @@ Partial Module BelveNo
         Dim material As Object = matl.mmat
         Dim ArrayFEmatls As ArrayList = New ArrayList
         ' Material IDs in FEMAP order go to the writer chosen by turbulent; a value other than NO
-        ' or KE writes no materials.
+        ' or KE writes no materials and gets a message.
         While matl.Next <> 0
 
             ArrayFEmatls.Add(matl.ID)
@@ -977,6 +983,10 @@ Partial Module BelveNo
             Case "KE"
 
                 ZalmeriaMaterials.Zalmeria_Mat_Turbulent_KE(ArrayFEmatls, w)
+
+            Case Else
+
+                App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Turbulence model " & CalneVotings.turbulent & " is not supported: no materials are written.")
 
         End Select
 
@@ -2179,7 +2189,6 @@ Analysis_End:
         Dim tmploads As femap.LoadNTemp = App.feLoadNTemp
         Dim tmploade As femap.LoadETemp = App.feLoadETemp
 
-        Dim ftarray As ArrayList = New ArrayList
         Dim fxnsid As ArrayList = New ArrayList
 
 
@@ -2355,10 +2364,10 @@ Analysis_End:
                             ' The counter advanced here has to match the set kind written above,
                             ' or later set names would repeat.
                             If cflag = 0 Then
-                                qmshsets.Add(fid)
+                                qmshsets.Add("ELEMENT-FACE " & fid)
                                 fid = fid + 1
                             Else
-                                qmsets.Add(lid)    ' array for BOUNDARY-CONDITION HEATFLUX edge sets
+                                qmshsets.Add("ELEMENT-EDGE " & lid)    ' BOUNDARY-CONDITION HEATFLUX edge set
                                 lid = lid + 1
                             End If
 
@@ -2630,6 +2639,8 @@ Analysis_End:
 
                             Loop
 
+                            w.WriteLine("*")
+
                             w.WriteLine("LOAD HEATFLUX NAME=" _
                                     + CStr(loaddef.ID) + " MAGNITUD=" _
                                     + CStr(load))
@@ -2637,7 +2648,7 @@ Analysis_End:
 
 
                             qmeqs.Add(loaddef.ID)
-                            qmsets.Add(lid)
+                            qmshsets.Add("ELEMENT-EDGE " & lid)
                             qmeshqs.Add(loadid + 1)
                             ftarray.Add(loadid)
                             lid = lid + 1
@@ -2803,7 +2814,7 @@ Analysis_End:
                             w.WriteLine("*")
 
                             qmeqs.Add(loaddef.ID)
-                            qmshsets.Add(fid)
+                            qmshsets.Add("ELEMENT-FACE " & fid)
                             qmeshqs.Add(loadid + 1)
                             ftarray.Add(loadid)
                             fid = fid + 1
@@ -2944,15 +2955,11 @@ Analysis_End:
                     Next i
 
 
-                    ' Heat-flux row i takes its face set from qmshsets in 3D and its edge set from
-                    ' qmsets otherwise.
+                    ' Heat-flux row i takes its set kind and name from qmshsets, filled with each
+                    ' definition's face or edge set.
                     For i = 0 To qmeqs.Count - 1
 
-                        If cflag = 0 Then
-                            w.WriteLine(napply & " 'HEATFLUX' " & qmeqs(i) & " ELEMENT-FACE " & qmshsets(i) & " 0 " & qmeshqs(i))
-                        Else
-                            w.WriteLine(napply & " 'HEATFLUX' " & qmeqs(i) & " ELEMENT-EDGE " & qmsets(i) & " 0 " & qmeshqs(i))
-                        End If
+                        w.WriteLine(napply & " 'HEATFLUX' " & qmeqs(i) & " " & qmshsets(i) & " 0 " & qmeshqs(i))
 
                         napply = napply + 1
 
@@ -3188,6 +3195,7 @@ Analysis_End:
 
         App.feAppUnlock()
 
+        Finally : w.Close() : End Try
 
     End Sub
 
