@@ -6,9 +6,9 @@ Module MelvarelBoundaryConditions
     ''' Writes one ELEDGESET (2D) or ELFACESET (3D) block plus its FSBOUNDARY line for each FSI
     ''' condition stored in the "fsi_data" user data. prop_topo is indexed by the position of the
     ''' element's property in prop_id and by the element topology. edgeset and faceset are the first
-    ''' set numbers to use. They are ByVal, so the increments below never reach the caller.
+    ''' set numbers to use. They are ByRef, so the caller's counters come back advanced.
     ''' </summary>
-    Public Sub fsi(ByVal prop_topo, ByVal prop_id, ByVal edgeset, ByVal faceset)
+    Public Sub fsi(ByVal prop_topo, ByVal prop_id, ByRef edgeset, ByRef faceset)
         Dim retval As Integer
         Dim retval2 As Integer
         Dim id As Integer

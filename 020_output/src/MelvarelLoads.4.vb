@@ -22,18 +22,23 @@ Partial Module MelvarelLoads
         wp(0) = -3 : wp(1) = 3 : wp(2) = 2 : wp(3) = -1 : wp(4) = -2
         bp(0) = -3 : bp(1) = 3 : bp(2) = 2 : bp(3) = -1 : bp(4) = -2 : bp(5) = 1
         xnormal = Nothing
-        ' The same four-type test at the end picks which counter is recorded and advanced, so the
-        ' two tests must stay identical.
-        If elem.type = femap.zElementType.FET_L_PLANE_STRAIN Or elem.type = femap.zElementType.FET_P_PLANE_STRAIN Or elem.type = femap.zElementType.FET_L_AXISYM Or elem.type = femap.zElementType.FET_P_AXISYM Then
-            w.WriteLine("ELEDGESET NAME=" & eledgeset & " OPTION=ELEDGE")
-        Else
-            w.WriteLine("ELFACESET NAME=" & elfaceset & " OPTION=ELFACE")
-        End If
+        Dim header_written As Boolean = False
 
         ' load and elem are reused objects, and each pass overwrites them with the next load and
         ' its element.
         Do While load_def.NextLoad(load)
             elem.Get(load.meshID)
+            ' The header is written once, on the first loaded element. The same four-type test at
+            ' the end picks which counter is recorded and advanced, so the two tests must stay
+            ' identical.
+            If Not header_written Then
+                If elem.type = femap.zElementType.FET_L_PLANE_STRAIN Or elem.type = femap.zElementType.FET_P_PLANE_STRAIN Or elem.type = femap.zElementType.FET_L_AXISYM Or elem.type = femap.zElementType.FET_P_AXISYM Then
+                    w.WriteLine("ELEDGESET NAME=" & eledgeset & " OPTION=ELEDGE")
+                Else
+                    w.WriteLine("ELFACESET NAME=" & elfaceset & " OPTION=ELFACE")
+                End If
+                header_written = True
+            End If
             ' Only xnormal(0) is read. In the 2D cases only the exact values 1 and -1 write a row,
             ' and any other value writes nothing there.
             elem.GetFaceNormal(1, xnormal)

@@ -63,8 +63,8 @@ Module MelvarelTMCSolutionSettings
         ud_tmc_set.ReadLong(tmc_step_number_count)
         ' Both array reads take the same count argument derived from tmc_step_number_count, so the
         ' step number and step magnitude arrays get the same length.
-        ud_tmc_set.ReadLongArray(tmc_step_number_count - 1, tmc_step_number)
-        ud_tmc_set.ReadDoubleArray(tmc_step_number_count - 1, tmc_step_magnitude)
+        ud_tmc_set.ReadLongArray(tmc_step_number_count, tmc_step_number)
+        ud_tmc_set.ReadDoubleArray(tmc_step_number_count, tmc_step_magnitude)
         ud_tmc_set.ReadString(tmc_solver)
         ud_tmc_set.ReadLong(tmc_solver_ite)
         ud_tmc_set.ReadDouble(tmc_solver_epsia)

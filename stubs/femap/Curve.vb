@@ -17,6 +17,13 @@ Public Class Curve
         Return If(numNodes > 0, zReturnCode.FE_OK, zReturnCode.FE_FAIL)
     End Function
 
+    ' The elements meshed on the curve (elemID).
+    Public Function Elements(ByRef numElems As Integer, ByRef elemIDs As Object) As Integer
+        numElems = elemID.Length
+        elemIDs = elemID.ToArray()
+        Return If(numElems > 0, zReturnCode.FE_OK, zReturnCode.FE_FAIL)
+    End Function
+
     Public Function ElementsWithFaces(ByRef numElems As Integer, ByRef elemIDs As Object) As Integer
         numElems = elemID.Length
         elemIDs = elemID.ToArray()

@@ -18,10 +18,64 @@ Public Class Elem
     Public offset() As Double = New Double(5) {}
     Public release() As Integer = New Integer(11) {}
     Public orientID As Integer
+    ' MaterialAngle/MaterialAngleFlag: shell material angle; RigidInterpolate: a rigid element
+    ' (type 29) that interpolates (RBE3), its dependent nodes in Nodes slots 1.. with weight (one
+    ' per node, 1 when absent) and connectDOF (6 flags per node).
+    Public MaterialAngle As Double
+    Public MaterialAngleFlag As Boolean
+    Public RigidInterpolate As Boolean
+    Public weight() As Double = {}
+    Public connectDOF() As Integer = {}
 
     Public Sub New()
         MyBase.New("elem")
     End Sub
+
+    ' The element's material: the Matl of its property.
+    Public Function Matl() As Global.femap.Matl
+        Dim m As New Global.femap.Matl()
+        m.Get(Prop().matlID)
+        Return m
+    End Function
+
+    ' Release flags (DOF 1-6 at end A, then end B).
+    Public ReadOnly Property vrelease As Integer()
+        Get
+            Return release
+        End Get
+    End Property
+
+    ' Nodes of a planar element's face: face 1 in node order, face 2 reversed after the first.
+    Public Function GetFaceNodes(nFace As Integer, ByRef faceNodes As Object) As Integer
+        Dim v(7) As Integer
+        faceNodes = v
+        If topology < zTopologyType.FTO_TRIA3 OrElse topology > zTopologyType.FTO_QUAD8 OrElse nFace < 1 OrElse nFace > 2 Then Return zReturnCode.FE_FAIL
+        Dim corners = If(topology <= zTopologyType.FTO_TRIA6, 3, 4)
+        Dim count = If(topology = zTopologyType.FTO_TRIA6 OrElse topology = zTopologyType.FTO_QUAD8, 2 * corners, corners)
+        For k = 0 To count - 1
+            v(k) = Nodes(k)
+        Next
+        If nFace = 2 Then
+            Array.Reverse(v, 1, corners - 1)
+            If count > corners Then Array.Reverse(v, corners, corners)
+        End If
+        Return zReturnCode.FE_OK
+    End Function
+
+    ' listINDEX 0: the dependent nodes of a rigid element (Nodes slots 1..), their weights and DOFs.
+    Public Function GetNodeList(listINDEX As Integer, ByRef nodecount As Integer, ByRef Node As Object, ByRef face As Object, ByRef weight As Object, ByRef dof As Object) As Integer
+        Dim ids = Nodes.Skip(1).Where(Function(x) x > 0).ToArray()
+        Dim n = ids.Length
+        Dim w(n - 1) As Double, d(6 * n - 1) As Integer, f(n - 1) As Integer
+        For i = 0 To n - 1
+            w(i) = If(i < Me.weight.Length, Me.weight(i), 1.0)
+            For k = 0 To 5
+                d(6 * i + k) = If(6 * i + k < connectDOF.Length, connectDOF(6 * i + k), 0)
+            Next
+        Next
+        nodecount = n : Node = ids : face = f : weight = w : dof = d
+        Return If(n > 0, zReturnCode.FE_OK, zReturnCode.FE_FAIL)
+    End Function
 
     ' Default member: the node ID in a slot.
     Default Public ReadOnly Property Item(slot As Integer) As Integer

@@ -1,6 +1,8 @@
-' Stand-in for FEMAP's LoadBolt entity, read from <loadbolt ID ...> elements of the model file.
+' Stand-in for FEMAP's LoadBolt entity, read from <loadbolt ID="region" preload="1000" />
+' elements of the model file (its ID is the bolt's connection region).
 Public Class LoadBolt
     Inherits Entity
+    Public preload As Double
 
     Public Sub New()
         MyBase.New("loadbolt")

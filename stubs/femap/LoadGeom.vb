@@ -17,6 +17,7 @@ Public Class LoadGeom
     Public ViewFactor As Double
     Public ViewFactorVsTime As Integer
     Public AbsorptivityVsTemp As Integer
+    Public HeatGen As Double
 
     Public Sub New()
         MyBase.New("loadgeom")

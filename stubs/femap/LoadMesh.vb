@@ -22,10 +22,59 @@ Public Class LoadMesh
     Public ViewFactor As Double
     Public ViewFactorVsTime As Integer
     Public AbsorptivityVsTemp As Integer
+    ' vload: the load's values (x y z of a nodal load, corner pressures, line-load ends); an
+    ' element may give them as x, y, z instead. XOn/YOn/ZOn: active components; CSys: the load's
+    ' system; Pressure/CornerPressure; vdof(0): line-load direction; HeatGen.
+    Public vload() As Double = New Double(4) {}
+    Public XOn As Boolean
+    Public YOn As Boolean
+    Public ZOn As Boolean
+    Public CSys As Integer
+    Public Pressure As Double
+    Public CornerPressure As Boolean
+    Public vdof() As Integer = New Integer(2) {}
+    Public HeatGen As Double
 
     Public Sub New()
         MyBase.New("loadmesh")
     End Sub
+
+    Friend Overrides Sub Load(e As XElement)
+        MyBase.Load(e)
+        For k = 0 To 2
+            Dim a = e.Attribute(New String() {"x", "y", "z"}(k))
+            If a IsNot Nothing Then vload(k) = CDbl(ModelFile.Parse(a.Value, GetType(Double)))
+        Next
+    End Sub
+
+    Public ReadOnly Property x As Double
+        Get
+            Return vload(0)
+        End Get
+    End Property
+
+    Public ReadOnly Property y As Double
+        Get
+            Return vload(1)
+        End Get
+    End Property
+
+    Public ReadOnly Property z As Double
+        Get
+            Return vload(2)
+        End Get
+    End Property
+
+    Public Overloads Function load(nVectorIndex As Integer) As Double
+        Return vload(nVectorIndex)
+    End Function
+
+    ' The load's function ID (as the default member).
+    Public ReadOnly Property [Function](nVectorIndex As Integer) As Integer
+        Get
+            Return LoadFunction
+        End Get
+    End Property
 
     ' Default member: the load's function ID.
     Default Public ReadOnly Property Item(nVectorIndex As Integer) As Integer

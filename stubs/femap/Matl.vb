@@ -3,6 +3,42 @@ Public Class Matl
     Inherits Entity
     ' mmat: the material's value array ("v0 v1 ..."), readable before the first Get/Next.
     Public mmat() As Double = New Double(199) {}
+    ' type (zMaterialType), subtype, title; tmat: temperature-function IDs per mmat slot.
+    Public type As Integer
+    Public subtype As Integer
+    Public title As String
+    Public tmat() As Integer = New Integer(99) {}
+
+    ' Named values: the mmat slots 020 reads for them (E 0, NU 6, ALPHA 36, DENSITY 49, TREF 51).
+    Public ReadOnly Property Ex As Double
+        Get
+            Return mmat(0)
+        End Get
+    End Property
+
+    Public ReadOnly Property Nuxy As Double
+        Get
+            Return mmat(6)
+        End Get
+    End Property
+
+    Public ReadOnly Property Alphaxx As Double
+        Get
+            Return mmat(36)
+        End Get
+    End Property
+
+    Public ReadOnly Property Density As Double
+        Get
+            Return mmat(49)
+        End Get
+    End Property
+
+    Public ReadOnly Property RefTemp As Double
+        Get
+            Return mmat(51)
+        End Get
+    End Property
 
     Public Sub New()
         MyBase.New("matl")

@@ -4,6 +4,10 @@ Public Class Prop
     Public type As Integer
     Public title As String
     Public matlID As Integer
+    ' pval: property values by index; flagI: flags (flagI(1) beam shape); refCS: reference system.
+    Public pval() As Double = New Double(99) {}
+    Public flagI() As Integer = New Integer(3) {}
+    Public refCS As Integer
 
     Public Sub New()
         MyBase.New("prop")

@@ -53,6 +53,22 @@ Public Class [Set]
         Return zReturnCode.FE_OK
     End Function
 
+    Public Function Add(entID As Integer) As Integer
+        ids.Add(entID)
+        Return zReturnCode.FE_OK
+    End Function
+
+    Public Function AddArray(numID As Integer, arrayID As Object) As Integer
+        For i = 0 To numID - 1
+            ids.Add(CInt(arrayID(i)))
+        Next
+        Return zReturnCode.FE_OK
+    End Function
+
+    Public Function Count() As Integer
+        Return ids.Count
+    End Function
+
     Public Function Clear() As Integer
         ids.Clear()
         CurrentID = 0
