@@ -206,6 +206,7 @@ Public Class boundary_cell_form
     Private Sub table_number_SelectedIndexChanged(sender As Object, e As EventArgs) Handles table_number.SelectedIndexChanged
 
         ' Converts the 0-based combo index to the 1-based Collection position.
+        If table_number.SelectedIndex < 0 Then Exit Sub
         table_selectedIndex = table_number.SelectedIndex + 1
 
         ' If there is a boundary cell set been selected, change the data of datagridview
