@@ -85,7 +85,7 @@ Public Class Form1
             proper = app.feProp
             'Check the Prop entity exists
             While proper.Next
-                If proper.Exist(0) = femap.zReturnCode.FE_FAIL Then End
+                If proper.Exist(proper.ID) = femap.zReturnCode.FE_FAIL Then End
                 If (proper.type = femap.zElementType.FET_L_ROD Or proper.type = femap.zElementType.FET_L_BAR Or
                 proper.type = femap.zElementType.FET_L_BEAM Or proper.type = femap.zElementType.FET_L_SPRING Or
                 proper.type = femap.zElementType.FET_L_DOF_SPRING Or proper.type = femap.zElementType.FET_L_GAP Or

@@ -3,6 +3,11 @@ Public Class Matl
     Inherits Entity
     ' mmat: the material's value array ("v0 v1 ..."), readable before the first Get/Next.
     Public mmat() As Double = New Double(199) {}
+
+    ' imat: integer slots (imat="0 0 3" gives ival(2) = 3); fmat: function IDs per slot.
+    Public imat() As Integer = New Integer(24) {}
+    Public fmat() As Integer = New Integer(49) {}
+
     ' type (zMaterialType), subtype, title; tmat: temperature-function IDs per mmat slot.
     Public type As Integer
     Public subtype As Integer
@@ -43,6 +48,19 @@ Public Class Matl
     Public Sub New()
         MyBase.New("matl")
     End Sub
+
+    Public ReadOnly Property ival(nVectorIndex As Integer) As Integer
+        Get
+            Return imat(nVectorIndex)
+        End Get
+    End Property
+
+    ' The code also indexes the object itself: matl(5) is fval(5).
+    Default Public ReadOnly Property fval(nVectorIndex As Integer) As Integer
+        Get
+            Return fmat(nVectorIndex)
+        End Get
+    End Property
 End Class
 
 Partial Public Class model
