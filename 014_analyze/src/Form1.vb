@@ -58,7 +58,7 @@ Public Class Form1
         ud1 = MyModel.feUserData
 
         Dim tagt As Integer
-        tagt = ud1.GetTitle("velvinia_data")
+        tagt = ud1.GetTitle("zalmeria_analyze_data")
         If tagt = femap.zReturnCode.FE_OK Then
             Dim MemUnit_Mstore As String = "MB"
             Dim MemUnit_Mmax As String = "MB"
@@ -718,7 +718,7 @@ Public Class Form1
         Dim tagt As Integer
         ' The title goes on only after every field is written. Form1_Load looks for this title
         ' first and reads the fields only if it is found.
-        tagt = ud1.PutTitle("velvinia_data")
+        tagt = ud1.PutTitle("zalmeria_analyze_data")
 
     End Sub
 
