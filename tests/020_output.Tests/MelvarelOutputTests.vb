@@ -16,6 +16,19 @@ Public Class MelvarelOutputTests
 
     Private ReadOnly dir As String = IO.Path.GetTempPath().TrimEnd("/"c, "\"c)
 
+    ' The part's settings live in module fields that a record read changes for good; each
+    ' translation here puts them back afterwards, so no test sees another's settings.
+    Private Shared Function ModuleFields() As List(Of Tuple(Of Reflection.FieldInfo, Object))
+        Dim result As New List(Of Tuple(Of Reflection.FieldInfo, Object))
+        For Each t In GetType(MelvarelOutput).Assembly.GetTypes()
+            If Not t.IsDefined(GetType(Microsoft.VisualBasic.CompilerServices.StandardModuleAttribute), False) Then Continue For
+            For Each f In t.GetFields(Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
+                If Not f.IsLiteral AndAlso Not f.IsInitOnly Then result.Add(Tuple.Create(f, f.GetValue(Nothing)))
+            Next
+        Next
+        Return result
+    End Function
+
     ' Runs the translation on a model file; returns the .in file's lines and what went to FEMAP's
     ' message window.
     Private Function Translate(xml As String, name As String, Optional model_type As Integer = 0, Optional interactive As Boolean = False) As (Lines As String(), Messages As String)
@@ -23,12 +36,16 @@ Public Class MelvarelOutputTests
             Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
             Dim out As New IO.StringWriter()
             Dim stdout = Console.Out
+            Dim saved = ModuleFields()
             Console.SetOut(out)
             Try
                 MelvarelOutput.melvarel_output(dir, name, "T", model_type, interactive, 0)
             Finally
                 Console.SetOut(stdout)
                 If MelvarelOutput.w IsNot Nothing Then MelvarelOutput.w.Close()
+                For Each f In saved
+                    f.Item1.SetValue(Nothing, f.Item2)
+                Next
             End Try
             Dim path = dir & "\" & name & ".in"
             Dim lines = IO.File.ReadAllLines(path)
@@ -146,5 +163,149 @@ Public Class MelvarelOutputTests
                 "                INITIAL-PENETRATION=ALLOWED TIME-PENETRATION=0 CS-EXTENSION=0.001",
                 "*"}, lines)
         End Using
+    End Sub
+    ' A record of the settings dialogs (021's tmc_set): a specified TMC time step table of n
+    ' steps, and the thermal material that one-way coupling adds.
+    <Fact>
+    Public Sub TmcSettingsRecordWritesItsStepTableAndThermalMaterial()
+        Dim tmc = "<userdata title=""tmc_set""><S>ONEWAY</S><S>TRANSIENT</S><S>DEFAULT</S><S>SPECIFIED</S><L>2</L><LA>5 10</LA><DA>0.1 0.2</DA>" &
+            "<S>SPARSE</S><L>1000</L><D>1E-06</D><D>0.0001</D><D>1E-08</D><D>1</D><S>FULL-NEWTON</S><S>NO</S><L>15</L><L>1</L><L>1</L>" &
+            "<D>0.001</D><D>0</D><S>BACKWARD-EULER</S><S>CONSISTENT</S><D>1</D><D>0.5</D><S>OFF</S><L>10</L><S>NO</S><S>NO</S><S>NO</S>" &
+            "<D>1E+30</D><D>1</D><D>1</D></userdata>"
+        Dim r = Translate(M1 & tmc, "tmc")
+        Assert.Contains(r.Lines, Function(l) l.Contains("TMC-MODEL=ONEWAY"))
+        AssertInOrder(r.Lines, "TIMESTEP NAME=TMCSTEP", "CLEAR", "5 0.1", "10 0.2", "*",
+            "TMC-CONTROL ANALYSIS=TRANSIENT TIMESTEP=SPECIFIED TSTEP-NAME=TMCSTEP,",
+            "MATERIAL ELASTIC NAME=1 E=200000 NU=0.3 DENSITY=0 ALPHA=0,")
+        Assert.Contains(r.Lines, Function(l) l.StartsWith("TMC-MATERIAL ISOTROPIC NAME=1 "))
+        Assert.Equal("****END:SUMMARY", r.Lines.Last())
+    End Sub
+
+    ' A material given by its shear modulus: E = 2 G (1 + nu).
+    <Fact>
+    Public Sub MaterialWithShearModulusOnlyGetsItsYoungsModulus()
+        Dim r = Translate(M1.Replace("mmat=""200000 0 0 0 0 0 0.3""", "mmat=""0 0 0 80000 0 0 0.25"""), "shear")
+        Assert.Contains("MATERIAL ELASTIC NAME=1 E=200000 NU=0.25 DENSITY=0 ALPHA=0,", r.Lines)
+    End Sub
+
+    ' An 8-node brick: a THREEDSOLID group, its nodes written top face first.
+    <Fact>
+    Public Sub SolidBrickWritesThreeDSolidGroup()
+        Dim xml = "<node ID=""1"" x=""0"" y=""0"" z=""0"" /><node ID=""2"" x=""1"" y=""0"" z=""0"" />" &
+            "<node ID=""3"" x=""1"" y=""1"" z=""0"" /><node ID=""4"" x=""0"" y=""1"" z=""0"" />" &
+            "<node ID=""5"" x=""0"" y=""0"" z=""1"" /><node ID=""6"" x=""1"" y=""0"" z=""1"" />" &
+            "<node ID=""7"" x=""1"" y=""1"" z=""1"" /><node ID=""8"" x=""0"" y=""1"" z=""1"" />" &
+            "<matl ID=""1"" type=""0"" title=""Steel"" mmat=""200000 0 0 0 0 0 0.3"" />" &
+            "<prop ID=""4"" type=""25"" matlID=""1"" title=""Block"" />" &
+            "<elem ID=""9"" type=""25"" propID=""4"" topology=""8"" Nodes=""1 2 3 4 5 6 7 8"" />"
+        Dim r = Translate(xml, "brick")
+        AssertInOrder(r.Lines, "* Block", "EGROUP THREEDSOLID NAME=1 MATERIAL=1 DEGEN=UNUSED FORMULATION=DEFAULT,", "ENODES GROUP=1",
+            "           9,", "           5           6           7           8,", "           1           2           3           4", "*")
+        Assert.Contains("1 Element(s) Translated.", r.Messages)
+    End Sub
+
+    ' The active constraint set (nodal constraints) and its constraint equation.
+    <Fact>
+    Public Sub ActiveConstraintSetWritesBoundariesAndEquations()
+        Dim xml = M1 & "<bcset ID=""1"" active=""1"" /><bcset ID=""2"" />" &
+            "<bcnode ID=""1"" setID=""1"" vdof=""1 1 1 1 1 1"" />" &
+            "<bcnode ID=""2"" setID=""1"" vdof=""0 1 1 0 0 0"" />" &
+            "<bcnode ID=""2"" setID=""2"" vdof=""1 1 1 1 1 1"" />" &
+            "<bceqn ID=""4"" setID=""1"" vnode=""1 2"" vdof=""1 2"" vcoefficient=""1 -0.5"" />"
+        Dim r = Translate(xml, "bc")
+        AssertInOrder(r.Lines, "BOUNDARIES", "*",
+            "           1  'FIXED'   'FIXED'   'FIXED'   'FIXED'   'FIXED'   'FIXED' ",
+            "           2   'FREE'   'FIXED'   'FIXED'    'FREE'    'FREE'    'FREE' ", "*",
+            "CONSTRAINT-G NAME=4", "*",
+            "           1     'X-TRANSLATION'     1.000000000000e+000",
+            "           2     'Y-TRANSLATION'    -5.000000000000e-001", "*",
+            "* Constraint Set ID = 1")
+        Assert.Equal(1, r.Lines.Count(Function(l) l = "BOUNDARIES"))
+        Assert.Contains("Constraint Set 1 Translated.", r.Messages)
+    End Sub
+
+    ' Initial conditions of the load set named by initial_load_set; their node sets continue
+    ' after the ones the active load set used.
+    <Fact>
+    Public Sub InitialConditionsFollowTheLoadSetsNodeSets()
+        Dim xml = M1 & "<userdata title=""initial_load_set""><L>2</L></userdata>" &
+            "<loadset ID=""1"" active=""1"" /><loadset ID=""2"" />" &
+            "<loaddefinition ID=""1"" setID=""1"" loadType=""9"" />" &
+            "<loadntemp ID=""1"" setID=""1"" LoadDefinitionID=""1"" temp=""20"" />" &
+            "<loaddefinition ID=""3"" setID=""2"" loadType=""5"" />" &
+            "<loadmesh ID=""1"" setID=""2"" LoadDefinitionID=""3"" meshID=""1"" type=""5"" x=""3"" XOn=""1"" />" &
+            "<loadmesh ID=""2"" setID=""2"" LoadDefinitionID=""3"" meshID=""2"" type=""5"" x=""3"" XOn=""1"" />"
+        Dim r = Translate(xml, "ic")
+        AssertInOrder(r.Lines, "NODESET NAME=1 OPTION=NODE", "APPLY-LOAD BODY=0", "1 'TEMPERATURE' 1 'NODE' 1 0 1",
+            "NODESET NAME=2 OPTION=NODE", "*", "           1", "           2", "*",
+            "INITIAL-CONDITION NAME=3", "*", "'X-VELOCITY' 3", "*",
+            "SET-INITCONDITION NODE-SET", "*", "2 3", "*")
+        Assert.DoesNotContain("APPLY VELOCITIES", r.Lines)
+        Assert.Contains("Initial Condition Set 2 Translated.", r.Messages)
+    End Sub
+
+    ' Two plates; FSI on a face of the first (fsi_data) and a contact pair between faces of both.
+    ' The contact face sets are numbered after the FSI one.
+    Const Plates As String =
+        "<node ID=""1"" x=""0"" y=""0"" z=""0"" /><node ID=""2"" x=""1"" y=""0"" z=""0"" /><node ID=""3"" x=""1"" y=""1"" z=""0"" />" &
+        "<node ID=""4"" x=""0"" y=""1"" z=""0"" /><node ID=""5"" x=""2"" y=""0"" z=""0"" /><node ID=""6"" x=""2"" y=""1"" z=""0"" />" &
+        "<matl ID=""1"" type=""0"" title=""Steel"" mmat=""200000 0 0 0 0 0 0.3"" />" &
+        "<prop ID=""1"" type=""17"" matlID=""1"" title=""Plate"" pval=""0.1"" />" &
+        "<elem ID=""1"" type=""17"" propID=""1"" topology=""4"" Nodes=""1 2 3 4"" />" &
+        "<elem ID=""2"" type=""17"" propID=""1"" topology=""4"" Nodes=""2 5 6 3"" />"
+
+    Private Shared Function ContactPair() As String
+        Return "<connectionregion ID=""1"" title=""top"" listTYPE=""8"" entityID=""1"" faceID=""1"" expanded=""0"" />" &
+            "<connectionregion ID=""2"" title=""bottom"" listTYPE=""8"" entityID=""2"" faceID=""2"" expanded=""0"" />" &
+            "<connectionprop ID=""5"" type=""0"" pmat=""" & String.Join(" ", Enumerable.Repeat("0", 200)) & " 0.3"" />" &
+            "<connection ID=""1"" propID=""5"" region=""1 2"" />"
+    End Function
+
+    <Fact>
+    Public Sub ContactPairWritesGroupRegionsAndPair()
+        Dim r = Translate(Plates & ContactPair(), "contact")
+        AssertInOrder(r.Lines, "EGROUP SHELL NAME=1 MATERIAL=1 THICKNES=0.1 TINT=2 TINT-TYPE=GAUSS TMC-MATERIAL=1,",
+            "CONTACT-CONTROL DISPLACEMENT=LARGE NSUPPRESS=0 DAMPING=NO DAMP-NORMAL=0,",
+            "CGROUP CONTACT3 NAME=5 DISPLACEMENT=LARGE,",
+            "                FRICTION=0.3 PENETRATION-ALGORITHM=ONE DEPTH=0 OFFSET=0,",
+            "SET CGROUP NAME=5", "*",
+            "ELFACESET NAME=1 OPTION=ELFACE DESCRIPTION='top'", "*", "          3            1           1", "*",
+            "CONTACT-ELEMSET NAME=1 DESCRIPTION='top'", "@CLEAR", "1 1", "@", "*",
+            "ELFACESET NAME=2 OPTION=ELFACE DESCRIPTION='bottom'", "*", "         -3            2           1", "*",
+            "CONTACT-ELEMSET NAME=2 DESCRIPTION='bottom'", "@CLEAR", "2 1", "@", "*",
+            "CONTACTPAIR NAME=1 TARGET=1 CONTACTOR=2", "*")
+        Assert.Equal("****END:SUMMARY", r.Lines.Last())
+    End Sub
+
+    <Fact>
+    Public Sub FsiFaceSetIsCountedBeforeTheContactFaceSets()
+        Dim fsi = "<userdata title=""fsi_data""><L>1</L><L>0</L><L>7</L><L>2</L></userdata>" &
+            "<userdata title=""fsi_3d_1""><L>0</L><L>1</L><LA>1</LA><L>1</L><LA>1</LA><L>7</L></userdata>"
+        Dim r = Translate(Plates & fsi & ContactPair(), "fsi")
+        AssertInOrder(r.Lines, "ELFACESET NAME= 1 OPTION=ELFACE", "*", "           3           1           1", "*",
+            "FSBOUNDARY ELFACE NAME=7", "*", "1", "*",
+            "ELFACESET NAME=2 OPTION=ELFACE DESCRIPTION='top'",
+            "ELFACESET NAME=3 OPTION=ELFACE DESCRIPTION='bottom'")
+        Assert.Contains(r.Lines, Function(l) l.Contains("FSINTERACTION=YES"))
+    End Sub
+
+    ' A pressure on an edge of a plane strain element of a 2-D model: an edge set, named as
+    ' the APPLY-LOAD row names it.
+    <Fact>
+    Public Sub PressureIn2DModelWritesTheEdgeSetItApplies()
+        Dim xml = "<node ID=""1"" x=""0"" y=""0"" z=""0"" /><node ID=""2"" x=""0"" y=""1"" z=""0"" />" &
+            "<node ID=""3"" x=""0"" y=""1"" z=""1"" /><node ID=""4"" x=""0"" y=""0"" z=""1"" />" &
+            "<matl ID=""1"" type=""0"" title=""Steel"" mmat=""200000 0 0 0 0 0 0.3"" />" &
+            "<prop ID=""1"" type=""19"" matlID=""1"" title=""Section"" pval=""1"" />" &
+            "<elem ID=""1"" type=""19"" propID=""1"" topology=""4"" Nodes=""1 2 3 4"" />" &
+            "<loadset ID=""1"" active=""1"" />" &
+            "<loaddefinition ID=""6"" setID=""1"" loadType=""42"" />" &
+            "<loadmesh ID=""1"" setID=""1"" LoadDefinitionID=""6"" meshID=""1"" type=""42"" FaceNumber=""3"" Pressure=""5"" />"
+        Dim r = Translate(xml, "edge", model_type:=1)
+        AssertInOrder(r.Lines, "ELEDGESET NAME=1 OPTION=ELEDGE", "           2           1           1", "*",
+            "LOAD PRESSURE NAME=6 MAGNITUD=5", "*",
+            "APPLY-LOAD BODY=0", "1 'PRESSURE' 6 'ELEMENT-EDGE' 1 0 1", "*")
+        Assert.DoesNotContain(r.Lines, Function(l) l.StartsWith("ELFACESET"))
+        Assert.Equal("****END:SUMMARY", r.Lines.Last())
     End Sub
 End Class
