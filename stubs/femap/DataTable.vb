@@ -15,21 +15,19 @@ Public Class DataTable
         Return zReturnCode.FE_OK
     End Function
 
-    ' Rows = the elements in the set entityIDSet (entityTYPE FT_ELEM); columns ID, property, type, topology.
+    ' Rows = the elements in the set entityIDSet (entityTYPE FT_ELEM); columns ID and property.
     Public Function AddEntityData(bClear As Boolean, entityTYPE As Integer, entitySetID As Integer, entityIDSet As Integer) As Integer
         If bClear Then clear()
         If entityTYPE <> zDataType.FT_ELEM Then Return zReturnCode.FE_FAIL
         If Columns.Count = 0 Then
             Columns.Add("ID", GetType(Integer))
             Columns.Add("Property", GetType(Integer))
-            Columns.Add("Type", GetType(Integer))
-            Columns.Add("Topology", GetType(Integer))
         End If
         Dim s = [Set].Find(entityIDSet)
         If s Is Nothing Then Return zReturnCode.FE_FAIL
         For Each e In ModelFile.Entities("elem")
             Dim id = ModelFile.IdOf(e)
-            If s.Contains(id) Then Rows.Add(id, Attr(e, "propID"), Attr(e, "type"), Attr(e, "topology"))
+            If s.Contains(id) Then Rows.Add(id, Attr(e, "propID"))
         Next
         Return zReturnCode.FE_OK
     End Function

@@ -308,4 +308,22 @@ Public Class MelvarelOutputTests
         Assert.DoesNotContain(r.Lines, Function(l) l.StartsWith("ELFACESET"))
         Assert.Equal("****END:SUMMARY", r.Lines.Last())
     End Sub
+    ' A bolt: its beam elements are read back from FEMAP's Data Table (copied to the clipboard)
+    ' and written as a BOLT beam group; an element without orientation node gets a new node.
+    <Fact>
+    Public Sub BoltBeamGroupComesFromTheDataTable()
+        Dim xml = "<node ID=""1"" x=""0"" y=""0"" z=""0"" /><node ID=""2"" x=""0"" y=""0"" z=""1"" />" &
+            "<matl ID=""1"" type=""0"" title=""Steel"" mmat=""200000 0 0 0 0 0 0.3"" />" &
+            "<prop ID=""1"" type=""5"" matlID=""1"" title=""Bolt"" pval=""0.5"" />" &
+            "<elem ID=""1"" type=""5"" propID=""1"" topology=""0"" Nodes=""1 2"" orient=""0 1 0"" />" &
+            "<connectionregion ID=""1"" title=""bolt"" BoltType=""1"" listTYPE=""8"" entityID=""1"" faceID=""0"" expanded=""0"" />" &
+            "<loadbolt ID=""1"" preload=""1000"" />"
+        Dim r = Translate(xml, "bolt")
+        AssertInOrder(r.Lines, "COORDINATES NODE SYSTEM=0",
+            "           3  0.000000000000e+000  1.000000000000e+000  0.000000000000e+000",
+            "EGROUP BEAM NAME=1 MATERIAL=1 SECTION=1 OPTION=BOLT BOLT-NUMBER=1 BOLT-LOAD=1000 TMC-MATERIAL=1,",
+            "       DESCRIPT='Bolt'", "*", "ENODES GROUP=1", "           1           3           1           2", "*")
+        Assert.Equal(1, r.Lines.Count(Function(l) l.StartsWith("EGROUP")))
+        Assert.Equal("****END:SUMMARY", r.Lines.Last())
+    End Sub
 End Class
