@@ -43,8 +43,8 @@ Public Class Form1
         'Get slipping boundary
         Dim fe_ud As femap.UserData
         fe_ud = app.feUserData
-        ' After the loop this holds the last id read, or 0 when there are none. Every relation
-        ' built in the load loop below receives that same value.
+        ' Used here to list the boundary ids; each relation below then reads its own boundary id
+        ' into it.
         Dim slipping_boundary_id As Integer = 0
         Dim slipping_boundary_title As Integer = fe_ud.GetTitle("slipping_boundary_data")
         Dim slipping_boundary_size As Integer
@@ -90,13 +90,14 @@ Public Class Form1
 
                 title = fe_ud1.GetTitle("leader_follower_data_" & i)
 
-                ' These five fields are read in the same order OK_Button_Click writes them into
+                ' These six fields are read in the same order OK_Button_Click writes them into
                 ' each "leader_follower_data_" record.
                 fe_ud1.ReadLong(lf_id)
                 fe_ud1.ReadLong(lf_define_type)
                 fe_ud1.ReadLong(lf_follower_type)
                 fe_ud1.ReadDouble(lf_angle)
                 fe_ud1.ReadDouble(lf_displacement_factor)
+                fe_ud1.ReadLong(slipping_boundary_id)
 
                 ' Define type codes are 0 node, 1 point, 2 line and 3 surface. The same codes are
                 ' used as ComboBox_3D positions and in leader_follower_save. Any other code adds
@@ -352,6 +353,7 @@ Public Class Form1
     ''' refilled, so edits stay with the relation they were made on.
     ''' </summary>
     Private Sub lf_number_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lf_number.SelectedIndexChanged
+        If lf_number.SelectedIndex < 0 Then Return
 
         selectedIndex = lf_number.SelectedIndex + 1
 
@@ -419,6 +421,7 @@ Public Class Form1
 
             TextBox1.Text = CType(lf(selectedIndex), leader_follower).getAngle
             TextBox2.Text = CType(lf(selectedIndex), leader_follower).getDisplacementFactor
+            ComboBox2.Text = CType(lf(selectedIndex), leader_follower).getSlippingBoundary
 
             Select Case lf_type
                 Case 0
@@ -627,33 +630,31 @@ Public Class Form1
         End If
 
         Dim lf_id As Integer = CType(lf(saveIndex), leader_follower).getID
-        ' The define type is read before setDefineType below, so the grid copied later is the one
-        ' for the stored type, not the ComboBox_3D choice.
-        Dim lf_type As Integer = CType(lf(saveIndex), leader_follower).getDefineType
-        If indexAdded = False Then
+        ' The grid copied later is the one for the ComboBox_3D choice; a stored relation of
+        ' another type is first replaced by one of the chosen class.
+        Dim lf_type As Integer = ComboBox_3D.SelectedIndex
             Select Case ComboBox_3D.SelectedIndex
                 Case 0
-                    If (CType(lf(saveIndex), leader_follower).getDefineType <> 3) Then
+                    If (CType(lf(saveIndex), leader_follower).getDefineType <> 0) Then
                         lf.Remove(saveIndex)
                         lf.Add(New leader_follower_node(lf_id, 0, 0, 0.0, 0.0, 1, Nothing, Nothing), , saveIndex)
                     End If
                 Case 1
-                    If (CType(lf(saveIndex), leader_follower).getDefineType <> 0) Then
+                    If (CType(lf(saveIndex), leader_follower).getDefineType <> 1) Then
                         lf.Remove(saveIndex)
                         lf.Add(New leader_follower_point(lf_id, 1, 0, 0.0, 0.0, 1, Nothing, Nothing), , saveIndex)
                     End If
                 Case 2
-                    If (CType(lf(saveIndex), leader_follower).getDefineType <> 1) Then
+                    If (CType(lf(saveIndex), leader_follower).getDefineType <> 2) Then
                         lf.Remove(saveIndex)
                         lf.Add(New leader_follower_line(lf_id, 2, 0, 0.0, 0.0, 1, Nothing, Nothing), , saveIndex)
                     End If
                 Case 3
-                    If (CType(lf(saveIndex), leader_follower).getDefineType <> 2) Then
+                    If (CType(lf(saveIndex), leader_follower).getDefineType <> 3) Then
                         lf.Remove(saveIndex)
                         lf.Add(New leader_follower_surface(lf_id, 3, 0, 0.0, 0.0, 1, Nothing, Nothing), , saveIndex)
                     End If
             End Select
-        End If
 
         'save some data on form for data_1
         Select Case ComboBox_3D.SelectedIndex
@@ -681,9 +682,8 @@ Public Class Form1
         CType(lf(saveIndex), leader_follower).setAngle(Val(TextBox1.Text))
         CType(lf(saveIndex), leader_follower).setDisplacementFactor(Val(TextBox2.Text))
 
-        ' This stores the list position of the chosen boundary, not its id. Position 0 is the "0"
-        ' entry, position k is the k-th id read in Form1_Load, and -1 means nothing is selected.
-        CType(lf(saveIndex), leader_follower).setSlippingBoundary(ComboBox2.SelectedIndex)
+        ' This stores the id of the chosen boundary; the "0" entry gives 0 (none).
+        CType(lf(saveIndex), leader_follower).setSlippingBoundary(Val(ComboBox2.Text))
 
         'set other datas for data_2
         Select Case lf_type
@@ -700,12 +700,10 @@ Public Class Form1
                     row_node = DataGridView_Node.Rows(i)
                     node_leader = row_node.cells.item(0).value
                     node_follwer = row_node.cells.item(1).value
-                    ' Leader and follower ids are deduplicated separately. Rows (1,5) and (2,5)
-                    ' give leaders {1,2} but followers {5}.
-                    If Not (node_leader_candidate.Contains(node_leader)) Then
-                        node_leader_candidate.Add(node_leader)
-                    End If
+                    ' One pair per distinct follower, the first leader kept. Rows (1,5) and (2,5)
+                    ' give the single pair (1,5).
                     If Not (node_follwer_candidate.Contains(node_follwer)) Then
+                        node_leader_candidate.Add(node_leader)
                         node_follwer_candidate.Add(node_follwer)
                     End If
                 Next
@@ -729,10 +727,8 @@ Public Class Form1
                     row_point = DataGridView_point.Rows(i)
                     point_leader = row_point.cells.item(0).value
                     point_follwer = row_point.cells.item(1).value
-                    If Not (point_leader_candidate.Contains(point_leader)) Then
-                        point_leader_candidate.Add(point_leader)
-                    End If
                     If Not (point_follwer_candidate.Contains(point_follwer)) Then
+                        point_leader_candidate.Add(point_leader)
                         point_follwer_candidate.Add(point_follwer)
                     End If
                 Next
@@ -754,10 +750,8 @@ Public Class Form1
                     row_line = DataGridView_line.Rows(i)
                     line_leader = row_line.cells.item(0).value
                     line_follwer = row_line.cells.item(1).value
-                    If Not (line_leader_candidate.Contains(line_leader)) Then
-                        line_leader_candidate.Add(line_leader)
-                    End If
                     If Not (line_follwer_candidate.Contains(line_follwer)) Then
+                        line_leader_candidate.Add(line_leader)
                         line_follwer_candidate.Add(line_follwer)
                     End If
                 Next
@@ -779,10 +773,8 @@ Public Class Form1
                     row_surface = DataGridView_Surface.Rows(i)
                     surface_leader = row_surface.cells.item(0).value
                     surface_follwer = row_surface.cells.item(1).value
-                    If Not (surface_leader_candidate.Contains(surface_leader)) Then
-                        surface_leader_candidate.Add(surface_leader)
-                    End If
                     If Not (surface_follwer_candidate.Contains(surface_follwer)) Then
+                        surface_leader_candidate.Add(surface_leader)
                         surface_follwer_candidate.Add(surface_follwer)
                     End If
                 Next

@@ -443,6 +443,7 @@ Public Class Form1
     ''' save.
     ''' </summary>
     Private Sub sb_number_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sb_number.SelectedIndexChanged
+        If sb_number.SelectedIndex < 0 Then Return
 
         selectedIndex = sb_number.SelectedIndex + 1
 

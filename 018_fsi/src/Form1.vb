@@ -280,6 +280,7 @@ Public Class Form1
     End Sub
 
     Private Sub fsi_number_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fsi_number.SelectedIndexChanged
+        If fsi_number.SelectedIndex < 0 Then Return
         ' Converts to the 1-based position used by fsi.
         selectedIndex = fsi_number.SelectedIndex + 1
 
@@ -546,7 +547,6 @@ leave_edit:
 
         ' When the boundary was stored as 3D and the user switched to 2D, it is replaced by an
         ' empty fsi_2D with the same id, added before position saveIndex.
-        If indexAdded = False Then
 
             Dim fsi_id, fsi_type As Integer
             fsi_id = CType(fsi(saveIndex), fsi).getID
@@ -556,7 +556,6 @@ leave_edit:
                 fsi.Add(New fsi_2D(fsi_id, Nothing, Nothing, Nothing, Nothing), , saveIndex)
             End If
 
-        End If
 
         Dim elementID As ArrayList
         Dim edgeID As ArrayList
@@ -629,7 +628,6 @@ leave_edit:
             End If
         End If
 
-        If indexAdded = False Then
             Dim fsi_id, fsi_type As Integer
             fsi_id = CType(fsi(saveIndex), fsi).getID
             fsi_type = CType(fsi(saveIndex), fsi).getFSItype
@@ -637,7 +635,6 @@ leave_edit:
                 fsi.Remove(saveIndex)
                 fsi.Add(New fsi_3D(fsi_id, Nothing, Nothing, Nothing, Nothing), , saveIndex)
             End If
-        End If
 
         Dim elementID As ArrayList
         Dim faceID As ArrayList
