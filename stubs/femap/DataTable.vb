@@ -56,7 +56,7 @@ Public Class DataTable
         Return zReturnCode.FE_OK
     End Function
 
-    Public Shadows Function Copy(bCopyAll As Boolean) As Integer
+    Public Overloads Function Copy(bCopyAll As Boolean) As Integer
         Dim cols = Enumerable.Range(0, Columns.Count).Where(Function(c) Not (VisibleColsOnly AndAlso hidden.Contains(c))).ToList()
         Dim text As New Text.StringBuilder()
         text.Append(String.Join(vbTab, cols.Select(Function(c) Columns(c).ColumnName))).Append(vbLf)
