@@ -11,6 +11,25 @@ Public Class CSys
     Public Sub New()
         MyBase.New("csys")
     End Sub
+
+    ' x, y, z: the origin.
+    Public ReadOnly Property x As Double
+        Get
+            Return origin(0)
+        End Get
+    End Property
+
+    Public ReadOnly Property y As Double
+        Get
+            Return origin(1)
+        End Get
+    End Property
+
+    Public ReadOnly Property z As Double
+        Get
+            Return origin(2)
+        End Get
+    End Property
 End Class
 
 Partial Public Class model

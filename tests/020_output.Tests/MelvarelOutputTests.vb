@@ -133,6 +133,19 @@ Public Class MelvarelOutputTests
         Assert.DoesNotContain(r.Lines, Function(l) l.StartsWith("2 1 "))
     End Sub
 
+    ' A cylindrical output system: radial, circumferential and axial components about its origin.
+    <Fact>
+    Public Sub LoadOnCylindricalSkewNodeIsWrittenRadialCircumferentialAxial()
+        Dim xml = M1.Replace("<node ID=""1"" x=""0"" y=""0"" z=""0"" />", "<node ID=""1"" x=""0"" y=""0"" z=""0"" outCSys=""4"" />") &
+            "<csys ID=""4"" type=""1"" origin=""0 -1 0"" matrix=""1 0 0 0 1 0 0 0 1"" />" &
+            "<loadset ID=""1"" active=""1"" />" &
+            "<loaddefinition ID=""1"" setID=""1"" loadType=""1"" />" &
+            "<loadmesh ID=""1"" setID=""1"" LoadDefinitionID=""1"" meshID=""1"" type=""1"" x=""10"" y=""20"" z=""5"" />"
+        Dim r = Translate(xml, "cyl")
+        AssertInOrder(r.Lines, "SKEWSYSTEMS CYLINDRICAL", "APPLY CONCENTRATED-LOADS", "*", "1 1 20 1", "1 2 -10 1", "1 3 5 1", "*",
+            "DOF-SYSTEM NODES", "           1           4")
+    End Sub
+
     <Fact>
     Public Sub UnsupportedElementTypeStopsBeforeItsGroup()
         Dim r = Translate(M1.Replace("type=""1""", "type=""3"""), "tube")
