@@ -147,11 +147,11 @@ Partial Public Class Form1
             Else
                 ComboBox_moving_wall_8.Text = CType(k, String)
             End If
-            ' Apply-to 0 means Surface and 1 means Element. Other values leave the combo
+            ' Apply-to 0 means Curve and 1 means Element. Other values leave the combo
             ' unchanged.
             Select Case CType(special_bc.Item(selectedIndex), bc_moving_wall).getApply_to
                 Case 0
-                    ComboBox_moving_wall_1.Text = "Surface"
+                    ComboBox_moving_wall_1.Text = "Curve"
                 Case 1
                     ComboBox_moving_wall_1.Text = "Element"
             End Select

@@ -36,6 +36,7 @@ Partial Public Class Form1
     ''' refused.
     ''' </summary>
     Private Sub TextBox_inlet_turbulence_1_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles TextBox_inlet_turbulence_1.Validating
+        If Not (TextBox_inlet_turbulence_1.Visible And TextBox_inlet_turbulence_1.Enabled) Then Return
         If Not IsNumeric(TextBox_inlet_turbulence_1.Text) Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
@@ -53,6 +54,7 @@ Partial Public Class Form1
     ''' 100000000, is the 1.0E+8 shown in the message.
     ''' </summary>
     Private Sub TextBox_inlet_turbulence_2_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles TextBox_inlet_turbulence_2.Validating
+        If Not (TextBox_inlet_turbulence_2.Visible And TextBox_inlet_turbulence_2.Enabled) Then Return
         If Not IsNumeric(TextBox_inlet_turbulence_2.Text) Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
@@ -69,6 +71,7 @@ Partial Public Class Form1
     ''' 0.00000001 passes.
     ''' </summary>
     Private Sub TextBox_inlet_turbulence_3_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles TextBox_inlet_turbulence_3.Validating
+        If Not (TextBox_inlet_turbulence_3.Visible And TextBox_inlet_turbulence_3.Enabled) Then Return
         If Not IsNumeric(TextBox_inlet_turbulence_3.Text) Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True

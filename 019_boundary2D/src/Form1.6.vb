@@ -197,6 +197,325 @@ Partial Public Class Form1
         Me.Show()
     End Sub
 
+    ' As Pick_Button_gap_Click, for the wall tables.
+    Private Sub Pick_Button_wall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_wall.Click
+        On Error Resume Next
+        Dim femap As femap.model = GetObject(, "femap.model")
+        If Err.Number <> 0 Then Exit Sub
+        Me.Hide()
+        Dim set_id As Integer
+        Select Case ComboBox_wall_1.SelectedIndex
+            Case 0
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                data_table_wall_1.Clear()
+                Do While (entity_selection.Next <> 0)
+                    data_table_wall_1.Rows.Add(entity_selection.CurrentID)
+                Loop
+                DataGridView_wall_1.DataSource = data_table_wall_1
+            Case 1
+
+                ' The element pick returns its results through these Object arguments as arrays.
+                ' They start as Nothing and are read only for indices 0 to ElemCount - 1.
+                Dim ElemFaces As Object
+                Dim ElemEdges As Object
+                ElemFaces = Nothing
+                ElemEdges = Nothing
+                Dim ElemCount As Integer
+                ' ElemCount receives the number of picked element faces. If it stays 0, the loop
+                ' below adds no rows.
+                femap.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
+
+                data_table_wall_2.Clear()
+                For i As Integer = 0 To ElemCount - 1
+                    ' Each row holds a face and the edge at the same index, so data_table_wall_2
+                    ' needs at least two columns.
+                    data_table_wall_2.Rows.Add(ElemFaces(i), ElemEdges(i))
+                Next i
+                DataGridView_wall_2.DataSource = data_table_wall_2
+        End Select
+        Me.Show()
+    End Sub
+
+    ' As Pick_Button_gap_Click, for the fsi tables.
+    Private Sub Pick_Button_fsi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_fsi.Click
+        On Error Resume Next
+        Dim femap As femap.model = GetObject(, "femap.model")
+        If Err.Number <> 0 Then Exit Sub
+        Me.Hide()
+        Dim set_id As Integer
+        Select Case ComboBox_fsi_1.SelectedIndex
+            Case 0
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                data_table_fsi_1.Clear()
+                Do While (entity_selection.Next <> 0)
+                    data_table_fsi_1.Rows.Add(entity_selection.CurrentID)
+                Loop
+                DataGridView_fsi_1.DataSource = data_table_fsi_1
+            Case 1
+
+                ' The element pick returns its results through these Object arguments as arrays.
+                ' They start as Nothing and are read only for indices 0 to ElemCount - 1.
+                Dim ElemFaces As Object
+                Dim ElemEdges As Object
+                ElemFaces = Nothing
+                ElemEdges = Nothing
+                Dim ElemCount As Integer
+                ' ElemCount receives the number of picked element faces. If it stays 0, the loop
+                ' below adds no rows.
+                femap.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
+
+                data_table_fsi_2.Clear()
+                For i As Integer = 0 To ElemCount - 1
+                    ' Each row holds a face and the edge at the same index, so data_table_fsi_2
+                    ' needs at least two columns.
+                    data_table_fsi_2.Rows.Add(ElemFaces(i), ElemEdges(i))
+                Next i
+                DataGridView_fsi_2.DataSource = data_table_fsi_2
+        End Select
+        Me.Show()
+    End Sub
+
+    ' As Pick_Button_gap_Click, for the boundary pressure tables.
+    Private Sub Pick_Button_boundary_pressure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_boundary_pressure.Click
+        On Error Resume Next
+        Dim femap As femap.model = GetObject(, "femap.model")
+        If Err.Number <> 0 Then Exit Sub
+        Me.Hide()
+        Dim set_id As Integer
+        Select Case ComboBox_boundary_pressure_1.SelectedIndex
+            Case 0
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                data_table_boundary_pressure_1.Clear()
+                Do While (entity_selection.Next <> 0)
+                    data_table_boundary_pressure_1.Rows.Add(entity_selection.CurrentID)
+                Loop
+                DataGridView_boundary_pressure_1.DataSource = data_table_boundary_pressure_1
+            Case 1
+
+                ' The element pick returns its results through these Object arguments as arrays.
+                ' They start as Nothing and are read only for indices 0 to ElemCount - 1.
+                Dim ElemFaces As Object
+                Dim ElemEdges As Object
+                ElemFaces = Nothing
+                ElemEdges = Nothing
+                Dim ElemCount As Integer
+                ' ElemCount receives the number of picked element faces. If it stays 0, the loop
+                ' below adds no rows.
+                femap.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
+
+                data_table_boundary_pressure_2.Clear()
+                For i As Integer = 0 To ElemCount - 1
+                    ' Each row holds a face and the edge at the same index, so data_table_boundary_pressure_2
+                    ' needs at least two columns.
+                    data_table_boundary_pressure_2.Rows.Add(ElemFaces(i), ElemEdges(i))
+                Next i
+                DataGridView_boundary_pressure_2.DataSource = data_table_boundary_pressure_2
+        End Select
+        Me.Show()
+    End Sub
+
+    ' As Pick_Button_inlet_turbulence_Click, for the fixed pressure tables.
+    Private Sub Pick_Button_fixed_pressure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_fixed_pressure.Click
+        ' From here on any runtime error moves on to the next line instead of leaving the method.
+        ' A failed pick therefore still reaches Me.Show at the end, so the form does not stay
+        ' hidden.
+        On Error Resume Next
+        ' GetObject with an empty path attaches to an already running model and does not start
+        ' one. If none is running, Err is set.
+        Dim femap As femap.model = GetObject(, "femap.model")
+        ' This check comes before Me.Hide, so a failed attach leaves the form on screen.
+        If Err.Number <> 0 Then Exit Sub
+        ' The form stays hidden for the whole interactive selection and is shown again after the
+        ' Select Case.
+        Me.Hide()
+        Dim set_id As Integer
+        Select Case ComboBox_fixed_pressure_1.SelectedIndex
+            Case 0
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
+
+                ' When Select returns 4, the message is shown both in a dialog and in the host's
+                ' message pane. Execution still goes on, so the table below is cleared either way.
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                ' Clearing first makes a new pick replace earlier rows instead of adding to them.
+                ' Each selected ID becomes one row whose first column holds the ID, so the table
+                ' needs at least one column.
+                data_table_fixed_pressure_1.Clear()
+                ' Next returns 0 once the set is used up, so an empty selection leaves the table
+                ' empty.
+                Do While (entity_selection.Next <> 0)
+                    data_table_fixed_pressure_1.Rows.Add(entity_selection.CurrentID)
+                Loop
+                ' Binding again after filling makes the grid show the table that was just filled.
+                DataGridView_fixed_pressure_1.DataSource = data_table_fixed_pressure_1
+            Case 1
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                data_table_fixed_pressure_2.Clear()
+                Do While (entity_selection.Next <> 0)
+                    data_table_fixed_pressure_2.Rows.Add(entity_selection.CurrentID)
+                Loop
+                DataGridView_fixed_pressure_2.DataSource = data_table_fixed_pressure_2
+            Case 2
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                data_table_fixed_pressure_3.Clear()
+                Do While (entity_selection.Next <> 0)
+                    data_table_fixed_pressure_3.Rows.Add(entity_selection.CurrentID)
+                Loop
+                DataGridView_fixed_pressure_3.DataSource = data_table_fixed_pressure_3
+            Case 3
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
+
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                data_table_fixed_pressure_4.Clear()
+                Do While (entity_selection.Next <> 0)
+                    data_table_fixed_pressure_4.Rows.Add(entity_selection.CurrentID)
+                Loop
+                DataGridView_fixed_pressure_4.DataSource = data_table_fixed_pressure_4
+
+        End Select
+        Me.Show()
+    End Sub
+
+    ' As Pick_Button_inlet_turbulence_Click, for the inlet velocity tables.
+    Private Sub Pick_Button_inlet_velocity_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_inlet_velocity.Click
+        ' From here on any runtime error moves on to the next line instead of leaving the method.
+        ' A failed pick therefore still reaches Me.Show at the end, so the form does not stay
+        ' hidden.
+        On Error Resume Next
+        ' GetObject with an empty path attaches to an already running model and does not start
+        ' one. If none is running, Err is set.
+        Dim femap As femap.model = GetObject(, "femap.model")
+        ' This check comes before Me.Hide, so a failed attach leaves the form on screen.
+        If Err.Number <> 0 Then Exit Sub
+        ' The form stays hidden for the whole interactive selection and is shown again after the
+        ' Select Case.
+        Me.Hide()
+        Dim set_id As Integer
+        Select Case ComboBox_inlet_velocity_1.SelectedIndex
+            Case 0
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
+
+                ' When Select returns 4, the message is shown both in a dialog and in the host's
+                ' message pane. Execution still goes on, so the table below is cleared either way.
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                ' Clearing first makes a new pick replace earlier rows instead of adding to them.
+                ' Each selected ID becomes one row whose first column holds the ID, so the table
+                ' needs at least one column.
+                data_table_inlet_velocity_1.Clear()
+                ' Next returns 0 once the set is used up, so an empty selection leaves the table
+                ' empty.
+                Do While (entity_selection.Next <> 0)
+                    data_table_inlet_velocity_1.Rows.Add(entity_selection.CurrentID)
+                Loop
+                ' Binding again after filling makes the grid show the table that was just filled.
+                DataGridView_inlet_velocity_1.DataSource = data_table_inlet_velocity_1
+            Case 1
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                data_table_inlet_velocity_2.Clear()
+                Do While (entity_selection.Next <> 0)
+                    data_table_inlet_velocity_2.Rows.Add(entity_selection.CurrentID)
+                Loop
+                DataGridView_inlet_velocity_2.DataSource = data_table_inlet_velocity_2
+            Case 2
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                data_table_inlet_velocity_3.Clear()
+                Do While (entity_selection.Next <> 0)
+                    data_table_inlet_velocity_3.Rows.Add(entity_selection.CurrentID)
+                Loop
+                DataGridView_inlet_velocity_3.DataSource = data_table_inlet_velocity_3
+            Case 3
+                Dim entity_selection As [Set]
+                entity_selection = femap.feSet
+                set_id = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
+
+                If set_id = 4 Then
+                    MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
+                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                End If
+
+                data_table_inlet_velocity_4.Clear()
+                Do While (entity_selection.Next <> 0)
+                    data_table_inlet_velocity_4.Rows.Add(entity_selection.CurrentID)
+                Loop
+                DataGridView_inlet_velocity_4.DataSource = data_table_inlet_velocity_4
+
+        End Select
+        Me.Show()
+    End Sub
+
     '** wall_2D functions **
 
     Private Sub ComboBox_wall_1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_wall_1.SelectedIndexChanged

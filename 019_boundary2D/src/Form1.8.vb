@@ -28,7 +28,7 @@ Partial Public Class Form1
         If (selectedIndex <= special_bc.Count) Then
 
             'curve
-            curve = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getCurve
+            curve = CType(special_bc.Item(selectedIndex), bc_wall).getCurve
             ' A Nothing list skips the Clear, so the table keeps the rows of the previously shown
             ' condition.
             If Not (curve Is Nothing) Then
@@ -41,8 +41,8 @@ Partial Public Class Form1
             End If
 
             'element 
-            elemID = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getElemID()
-            edgeID = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getEdgeID()
+            elemID = CType(special_bc.Item(selectedIndex), bc_wall).getElemID()
+            edgeID = CType(special_bc.Item(selectedIndex), bc_wall).getEdgeID()
             ' edgeID is read at the same positions as elemID, so it must be at least as long. Each
             ' row pairs an element with its edge.
             If Not (elemID Is Nothing) Then
@@ -54,16 +54,16 @@ Partial Public Class Form1
 
             ' Slip 0 selects the first button and 1 the second. Any other value leaves the radio
             ' buttons as they were.
-            If CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getSlip() = 0 Then
+            If CType(special_bc.Item(selectedIndex), bc_wall).getSlip() = 0 Then
                 RadioButton_wall_1.Checked = True
             End If
 
-            If CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getSlip() = 1 Then
+            If CType(special_bc.Item(selectedIndex), bc_wall).getSlip() = 1 Then
                 RadioButton_wall_2.Checked = True
             End If
 
             'rotate or tangent
-            Select Case CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getVelocity_type()
+            Select Case CType(special_bc.Item(selectedIndex), bc_wall).getVelocity_type()
                 ' The stored keywords are upper case and the combo shows display text. An
                 ' unmatched keyword leaves the previous text in place.
                 Case "CONVENTIONAL"
@@ -77,10 +77,10 @@ Partial Public Class Form1
             End Select
 
             ' Numeric getters are converted implicitly to text when assigned.
-            TextBox_wall_1.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getTangent_velocity_magnitude()
+            TextBox_wall_1.Text = CType(special_bc.Item(selectedIndex), bc_wall).getTangent_velocity_magnitude()
 
             'function time
-            lst_idx = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getTangent_velocity_time_func()
+            lst_idx = CType(special_bc.Item(selectedIndex), bc_wall).getTangent_velocity_time_func()
 
             ' FE_OK means a function with this ID exists in the model. It is then shown as ID and
             ' title joined by "..", for example 3 and "Ramp" give "3..Ramp".
@@ -92,19 +92,19 @@ Partial Public Class Form1
             End If
 
             'dx, dy, dz
-            TextBox_wall_2.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getDx()
-            TextBox_wall_3.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getDy()
-            TextBox_wall_4.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getDz()
+            TextBox_wall_2.Text = CType(special_bc.Item(selectedIndex), bc_wall).getDx()
+            TextBox_wall_3.Text = CType(special_bc.Item(selectedIndex), bc_wall).getDy()
+            TextBox_wall_4.Text = CType(special_bc.Item(selectedIndex), bc_wall).getDz()
 
             'x0, y0, z0
 
-            TextBox_wall_5.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getX0()
-            TextBox_wall_6.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getY0()
-            TextBox_wall_7.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getZ0()
+            TextBox_wall_5.Text = CType(special_bc.Item(selectedIndex), bc_wall).getX0()
+            TextBox_wall_6.Text = CType(special_bc.Item(selectedIndex), bc_wall).getY0()
+            TextBox_wall_7.Text = CType(special_bc.Item(selectedIndex), bc_wall).getZ0()
 
 
             ' As with the velocity type, an unknown thermal keyword keeps the previous combo text.
-            Select Case CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getThermal_type()
+            Select Case CType(special_bc.Item(selectedIndex), bc_wall).getThermal_type()
                 Case "GLOBAL"
                     ComboBox_wall_5.Text = "Global"
                 Case "TEMPERATURE"
@@ -113,10 +113,10 @@ Partial Public Class Form1
                     ComboBox_wall_5.Text = "Local Heat Flux"
             End Select
 
-            TextBox_wall_8.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getThermal_value()
+            TextBox_wall_8.Text = CType(special_bc.Item(selectedIndex), bc_wall).getThermal_value()
 
             'function time
-            lst_idx = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getThermal_func()
+            lst_idx = CType(special_bc.Item(selectedIndex), bc_wall).getThermal_func()
 
             If func.Get(lst_idx) = femap.zReturnCode.FE_OK Then
                 ComboBox_wall_6.Text = func.ID & ".." & func.title
@@ -126,14 +126,14 @@ Partial Public Class Form1
 
             ' 0 means the condition applies to curves and 1 to elements. These match the two
             ' tables filled above.
-            Select Case CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getApply_to()
+            Select Case CType(special_bc.Item(selectedIndex), bc_wall).getApply_to()
                 Case 0
                     ComboBox_wall_1.Text = "Curve"
                 Case 1
                     ComboBox_wall_1.Text = "Element"
             End Select
 
-            ComboBox_wall_3a.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_wall).getALE_face()
+            ComboBox_wall_3a.Text = CType(special_bc.Item(selectedIndex), bc_wall).getALE_face()
 
             ' Editor page 0 is the wall editor. It is set after every field is filled.
             bc_type.SelectedIndex = 0
@@ -161,7 +161,7 @@ Partial Public Class Form1
         If (selectedIndex <= special_bc.Count) Then
 
             'curve
-            curve = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getCurve
+            curve = CType(special_bc.Item(selectedIndex), bc_fsi).getCurve
             If Not (curve Is Nothing) Then
 
                 data_table_fsi_1.Clear()
@@ -171,8 +171,8 @@ Partial Public Class Form1
             End If
 
             'element 
-            elemID = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getElemID()
-            edgeID = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getEdgeID()
+            elemID = CType(special_bc.Item(selectedIndex), bc_fsi).getElemID()
+            edgeID = CType(special_bc.Item(selectedIndex), bc_fsi).getEdgeID()
             If Not (elemID Is Nothing) Then
                 data_table_fsi_2.Clear()
                 For i = 0 To elemID.Length() - 1
@@ -180,18 +180,18 @@ Partial Public Class Form1
                 Next
             End If
 
-            If CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getSlip() = 0 Then
+            If CType(special_bc.Item(selectedIndex), bc_fsi).getSlip() = 0 Then
                 RadioButton_fsi_1.Checked = True
             End If
 
-            If CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getSlip() = 1 Then
+            If CType(special_bc.Item(selectedIndex), bc_fsi).getSlip() = 1 Then
                 RadioButton_fsi_2.Checked = True
             End If
 
             ' The FSI boundary value is copied as is into its text box.
-            TextBox_fsi_1.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getFsi_boundary()
+            TextBox_fsi_1.Text = CType(special_bc.Item(selectedIndex), bc_fsi).getFsi_boundary()
             'rotate or tangent
-            Select Case CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getVelocity_type()
+            Select Case CType(special_bc.Item(selectedIndex), bc_fsi).getVelocity_type()
                 Case "CONVENTIONAL"
                     ComboBox_fsi_2.Text = "Conventional"
                 Case "TANGENTIAL"
@@ -202,10 +202,10 @@ Partial Public Class Form1
 
             End Select
 
-            TextBox_fsi_2.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getTangent_velocity_magnitude()
+            TextBox_fsi_2.Text = CType(special_bc.Item(selectedIndex), bc_fsi).getTangent_velocity_magnitude()
 
             'function time
-            lst_idx = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getTangent_velocity_time_func()
+            lst_idx = CType(special_bc.Item(selectedIndex), bc_fsi).getTangent_velocity_time_func()
 
             If func.Get(lst_idx) = femap.zReturnCode.FE_OK Then
                 ComboBox_fsi_3.Text = func.ID & ".." & func.title
@@ -214,18 +214,18 @@ Partial Public Class Form1
             End If
 
             'dx, dy, dz
-            TextBox_fsi_3.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getDx()
-            TextBox_fsi_4.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getDy()
-            TextBox_fsi_5.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getDz()
+            TextBox_fsi_3.Text = CType(special_bc.Item(selectedIndex), bc_fsi).getDx()
+            TextBox_fsi_4.Text = CType(special_bc.Item(selectedIndex), bc_fsi).getDy()
+            TextBox_fsi_5.Text = CType(special_bc.Item(selectedIndex), bc_fsi).getDz()
 
             'x0, y0, z0
 
-            TextBox_fsi_6.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getX0()
-            TextBox_fsi_7.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getY0()
-            TextBox_fsi_8.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getZ0()
+            TextBox_fsi_6.Text = CType(special_bc.Item(selectedIndex), bc_fsi).getX0()
+            TextBox_fsi_7.Text = CType(special_bc.Item(selectedIndex), bc_fsi).getY0()
+            TextBox_fsi_8.Text = CType(special_bc.Item(selectedIndex), bc_fsi).getZ0()
 
 
-            Select Case CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getThermal_type()
+            Select Case CType(special_bc.Item(selectedIndex), bc_fsi).getThermal_type()
                 Case "GLOBAL"
                     ComboBox_fsi_4.Text = "Global"
                 Case "TEMPERATURE"
@@ -234,10 +234,10 @@ Partial Public Class Form1
                     ComboBox_fsi_4.Text = "Local Heat Flux"
             End Select
 
-            TextBox_fsi_9.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getThermal_value()
+            TextBox_fsi_9.Text = CType(special_bc.Item(selectedIndex), bc_fsi).getThermal_value()
 
             'function time
-            lst_idx = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getThermal_func()
+            lst_idx = CType(special_bc.Item(selectedIndex), bc_fsi).getThermal_func()
 
             If func.Get(lst_idx) = femap.zReturnCode.FE_OK Then
                 ComboBox_fsi_5.Text = func.ID & ".." & func.title
@@ -245,7 +245,7 @@ Partial Public Class Form1
                 Me.ComboBox_fsi_5.Text = lst_idx
             End If
 
-            Select Case CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fsi).getApply_to()
+            Select Case CType(special_bc.Item(selectedIndex), bc_fsi).getApply_to()
                 Case 0
                     ComboBox_fsi_1.Text = "Curve"
                 Case 1
@@ -279,7 +279,7 @@ Partial Public Class Form1
         If (selectedIndex <= special_bc.Count) Then
 
             'curve
-            curve = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_boundary_pressure).getCurve
+            curve = CType(special_bc.Item(selectedIndex), bc_boundary_pressure).getCurve
             If Not (curve Is Nothing) Then
 
                 data_table_boundary_pressure_1.Clear()
@@ -289,8 +289,8 @@ Partial Public Class Form1
             End If
 
             'element 
-            elemID = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_boundary_pressure).getElemID()
-            edgeID = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_boundary_pressure).getEdgeID()
+            elemID = CType(special_bc.Item(selectedIndex), bc_boundary_pressure).getElemID()
+            edgeID = CType(special_bc.Item(selectedIndex), bc_boundary_pressure).getEdgeID()
             If Not (elemID Is Nothing) Then
                 data_table_boundary_pressure_2.Clear()
                 For i = 0 To elemID.Length() - 1
@@ -298,10 +298,10 @@ Partial Public Class Form1
                 Next
             End If
 
-            TextBox_boundary_pressure_1.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_boundary_pressure).getMagnitude()
+            TextBox_boundary_pressure_1.Text = CType(special_bc.Item(selectedIndex), bc_boundary_pressure).getMagnitude()
 
             'function time
-            lst_idx = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_boundary_pressure).getTime_func()
+            lst_idx = CType(special_bc.Item(selectedIndex), bc_boundary_pressure).getTime_func()
 
             If func.Get(lst_idx) = femap.zReturnCode.FE_OK Then
                 ComboBox_boundary_pressure_3.Text = func.ID & ".." & func.title
@@ -311,7 +311,7 @@ Partial Public Class Form1
 
             ' 0 applies the total normal pressure, and 1 to 3 restrict it to a single X, Y or Z
             ' component. Other values keep the previous text.
-            Select Case CType(special_bc.Item(selectedIndex), Mesh_assem.bc_boundary_pressure).getDirection()
+            Select Case CType(special_bc.Item(selectedIndex), bc_boundary_pressure).getDirection()
                 Case 0
                     ComboBox_boundary_pressure_2.Text = "Total (Normal)"
                 Case 1
@@ -322,7 +322,7 @@ Partial Public Class Form1
                     ComboBox_boundary_pressure_2.Text = "Z-Component Only"
             End Select
 
-            Select Case CType(special_bc.Item(selectedIndex), Mesh_assem.bc_boundary_pressure).getApply_to()
+            Select Case CType(special_bc.Item(selectedIndex), bc_boundary_pressure).getApply_to()
                 Case 0
                     ComboBox_boundary_pressure_1.Text = "Curve"
                 Case 1
@@ -352,10 +352,10 @@ Partial Public Class Form1
         Dim lst_idx As Integer
         Dim func = model.feFunction 'function traversal pointer
         If (selectedIndex <= special_bc.Count) Then
-            point = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fixed_pressure).getPoint()
-            curve = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fixed_pressure).getCurve()
-            surface = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fixed_pressure).getSurface
-            node = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fixed_pressure).getNode
+            point = CType(special_bc.Item(selectedIndex), bc_fixed_pressure).getPoint()
+            curve = CType(special_bc.Item(selectedIndex), bc_fixed_pressure).getCurve()
+            surface = CType(special_bc.Item(selectedIndex), bc_fixed_pressure).getSurface
+            node = CType(special_bc.Item(selectedIndex), bc_fixed_pressure).getNode
 
 
             ' As in the other handlers, a Nothing list leaves its table with the rows it already
@@ -393,10 +393,10 @@ Partial Public Class Form1
                 Next
             End If
 
-            TextBox_fixed_pressure_1.Text = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fixed_pressure).getMagnitude()
+            TextBox_fixed_pressure_1.Text = CType(special_bc.Item(selectedIndex), bc_fixed_pressure).getMagnitude()
 
             'function time
-            lst_idx = CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fixed_pressure).getTime_func()
+            lst_idx = CType(special_bc.Item(selectedIndex), bc_fixed_pressure).getTime_func()
 
             If func.Get(lst_idx) = femap.zReturnCode.FE_OK Then
                 ComboBox_fixed_pressure_2.Text = func.ID & ".." & func.title
@@ -406,7 +406,7 @@ Partial Public Class Form1
 
             ' Apply-to codes 0 to 3 follow the same point, curve, surface, node order as the four
             ' tables.
-            Select Case CType(special_bc.Item(selectedIndex), Mesh_assem.bc_fixed_pressure).getApply_to()
+            Select Case CType(special_bc.Item(selectedIndex), bc_fixed_pressure).getApply_to()
                 Case 0
                     ComboBox_fixed_pressure_1.Text = "Point"
                 Case 1

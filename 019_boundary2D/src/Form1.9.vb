@@ -311,11 +311,11 @@ Partial Public Class Form1
             TextBox_gap_1.Text = DirectCast(special_bc(selectedIndex), bc_gap).getGap_open_value
             TextBox_gap_2.Text = DirectCast(special_bc(selectedIndex), bc_gap).getGap_close_value
 
-            ' Gap codes differ from the inlet ones: 0 is Surface and 1 is Element. Any other value
+            ' Gap codes differ from the inlet ones: 0 is Curve and 1 is Element. Any other value
             ' leaves the text unchanged.
             Select Case DirectCast(special_bc(selectedIndex), bc_gap).getApply_to
                 Case 0
-                    ComboBox_gap_1.Text = "Surface"
+                    ComboBox_gap_1.Text = "Curve"
                 Case 1
                     ComboBox_gap_1.Text = "Element"
             End Select

@@ -2141,7 +2141,7 @@ Partial Class Form1
         Me.ComboBox_gap_1.Name = "ComboBox_gap_1"
         Me.ComboBox_gap_1.Size = New System.Drawing.Size(70, 21)
         Me.ComboBox_gap_1.TabIndex = 1
-        Me.ComboBox_gap_1.Text = "Surface"
+        Me.ComboBox_gap_1.Text = "Curve"
         'Label54
         Me.Label54.AutoSize = True
         Me.Label54.Location = New System.Drawing.Point(220, 21)
