@@ -169,6 +169,19 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub CancelClosesWithoutWriting()
+        Using m As New ModelFixture(Model())
+            Dim before = IO.File.ReadAllText(m.Path)
+            Dim f As New Global.leader_follower.Form1()
+            f.Show()
+            f.Add_Button.PerformClick()
+            f.Cancal_Button.PerformClick()
+            Assert.True(f.IsDisposed)
+            Assert.Equal(before, IO.File.ReadAllText(m.Path))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WithoutFemapNothingIsWritten()
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "femap_" & Guid.NewGuid().ToString("N") & ".xml")
         Environment.SetEnvironmentVariable("FEMAP_MODEL", path)
