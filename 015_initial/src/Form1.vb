@@ -26,11 +26,13 @@ Public Class Form1
         fem_user_data.ReadString(AXISMMETRIC_STR)
 
         ' Any other assumption launches no tool, and the form still closes.
+        ' Path.Combine joins with the platform's separator, so the started program sees its own
+        ' folder (Mono takes the folder before the first "/" of a mixed path).
         Select Case AD_STR
             Case "General 3D"
-                Shell(MELVAREL_HOME & "\femap10\initial_3D.exe", AppWinStyle.NormalFocus)
+                Shell(IO.Path.Combine(MELVAREL_HOME, "femap10", "initial_3D.exe"), AppWinStyle.NormalFocus)
             Case "2D in YZ"
-                Shell(MELVAREL_HOME & "\femap10\initial_2D.exe", AppWinStyle.NormalFocus)
+                Shell(IO.Path.Combine(MELVAREL_HOME, "femap10", "initial_2D.exe"), AppWinStyle.NormalFocus)
         End Select
 
         Close()
