@@ -1,4 +1,3 @@
-Imports FEMAP = femap
 Imports VB = Microsoft.VisualBasic
 
 ''' <summary>
@@ -152,6 +151,7 @@ Public Class Form1
             If bolt_table_tmp Then
                 CheckBox1.Checked = True
             End If
+            Button1.Enabled = bolt_table_tmp
 
             If typeofBolt = 0 Then
                 RadioButton1.Checked = True
@@ -322,6 +322,11 @@ Public Class Form1
         Me.Close()
     End Sub
 
+    ' Closing validates only the box being left (Mono's Close would validate every box, hidden ones too).
+    Public Overrides Function ValidateChildren() As Boolean
+        Return True
+    End Function
+
     Private Sub Cancal_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancal_Button.Click
         Me.Close()
     End Sub
@@ -329,6 +334,7 @@ Public Class Form1
 
     Private Sub bolt_number_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bolt_number.SelectedIndexChanged
 
+        If bolt_number.SelectedIndex < 0 Then Exit Sub
         selectedIndex = bolt_number.SelectedIndex + 1
 
         ' The fields still on screen belong to the bolt selected before, so they are stored into

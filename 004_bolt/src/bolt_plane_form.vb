@@ -209,6 +209,11 @@ Public Class bolt_plane_form
     End With
     Close()
   End Sub
+  ' Closing validates only the box being left (Mono's Close would validate every box, hidden ones too).
+  Public Overrides Function ValidateChildren() As Boolean
+    Return True
+  End Function
+
   '************************************************************************************
   '   Close the form when press the Cancel button
   '************************************************************************************
@@ -223,6 +228,7 @@ Public Class bolt_plane_form
           Handles plane_number.SelectedIndexChanged
 
     ' The combo index is 0-based and the collection is 1-based.
+    If plane_number.SelectedIndex < 0 Then Exit Sub
     plane_selectedIndex = plane_number.SelectedIndex + 1
 
     'Save last plane at collection

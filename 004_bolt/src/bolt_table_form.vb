@@ -200,6 +200,11 @@ Public Class bolt_table_form
 
     End Sub
 
+    ' Closing validates only the box being left (Mono's Close would validate every box, hidden ones too).
+    Public Overrides Function ValidateChildren() As Boolean
+        Return True
+    End Function
+
     Private Sub Table_Cancal_Button_Click(sender As Object, e As EventArgs) Handles Table_Cancal_Button.Click
         ' Close form
         Me.Close()
@@ -212,6 +217,7 @@ Public Class bolt_table_form
         Dim tmp_bolt_factor As Double()
 
         ' Combobox index is 0-based and the collection is 1-based. Index 2 means position 3.
+        If table_number.SelectedIndex < 0 Then Exit Sub
         table_selectedIndex = table_number.SelectedIndex + 1
 
         ' Save previous table
