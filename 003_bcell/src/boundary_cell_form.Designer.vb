@@ -24,7 +24,7 @@ Partial Class boundary_cell_form
     Private Sub InitializeComponent()
         Me.Table_Add_Button = New System.Windows.Forms.Button()
         Me.GroupBox_table = New System.Windows.Forms.GroupBox()
-        Me.DataGridView = New System.Windows.Forms.DataGridView()
+        Me.DataGridView = New NewRowGrid()
         Me.Table_Cancal_Button = New System.Windows.Forms.Button()
         Me.Table_OK_Button = New System.Windows.Forms.Button()
         Me.Label3_1 = New System.Windows.Forms.Label()
@@ -156,7 +156,7 @@ Partial Class boundary_cell_form
     End Sub
     Friend WithEvents Table_Add_Button As System.Windows.Forms.Button
     Friend WithEvents GroupBox_table As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView As NewRowGrid
     Friend WithEvents Table_Cancal_Button As System.Windows.Forms.Button
     Friend WithEvents Table_OK_Button As System.Windows.Forms.Button
     Friend WithEvents Label3_1 As System.Windows.Forms.Label

@@ -24,7 +24,7 @@ Partial Class bolt_table_form
     Private Sub InitializeComponent()
         Me.Table_Add_Button = New System.Windows.Forms.Button()
         Me.GroupBox_table = New System.Windows.Forms.GroupBox()
-        Me.DataGridView = New System.Windows.Forms.DataGridView()
+        Me.DataGridView = New NewRowGrid()
         Me.Label3_1 = New System.Windows.Forms.Label()
         Me.table_time = New System.Windows.Forms.TextBox()
         Me.table_number = New System.Windows.Forms.ComboBox()
@@ -221,7 +221,7 @@ Partial Class bolt_table_form
     End Sub
     Friend WithEvents Table_Add_Button As System.Windows.Forms.Button
     Friend WithEvents GroupBox_table As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView As NewRowGrid
     Friend WithEvents Label3_1 As System.Windows.Forms.Label
     Friend WithEvents table_time As System.Windows.Forms.TextBox
     Friend WithEvents table_number As System.Windows.Forms.ComboBox

@@ -4,8 +4,8 @@ Partial Class Form1
     Friend WithEvents GroupBox_velocity_1 As System.Windows.Forms.GroupBox
     Friend WithEvents TextBox_velocity_3 As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox_velocity_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_velocity_1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_velocity_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_velocity_1 As NewRowGrid
+    Friend WithEvents DataGridView_velocity_2 As NewRowGrid
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label
@@ -25,8 +25,8 @@ Partial Class Form1
     Friend WithEvents Add_Button As System.Windows.Forms.Button
     Friend WithEvents GroupBox_pressure_1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_pressure_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_pressure_1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_pressure_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_pressure_1 As NewRowGrid
+    Friend WithEvents DataGridView_pressure_2 As NewRowGrid
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_pressure_1 As System.Windows.Forms.ComboBox
@@ -34,8 +34,8 @@ Partial Class Form1
     Friend WithEvents TextBox_pressure_1 As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox_temperature_1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_temperature_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_temperature_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_temperature_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_temperature_2 As NewRowGrid
+    Friend WithEvents DataGridView_temperature_1 As NewRowGrid
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_temperature_1 As System.Windows.Forms.ComboBox
@@ -45,8 +45,8 @@ Partial Class Form1
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents TextBox_turbulence_2 As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox_turbulence_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_turbulence_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_turbulence_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_turbulence_2 As NewRowGrid
+    Friend WithEvents DataGridView_turbulence_1 As NewRowGrid
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
 End Class

@@ -10,10 +10,10 @@ Partial Public Class Form1
     Friend WithEvents ComboBox_turbulence_1 As System.Windows.Forms.ComboBox
     Friend WithEvents Pick_Button_turbulence As System.Windows.Forms.Button
     Friend WithEvents TextBox_turbulence_1 As System.Windows.Forms.TextBox
-    Friend WithEvents DataGridView_velocity_3 As DataGridView
-    Friend WithEvents DataGridView_temperature_3 As DataGridView
-    Friend WithEvents DataGridView_turbulence_3 As DataGridView
-    Friend WithEvents DataGridView_pressure_3 As DataGridView
+    Friend WithEvents DataGridView_velocity_3 As NewRowGrid
+    Friend WithEvents DataGridView_temperature_3 As NewRowGrid
+    Friend WithEvents DataGridView_turbulence_3 As NewRowGrid
+    Friend WithEvents DataGridView_pressure_3 As NewRowGrid
 
     ''' <summary>
     ''' A Visual Basic Collection is indexed from 1, not 0.

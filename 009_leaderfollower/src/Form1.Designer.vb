@@ -32,7 +32,7 @@ Partial Class Form1
         Me.Delete_Button = New System.Windows.Forms.Button()
         Me.Save_Button = New System.Windows.Forms.Button()
         Me.Add_Button = New System.Windows.Forms.Button()
-        Me.DataGridView_line = New System.Windows.Forms.DataGridView()
+        Me.DataGridView_line = New NewRowGrid()
         Me.ComboBox_3D = New System.Windows.Forms.ComboBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
@@ -43,9 +43,9 @@ Partial Class Form1
         Me.ComboBox2 = New System.Windows.Forms.ComboBox()
         Me.GroupBox = New System.Windows.Forms.GroupBox()
         Me.GroupBox_3D = New System.Windows.Forms.GroupBox()
-        Me.DataGridView_point = New System.Windows.Forms.DataGridView()
-        Me.DataGridView_Node = New System.Windows.Forms.DataGridView()
-        Me.DataGridView_Surface = New System.Windows.Forms.DataGridView()
+        Me.DataGridView_point = New NewRowGrid()
+        Me.DataGridView_Node = New NewRowGrid()
+        Me.DataGridView_Surface = New NewRowGrid()
         Me.RadioButton2 = New System.Windows.Forms.RadioButton()
         Me.RadioButton1 = New System.Windows.Forms.RadioButton()
         CType(Me.DataGridView_line, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -351,7 +351,7 @@ Partial Class Form1
     Friend WithEvents Delete_Button As System.Windows.Forms.Button
     Friend WithEvents Save_Button As System.Windows.Forms.Button
     Friend WithEvents Add_Button As System.Windows.Forms.Button
-    Friend WithEvents DataGridView_line As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_line As NewRowGrid
     Friend WithEvents ComboBox_3D As System.Windows.Forms.ComboBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
@@ -364,7 +364,7 @@ Partial Class Form1
     Friend WithEvents GroupBox_3D As System.Windows.Forms.GroupBox
     Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
-    Friend WithEvents DataGridView_point As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_Surface As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_Node As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_point As NewRowGrid
+    Friend WithEvents DataGridView_Surface As NewRowGrid
+    Friend WithEvents DataGridView_Node As NewRowGrid
 End Class

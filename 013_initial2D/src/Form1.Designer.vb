@@ -25,8 +25,8 @@ Partial Class Form1
         Me.GroupBox_velocity_1 = New System.Windows.Forms.GroupBox()
         Me.TextBox_velocity_3 = New System.Windows.Forms.TextBox()
         Me.GroupBox_velocity_2 = New System.Windows.Forms.GroupBox()
-        Me.DataGridView_velocity_2 = New System.Windows.Forms.DataGridView()
-        Me.DataGridView_velocity_1 = New System.Windows.Forms.DataGridView()
+        Me.DataGridView_velocity_2 = New NewRowGrid()
+        Me.DataGridView_velocity_1 = New NewRowGrid()
         Me.Label11 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label12 = New System.Windows.Forms.Label()
@@ -46,8 +46,8 @@ Partial Class Form1
         Me.Add_Button = New System.Windows.Forms.Button()
         Me.GroupBox_pressure_1 = New System.Windows.Forms.GroupBox()
         Me.GroupBox_pressure_2 = New System.Windows.Forms.GroupBox()
-        Me.DataGridView_pressure_2 = New System.Windows.Forms.DataGridView()
-        Me.DataGridView_pressure_1 = New System.Windows.Forms.DataGridView()
+        Me.DataGridView_pressure_2 = New NewRowGrid()
+        Me.DataGridView_pressure_1 = New NewRowGrid()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.ComboBox_pressure_1 = New System.Windows.Forms.ComboBox()
@@ -55,8 +55,8 @@ Partial Class Form1
         Me.TextBox_pressure_1 = New System.Windows.Forms.TextBox()
         Me.GroupBox_temperature_1 = New System.Windows.Forms.GroupBox()
         Me.GroupBox_temperature_2 = New System.Windows.Forms.GroupBox()
-        Me.DataGridView_temperature_2 = New System.Windows.Forms.DataGridView()
-        Me.DataGridView_temperature_1 = New System.Windows.Forms.DataGridView()
+        Me.DataGridView_temperature_2 = New NewRowGrid()
+        Me.DataGridView_temperature_1 = New NewRowGrid()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.ComboBox_temperature_1 = New System.Windows.Forms.ComboBox()
@@ -66,8 +66,8 @@ Partial Class Form1
         Me.Label13 = New System.Windows.Forms.Label()
         Me.TextBox_turbulence_2 = New System.Windows.Forms.TextBox()
         Me.GroupBox_turbulence_2 = New System.Windows.Forms.GroupBox()
-        Me.DataGridView_turbulence_2 = New System.Windows.Forms.DataGridView()
-        Me.DataGridView_turbulence_1 = New System.Windows.Forms.DataGridView()
+        Me.DataGridView_turbulence_2 = New NewRowGrid()
+        Me.DataGridView_turbulence_1 = New NewRowGrid()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.ComboBox_turbulence_1 = New System.Windows.Forms.ComboBox()
@@ -647,7 +647,7 @@ Partial Class Form1
     Friend WithEvents Add_Button As System.Windows.Forms.Button
     Friend WithEvents GroupBox_pressure_1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_pressure_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_pressure_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_pressure_1 As NewRowGrid
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_pressure_1 As System.Windows.Forms.ComboBox
@@ -655,7 +655,7 @@ Partial Class Form1
     Friend WithEvents TextBox_pressure_1 As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox_temperature_1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_temperature_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_temperature_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_temperature_1 As NewRowGrid
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_temperature_1 As System.Windows.Forms.ComboBox
@@ -665,17 +665,17 @@ Partial Class Form1
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents TextBox_turbulence_2 As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox_turbulence_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_turbulence_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_turbulence_1 As NewRowGrid
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_turbulence_1 As System.Windows.Forms.ComboBox
     Friend WithEvents Pick_Button_turbulence As System.Windows.Forms.Button
     Friend WithEvents TextBox_turbulence_1 As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox_velocity_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_velocity_1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_velocity_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_pressure_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_temperature_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_turbulence_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_velocity_1 As NewRowGrid
+    Friend WithEvents DataGridView_velocity_2 As NewRowGrid
+    Friend WithEvents DataGridView_pressure_2 As NewRowGrid
+    Friend WithEvents DataGridView_temperature_2 As NewRowGrid
+    Friend WithEvents DataGridView_turbulence_2 As NewRowGrid
 
 End Class

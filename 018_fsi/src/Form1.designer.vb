@@ -27,8 +27,8 @@ Partial Class Form1
         Me.fsi_number = New System.Windows.Forms.ComboBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.GroupBox_2D = New System.Windows.Forms.GroupBox
-        Me.DataGridView_2d_1 = New System.Windows.Forms.DataGridView
-        Me.DataGridView_2d_2 = New System.Windows.Forms.DataGridView
+        Me.DataGridView_2d_1 = New NewRowGrid
+        Me.DataGridView_2d_2 = New NewRowGrid
         Me.Label3 = New System.Windows.Forms.Label
         Me.ComboBox_2D = New System.Windows.Forms.ComboBox
         Me.Pick_Button = New System.Windows.Forms.Button
@@ -38,8 +38,8 @@ Partial Class Form1
         Me.Save_Button = New System.Windows.Forms.Button
         Me.Add_Button = New System.Windows.Forms.Button
         Me.GroupBox_3D = New System.Windows.Forms.GroupBox
-        Me.DataGridView_3d_1 = New System.Windows.Forms.DataGridView
-        Me.DataGridView_3d_2 = New System.Windows.Forms.DataGridView
+        Me.DataGridView_3d_1 = New NewRowGrid
+        Me.DataGridView_3d_2 = New NewRowGrid
         Me.ComboBox_3D = New System.Windows.Forms.ComboBox
         Me.GroupBox = New System.Windows.Forms.GroupBox
         Me.GroupBox_2D.SuspendLayout()
@@ -279,7 +279,7 @@ Partial Class Form1
     Friend WithEvents fsi_number As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents GroupBox_2D As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_2d_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_2d_1 As NewRowGrid
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_2D As System.Windows.Forms.ComboBox
     Friend WithEvents Pick_Button As System.Windows.Forms.Button
@@ -288,10 +288,10 @@ Partial Class Form1
     Friend WithEvents Delete_Button As System.Windows.Forms.Button
     Friend WithEvents Save_Button As System.Windows.Forms.Button
     Friend WithEvents Add_Button As System.Windows.Forms.Button
-    Friend WithEvents DataGridView_2d_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_2d_2 As NewRowGrid
     Friend WithEvents GroupBox_3D As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_3d_1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_3d_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_3d_1 As NewRowGrid
+    Friend WithEvents DataGridView_3d_2 As NewRowGrid
     Friend WithEvents ComboBox_3D As System.Windows.Forms.ComboBox
     Friend WithEvents GroupBox As System.Windows.Forms.GroupBox
 

@@ -23,17 +23,17 @@ Partial Class Form1
     Friend WithEvents ComboBox_fsi_1 As System.Windows.Forms.ComboBox
     Friend WithEvents Label17 As System.Windows.Forms.Label
     Friend WithEvents GroupBox_fsi_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_fsi_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_fsi_1 As NewRowGrid
     Friend WithEvents Label18 As System.Windows.Forms.Label
     Friend WithEvents TextBox_fsi_1 As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox_fsi_1 As System.Windows.Forms.GroupBox
     Friend WithEvents Label48 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_boundary_pressure_2 As System.Windows.Forms.ComboBox
-    Friend WithEvents DataGridView_boundary_pressure_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_boundary_pressure_2 As NewRowGrid
     Friend WithEvents GroupBox_fixed_pressure_1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_fixed_pressure_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_fixed_pressure_1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_fixed_pressure_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_fixed_pressure_1 As NewRowGrid
+    Friend WithEvents DataGridView_fixed_pressure_2 As NewRowGrid
     Friend WithEvents Label32 As System.Windows.Forms.Label
     Friend WithEvents Label33 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_fixed_pressure_1 As System.Windows.Forms.ComboBox
@@ -41,10 +41,10 @@ Partial Class Form1
     Friend WithEvents Label35 As System.Windows.Forms.Label
     Friend WithEvents Pick_Button_fixed_pressure As System.Windows.Forms.Button
     Friend WithEvents ComboBox_fixed_pressure_2 As System.Windows.Forms.ComboBox
-    Friend WithEvents DataGridView_fsi_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_wall_1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_wall_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_fixed_pressure_3 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_fixed_pressure_4 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_fsi_2 As NewRowGrid
+    Friend WithEvents DataGridView_wall_1 As NewRowGrid
+    Friend WithEvents DataGridView_wall_2 As NewRowGrid
+    Friend WithEvents DataGridView_fixed_pressure_3 As NewRowGrid
+    Friend WithEvents DataGridView_fixed_pressure_4 As NewRowGrid
     Friend WithEvents GroupBox_inlet_velocity_1 As System.Windows.Forms.GroupBox
 End Class

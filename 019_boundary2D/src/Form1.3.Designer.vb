@@ -2,10 +2,10 @@ Partial Class Form1
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents GroupBox_inlet_velocity_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_inlet_velocity_3 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_inlet_velocity_1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_inlet_velocity_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_inlet_velocity_4 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_inlet_velocity_3 As NewRowGrid
+    Friend WithEvents DataGridView_inlet_velocity_1 As NewRowGrid
+    Friend WithEvents DataGridView_inlet_velocity_2 As NewRowGrid
+    Friend WithEvents DataGridView_inlet_velocity_4 As NewRowGrid
     Friend WithEvents ComboBox_inlet_velocity_2 As System.Windows.Forms.ComboBox
     Friend WithEvents Label34 As System.Windows.Forms.Label
     Friend WithEvents Label36 As System.Windows.Forms.Label
@@ -20,10 +20,10 @@ Partial Class Form1
     Friend WithEvents Label41 As System.Windows.Forms.Label
     Friend WithEvents Label42 As System.Windows.Forms.Label
     Friend WithEvents GroupBox_inlet_turbulence_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_inlet_turbulence_1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_inlet_turbulence_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_inlet_turbulence_4 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_inlet_turbulence_3 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_inlet_turbulence_1 As NewRowGrid
+    Friend WithEvents DataGridView_inlet_turbulence_2 As NewRowGrid
+    Friend WithEvents DataGridView_inlet_turbulence_4 As NewRowGrid
+    Friend WithEvents DataGridView_inlet_turbulence_3 As NewRowGrid
     Friend WithEvents ComboBox_inlet_turbulence_3 As System.Windows.Forms.ComboBox
     Friend WithEvents Label43 As System.Windows.Forms.Label
     Friend WithEvents Label44 As System.Windows.Forms.Label

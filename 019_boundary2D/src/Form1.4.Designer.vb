@@ -20,8 +20,8 @@ Partial Class Form1
     Friend WithEvents ComboBox_moving_wall_10 As System.Windows.Forms.ComboBox
     Friend WithEvents Label31 As System.Windows.Forms.Label
     Friend WithEvents GroupBox_moving_wall_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_moving_wall_2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_moving_wall_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_moving_wall_2 As NewRowGrid
+    Friend WithEvents DataGridView_moving_wall_1 As NewRowGrid
     Friend WithEvents Label59 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_moving_wall_1 As System.Windows.Forms.ComboBox
     Friend WithEvents Label60 As System.Windows.Forms.Label
@@ -66,7 +66,7 @@ Partial Class Form1
     Friend WithEvents RadioButton_gap_1 As System.Windows.Forms.RadioButton
     Friend WithEvents ComboBox_gap_3 As System.Windows.Forms.ComboBox
     Friend WithEvents GroupBox_gap_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_gap_1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView_gap_2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_gap_1 As NewRowGrid
+    Friend WithEvents DataGridView_gap_2 As NewRowGrid
     Friend WithEvents Label55 As System.Windows.Forms.Label
 End Class

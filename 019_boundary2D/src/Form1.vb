@@ -64,7 +64,7 @@ Partial Public Class Form1
     Friend WithEvents GroupBox_wall_1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_boundary_pressure_1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_boundary_pressure_2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView_boundary_pressure_1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_boundary_pressure_1 As NewRowGrid
     Friend WithEvents Label47 As System.Windows.Forms.Label
     Friend WithEvents ComboBox_boundary_pressure_1 As System.Windows.Forms.ComboBox
     Friend WithEvents Pick_Button_boundary_pressure As System.Windows.Forms.Button

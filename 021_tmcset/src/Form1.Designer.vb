@@ -82,7 +82,7 @@ Partial Class Form1
         Me.Label21 = New System.Windows.Forms.Label()
         Me.ComboBox3 = New System.Windows.Forms.ComboBox()
         Me.time_step = New System.Windows.Forms.GroupBox()
-        Me.DataGridView = New System.Windows.Forms.DataGridView()
+        Me.DataGridView = New NewRowGrid()
         Me.ComboBox4 = New System.Windows.Forms.ComboBox()
         Me.Label22 = New System.Windows.Forms.Label()
         Me.Solver.SuspendLayout()
@@ -801,6 +801,6 @@ Partial Class Form1
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
-    Friend WithEvents DataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView As NewRowGrid
 
 End Class
