@@ -256,7 +256,7 @@ Public Class Form1
         End If
 
         ' The translator is started only after confirmation when an .in file with this name
-        ' already exists.
+        ' already exists. Path.Combine lets the started program find its own folder under Mono.
         If My.Computer.FileSystem.FileExists(path_name & "\" & model_name & ".in") Then
             Dim MsgBoxResponse As MsgBoxResult
 
@@ -264,10 +264,10 @@ Public Class Form1
             If MsgBoxResponse = MsgBoxResult.Yes Then
                 ' Shell returns without waiting here, so the .in file may not be written yet when
                 ' this handler ends.
-                Shell(MELVAREL_HOME & "\femap\transor.exe -zalmeria", AppWinStyle.NormalFocus)
+                Shell(IO.Path.Combine(MELVAREL_HOME, "femap", "transor.exe") & " -zalmeria", AppWinStyle.NormalFocus)
             End If
         Else
-            Shell(MELVAREL_HOME & "\femap\transor.exe -zalmeria", AppWinStyle.NormalFocus)
+            Shell(IO.Path.Combine(MELVAREL_HOME, "femap", "transor.exe") & " -zalmeria", AppWinStyle.NormalFocus)
         End If
 
     End Sub
