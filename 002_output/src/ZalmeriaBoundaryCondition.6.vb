@@ -48,21 +48,6 @@ Partial Module ZalmeriaBoundaryCondition
         'Gap boundary condition variables
         Dim gapstatus, gaptype As String
 
-
-        'FEMAP Entity Objects
-        Dim feNode As femap.Node = App.feNode
-        Dim feElem As femap.Elem = App.feElem
-        Dim fePoint As femap.Point = App.fePoint
-        Dim feCurve As femap.Curve = App.feCurve
-        Dim feSurface As femap.Surface = App.feSurface
-
-        'Element Variables--------------------------------------------------------------------------
-
-        'Node Variables
-        Dim NoID As Object = Nothing
-        Dim NoID_num As Integer
-
-
         'Initialize and Declare Variables-------------------------------------
         Dim rc As Integer
         Dim bccount, bcID, bcType As Integer
@@ -407,65 +392,7 @@ Partial Module ZalmeriaBoundaryCondition
                         w.WriteLine("NODESET NAME=" & bc_nodeset & " OPTION=NODE")
                         w.WriteLine("*")
 
-                        'BC Nodes
-                        For nodecnt = 0 To bcpointcount - 1
-                            rc = fePoint.Get(pointlist(nodecnt))
-                            If rc = -1 Then
-                                rc = fePoint.Nodes(NoID_num, NoID)
-                                If rc = -1 Then
-                                    For nodeidcnt = 0 To NoID_num - 1
-                                        w.writeline(NoID(nodeidcnt))
-                                    Next nodeidcnt
-                                End If
-                                ' NoID is cleared after each entity so the next Nodes call fills a
-                                ' fresh array. NoID_num gives that array's length.
-                                NoID = Nothing
-                            End If
-                        Next nodecnt
-
-
-                        'BC Nodes in a Curve
-                        For nodecnt = 0 To bccurvecount - 1
-                            rc = feCurve.Get(curvelist(nodecnt))
-                            If rc = -1 Then
-                                'Call API to create nodelist from elements/curves/surfaces IDLIST
-                                rc = feCurve.Nodes(True, True, NoID_num, NoID)
-                                'Write to Script File
-                                If rc = -1 Then
-                                    For nodeidcnt = 0 To NoID_num - 1
-                                        w.writeline(NoID(nodeidcnt))
-                                    Next nodeidcnt
-                                End If
-                                NoID = Nothing
-                            End If
-                        Next nodecnt
-
-                        'BC Nodes in a surface
-                        For nodecnt = 0 To bcfacecount - 1
-                            rc = feSurface.Get(facelist(nodecnt))
-                            If rc = -1 Then
-                                'Call API to create nodelist from elements/curves/surfaces IDLIST
-                                rc = feSurface.Nodes(True, True, NoID_num, NoID)
-                                'Write to Script File
-                                If rc = -1 Then
-                                    For nodeidcnt = 0 To NoID_num - 1
-                                        w.writeline(NoID(nodeidcnt))
-                                    Next nodeidcnt
-                                End If
-                                NoID = Nothing
-                            End If
-                        Next nodecnt
-
-                        For nodecnt = 0 To bcnodecount - 1
-                            rc = feNode.Get(nodelist(nodecnt))
-                            ' A missing node gets a warning and is left out. The set header and
-                            ' closing asterisk are still written even if no node remains.
-                            If rc = Nothing Then
-                                App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Node " & nodelist(nodecnt) & " does not exist in definition of fixed pressure boundary condition " & bcID & ".")
-                            Else
-                                w.writeline(nodelist(nodecnt))
-                            End If
-                        Next nodecnt
+                        WriteNodeRows(w, pointlist, bcpointcount, curvelist, bccurvecount, facelist, bcfacecount, nodelist, bcnodecount, "fixed pressure", bcID)
                         'End the Boundary Node Set
                         w.WriteLine("*")
 
@@ -535,61 +462,7 @@ Partial Module ZalmeriaBoundaryCondition
                         w.WriteLine("NODESET NAME=" & bc_nodeset & " OPTION=NODE")
                         w.WriteLine("*")
 
-                        'BC Nodes
-                        For nodecnt = 0 To bcpointcount - 1
-                            rc = fePoint.Get(pointlist(nodecnt))
-                            If rc = -1 Then
-                                rc = fePoint.Nodes(NoID_num, NoID)
-                                If rc = -1 Then
-                                    For nodeidcnt = 0 To NoID_num - 1
-                                        w.writeline(NoID(nodeidcnt))
-                                    Next nodeidcnt
-                                End If
-                                NoID = Nothing
-                            End If
-                        Next nodecnt
-
-
-                        'BC Nodes in a Curve
-                        For nodecnt = 0 To bccurvecount - 1
-                            rc = feCurve.Get(curvelist(nodecnt))
-                            If rc = -1 Then
-                                'Call API to create nodelist from elements/curves/surfaces IDLIST
-                                rc = feCurve.Nodes(True, True, NoID_num, NoID)
-                                'Write to Script File
-                                If rc = -1 Then
-                                    For nodeidcnt = 0 To NoID_num - 1
-                                        w.writeline(NoID(nodeidcnt))
-                                    Next nodeidcnt
-                                End If
-                                NoID = Nothing
-                            End If
-                        Next nodecnt
-
-                        'BC Nodes in a surface
-                        For nodecnt = 0 To bcfacecount - 1
-                            rc = feSurface.Get(facelist(nodecnt))
-                            If rc = -1 Then
-                                'Call API to create nodelist from elements/curves/surfaces IDLIST
-                                rc = feSurface.Nodes(True, True, NoID_num, NoID)
-                                'Write to Script File
-                                If rc = -1 Then
-                                    For nodeidcnt = 0 To NoID_num - 1
-                                        w.writeline(NoID(nodeidcnt))
-                                    Next nodeidcnt
-                                End If
-                                NoID = Nothing
-                            End If
-                        Next nodecnt
-
-                        For nodecnt = 0 To bcnodecount - 1
-                            rc = feNode.Get(nodelist(nodecnt))
-                            If rc = Nothing Then
-                                App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Node " & nodelist(nodecnt) & " does not exist in definition of inlet velocity boundary condition " & bcID & ".")
-                            Else
-                                w.writeline(nodelist(nodecnt))
-                            End If
-                        Next nodecnt
+                        WriteNodeRows(w, pointlist, bcpointcount, curvelist, bccurvecount, facelist, bcfacecount, nodelist, bcnodecount, "inlet velocity", bcID)
                         'End the Boundary Node Set
                         w.WriteLine("*")
 
@@ -670,61 +543,7 @@ Partial Module ZalmeriaBoundaryCondition
                         w.WriteLine("NODESET NAME=" & bc_nodeset & " OPTION=NODE")
                         w.WriteLine("*")
 
-                        'BC Nodes
-                        For nodecnt = 0 To bcpointcount - 1
-                            rc = fePoint.Get(pointlist(nodecnt))
-                            If rc = -1 Then
-                                rc = fePoint.Nodes(NoID_num, NoID)
-                                If rc = -1 Then
-                                    For nodeidcnt = 0 To NoID_num - 1
-                                        w.writeline(NoID(nodeidcnt))
-                                    Next nodeidcnt
-                                End If
-                                NoID = Nothing
-                            End If
-                        Next nodecnt
-
-
-                        'BC Nodes in a Curve
-                        For nodecnt = 0 To bccurvecount - 1
-                            rc = feCurve.Get(curvelist(nodecnt))
-                            If rc = -1 Then
-                                'Call API to create nodelist from elements/curves/surfaces IDLIST
-                                rc = feCurve.Nodes(True, True, NoID_num, NoID)
-                                'Write to Script File
-                                If rc = -1 Then
-                                    For nodeidcnt = 0 To NoID_num - 1
-                                        w.writeline(NoID(nodeidcnt))
-                                    Next nodeidcnt
-                                End If
-                                NoID = Nothing
-                            End If
-                        Next nodecnt
-
-                        'BC Nodes in a surface
-                        For nodecnt = 0 To bcfacecount - 1
-                            rc = feSurface.Get(facelist(nodecnt))
-                            If rc = -1 Then
-                                'Call API to create nodelist from elements/curves/surfaces IDLIST
-                                rc = feSurface.Nodes(True, True, NoID_num, NoID)
-                                'Write to Script File
-                                If rc = -1 Then
-                                    For nodeidcnt = 0 To NoID_num - 1
-                                        w.writeline(NoID(nodeidcnt))
-                                    Next nodeidcnt
-                                End If
-                                NoID = Nothing
-                            End If
-                        Next nodecnt
-
-                        For nodecnt = 0 To bcnodecount - 1
-                            rc = feNode.Get(nodelist(nodecnt))
-                            If rc = Nothing Then
-                                App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Node " & nodelist(nodecnt) & " does not exist in definition of inlet turbulence boundary condition " & bcID & ".")
-                            Else
-                                w.writeline(nodelist(nodecnt))
-                            End If
-                        Next nodecnt
+                        WriteNodeRows(w, pointlist, bcpointcount, curvelist, bccurvecount, facelist, bcfacecount, nodelist, bcnodecount, "inlet turbulence", bcID)
                         'End the Boundary Node Set
                         w.WriteLine("*")
 
@@ -1002,6 +821,64 @@ end_of_read_bc1:
 
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Node-set rows of a 2D condition: the nodes on its points, curves and surfaces, then its listed
+    ''' nodes; a missing listed node gets a warning and is left out.
+    ''' </summary>
+    Private Sub WriteNodeRows(ByVal w As Object, ByVal pointlist As Object, ByVal pointcount As Integer, ByVal curvelist As Object, ByVal curvecount As Integer, _
+                              ByVal facelist As Object, ByVal facecount As Integer, ByVal nodelist As Object, ByVal nodecount As Integer, ByVal kind As String, ByVal bcID As Integer)
+        Dim fePoint As femap.Point = App.fePoint
+        Dim feCurve As femap.Curve = App.feCurve
+        Dim feSurface As femap.Surface = App.feSurface
+        Dim feNode As femap.Node = App.feNode
+        ' NoID is cleared after each entity so the next Nodes call fills a fresh array. NoID_num
+        ' gives that array's length.
+        Dim NoID As Object = Nothing
+        Dim NoID_num As Integer
+
+        For nodecnt = 0 To pointcount - 1
+            If fePoint.Get(pointlist(nodecnt)) = -1 Then
+                If fePoint.Nodes(NoID_num, NoID) = -1 Then
+                    For nodeidcnt = 0 To NoID_num - 1
+                        w.writeline(NoID(nodeidcnt))
+                    Next nodeidcnt
+                End If
+                NoID = Nothing
+            End If
+        Next nodecnt
+
+        For nodecnt = 0 To curvecount - 1
+            If feCurve.Get(curvelist(nodecnt)) = -1 Then
+                If feCurve.Nodes(True, True, NoID_num, NoID) = -1 Then
+                    For nodeidcnt = 0 To NoID_num - 1
+                        w.writeline(NoID(nodeidcnt))
+                    Next nodeidcnt
+                End If
+                NoID = Nothing
+            End If
+        Next nodecnt
+
+        For nodecnt = 0 To facecount - 1
+            If feSurface.Get(facelist(nodecnt)) = -1 Then
+                If feSurface.Nodes(True, True, NoID_num, NoID) = -1 Then
+                    For nodeidcnt = 0 To NoID_num - 1
+                        w.writeline(NoID(nodeidcnt))
+                    Next nodeidcnt
+                End If
+                NoID = Nothing
+            End If
+        Next nodecnt
+
+        ' The set header and closing asterisk are the caller's, written even if no node remains.
+        For nodecnt = 0 To nodecount - 1
+            If feNode.Get(nodelist(nodecnt)) = Nothing Then
+                App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Node " & nodelist(nodecnt) & " does not exist in definition of " & kind & " boundary condition " & bcID & ".")
+            Else
+                w.writeline(nodelist(nodecnt))
+            End If
+        Next nodecnt
     End Sub
 
     ''' <summary>
