@@ -119,6 +119,66 @@ Public Class FormTests
         BcellSet(2, 2, "YES", {New Integer() {2}, New Integer() {2}, New Integer() {2}, New Integer() {2}, New Integer() {2}}),
         BcellSet(3, 3, "NO", {New Integer() {3}, New Integer() {3}, New Integer() {3}, New Integer() {3}, New Integer() {3}}))
 
+    ' Keys as a user types them: a key on the current cell opens its editing box, the text goes
+    ' in, and Tab goes on to the next cell; after the last text, key is pressed (None: nothing).
+    Private Shared Sub Type(g As DataGridView, key As Keys, ParamArray texts As String())
+        For i = 0 To texts.Length - 1
+            g.BeginEdit(True)
+            g.EditingControl.Text = texts(i)
+            Dim pressed = If(i < texts.Length - 1, Keys.Tab, key)
+            If pressed <> Keys.None Then g.EditingControl.PreProcessMessage(Message.Create(g.EditingControl.Handle, &H100, New IntPtr(pressed), IntPtr.Zero))
+        Next
+    End Sub
+
+    ' Rows typed into the new-row line, ended with Enter, Tab and nothing, then one corrected.
+    <Fact>
+    Public Sub TypedRowsAreStoredAsTyped()
+        Using m As New ModelFixture(Model())
+            Dim f As New boundary_cell_form()
+            f.Show()
+            f.Table_Add_Button.PerformClick()
+            Dim g = f.DataGridView
+            g.CurrentCell = g(0, 0)
+            Type(g, Keys.Return, "1", "2", "3", "4", "5")
+            g.CurrentCell = g(0, 1)
+            Type(g, Keys.Tab, "6", "7", "8", "9", "10")
+            Type(g, Keys.None, "11", "12", "13", "14", "15")
+            f.Table_Save_Button.Focus()
+            f.Table_Save_Button.PerformClick()
+            g.Focus()
+            g.CurrentCell = g(1, 1)
+            Type(g, Keys.Return, "70")
+            Assert.Equal(4, g.RowCount)
+            f.Table_OK_Button.Focus()
+            f.Table_OK_Button.PerformClick()
+            Assert.Equal(New String() {"1", "NO", "3", "1", "6", "11", "2", "70", "12", "3", "8", "13", "4", "9", "14", "5", "10", "15"}, m.Record("boundary_cell_table_1"))
+        End Using
+    End Sub
+
+    ' In the new-row line a bad value and a row left with empty cells get the form's messages
+    ' only; the user stays in the cell and the row is stored once it is complete.
+    <Fact>
+    Public Sub NewRowKeepsTheUserInACellTheFormRefuses()
+        Using m As New ModelFixture(Model())
+            Dim f As New boundary_cell_form()
+            f.Show()
+            f.Table_Add_Button.PerformClick()
+            Dim g = f.DataGridView
+            g.CurrentCell = g(0, 0)
+            AnswerOk()
+            Type(g, Keys.Tab, ".")
+            Assert.True(g.IsCurrentCellInEditMode)
+            Assert.Equal(New Drawing.Point(0, 0), g.CurrentCellAddress)
+            AnswerOk()
+            Type(g, Keys.Return, "1", "2")
+            Assert.Equal(New Drawing.Point(2, 0), g.CurrentCellAddress)
+            Type(g, Keys.Return, "3", "4", "5")
+            f.Table_OK_Button.Focus()
+            f.Table_OK_Button.PerformClick()
+            Assert.Equal(New String() {"1", "NO", "1", "1", "2", "3", "4", "5"}, m.Record("boundary_cell_table_1"))
+        End Using
+    End Sub
+
     Private Shared Sub DeleteSelected(f As boundary_cell_form)
         AnswerOk()
         f.Table_Delete_Button.PerformClick()
