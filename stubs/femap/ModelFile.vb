@@ -92,8 +92,10 @@ Friend Module ModelFile
     End Function
 
     ' Sets every field of obj named like an attribute of e (case-insensitive); fields without
-    ' an attribute go back to zero / empty. Arrays keep at least their declared length.
+    ' an attribute go back to zero / empty. Arrays hold the entity's values, padded with zeros
+    ' to a fresh object's declared length.
     Sub Fill(obj As Object, e As XElement)
+        Dim fresh = Activator.CreateInstance(obj.GetType())
         For Each f In obj.GetType().GetFields(BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
             If f.IsInitOnly OrElse f.Name.StartsWith("_") OrElse f.Name.Contains("$") Then Continue For
             Dim t = f.FieldType
@@ -101,8 +103,8 @@ Friend Module ModelFile
             Dim a = e.Attributes().FirstOrDefault(Function(x) String.Equals(x.Name.LocalName, f.Name, StringComparison.OrdinalIgnoreCase))
             If t.IsArray Then
                 Dim words = If(a Is Nothing, New String() {}, a.Value.Split(New Char() {" "c, ControlChars.Tab, ControlChars.Lf, ControlChars.Cr}, StringSplitOptions.RemoveEmptyEntries))
-                Dim old = TryCast(f.GetValue(obj), Array)
-                Dim arr = Array.CreateInstance(t.GetElementType(), Math.Max(If(old Is Nothing, 0, old.Length), words.Length))
+                Dim declared = TryCast(f.GetValue(fresh), Array)
+                Dim arr = Array.CreateInstance(t.GetElementType(), Math.Max(If(declared Is Nothing, 0, declared.Length), words.Length))
                 For i = 0 To words.Length - 1
                     arr.SetValue(Parse(words(i), t.GetElementType()), i)
                 Next

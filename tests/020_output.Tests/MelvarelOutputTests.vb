@@ -119,6 +119,16 @@ Public Class MelvarelOutputTests
         Assert.Contains("Load Set 1 Translated.", r.Messages)
     End Sub
 
+    ' A 2-point function read after a 3-point one lists its own two points.
+    <Fact>
+    Public Sub FunctionsOfDifferentLengthsListTheirOwnPoints()
+        Dim r = Translate(M1 & "<function ID=""1"" type=""1"" x=""0 1 2"" y=""0 1 2"" />" &
+            "<function ID=""2"" type=""1"" x=""0 1"" y=""1 1"" />", "fn")
+        Dim i = Array.IndexOf(r.Lines, "TIMEFUNCTION NAME=3")
+        Assert.Equal({"TIMEFUNCTION NAME=3", "CLEAR", "  0.000000000000e+000  1.000000000000e+000",
+            "  1.000000000000e+000  1.000000000000e+000", "*"}, r.Lines.Skip(i).Take(5).ToArray())
+    End Sub
+
     ' M3: a force at a node whose output system is a rotated rectangular system.
     <Fact>
     Public Sub M3LoadOnSkewNodeIsWrittenInItsSystem()
@@ -339,4 +349,5 @@ Public Class MelvarelOutputTests
         Assert.Equal(1, r.Lines.Count(Function(l) l.StartsWith("EGROUP")))
         Assert.Equal("****END:SUMMARY", r.Lines.Last())
     End Sub
+
 End Class
