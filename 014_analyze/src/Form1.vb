@@ -435,13 +435,11 @@ Public Class Form1
         Dim ud1 As femap.UserData = MyModel.feUserData
         Dim res_restart As String = ""
         ' The restart file is copied to the job name with a .res extension only when the model
-        ' holds this record. UICancelOption.DoNothing means cancelling the copy dialog does not
-        ' raise an error.
+        ' holds this record. No dialog is shown (Mono throws on one); an older .res is replaced.
         If ud1.GetTitle("zalmeria_restart_analysis") = femap.zReturnCode.FE_OK Then
             ud1.ReadString(res_restart)
             My.Computer.FileSystem.CopyFile(res_restart,
-                                    path_name & "\" & model_name & ".res",
-                                    FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
+                                    path_name & "\" & model_name & ".res", True)
         End If
 
         'MELVAREL CFD serial code: zalmeria.exe or zalmeria900.exe

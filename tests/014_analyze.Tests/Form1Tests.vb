@@ -112,6 +112,26 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' The restart file that 002 names in its record is copied beside the .dat as <job>.res.
+    <Fact>
+    Public Sub RunCopiesTheRestartFileToTheJob()
+        Dim restart = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(restart, "restart")
+        Using m As New ModelFixture(Mesh.Replace("</model>", ModelFixture.UserData("zalmeria_restart_analysis", restart) & "</model>"))
+            Dim dat = IO.Path.ChangeExtension(m.Path, ".dat")
+            IO.File.WriteAllText(dat, "*" & vbLf)
+            Dim f = Open()
+            f.Run_model.PerformClick()
+            Dim res = IO.Path.ChangeExtension(m.Path, ".res")
+            Assert.Equal("restart", If(IO.File.Exists(res), IO.File.ReadAllText(res), Nothing))
+            Assert.Equal(1, MelvarelHome.Calls().Length)
+            IO.File.Delete(res)
+            IO.File.Delete(dat)
+            IO.File.Delete(restart)
+            f.Dispose()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SystemInfoShowsMemoryAndProcessors()
         Using m As New ModelFixture(Mesh)
