@@ -20,9 +20,6 @@ Module main
             End If
 
 
-            If cmdArgs(1) = "9.9.9.9.9.9.9.9" Then
-                isLicenValid = True
-            Else
                 Dim spLicen() As String
                 Dim YYYYday, DDday, MMday, MDday, HHhr, MInr As Long
                 Dim StartDay As DateTime
@@ -73,7 +70,6 @@ Module main
                         Exit Sub
                     End If
                 End If
-            End If
         End If
 
 

@@ -350,4 +350,24 @@ Public Class MelvarelOutputTests
         Assert.Equal("****END:SUMMARY", r.Lines.Last())
     End Sub
 
+    ' output.exe itself, in a child process: the fixed key that 002's start accepts is refused
+    ' here like any key that does not fit the present time, and no file is written.
+    <Fact>
+    Public Sub StartWithTheFixedKeyIsRefusedAndWritesNoFile()
+        Dim out = IO.Path.Combine(dir, "output_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(out)
+        Using m As New ModelFixture("<model>" & M1 & ModelFixture.UserData("analyze_data", out, "m1", "T", False) & "</model>")
+            Dim exe = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "output.exe")
+            Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", """" & exe & """ -melvarel 9.9.9.9.9.9.9.9") With {
+                    .UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim line = p.StandardOutput.ReadLineAsync()
+                line.Wait(TimeSpan.FromSeconds(60))
+                ' The refusal's message box is up; the test closes the program.
+                If Not p.HasExited Then p.Kill()
+                Assert.Equal("Failed to obtain valid license.", line.Result)
+            End Using
+        End Using
+        Assert.Empty(IO.Directory.GetFiles(out))
+        IO.Directory.Delete(out)
+    End Sub
 End Class
