@@ -119,6 +119,16 @@ Public Class MelvarelOutputTests
         Assert.Contains("Load Set 1 Translated.", r.Messages)
     End Sub
 
+    ' A 2-point function read after a 3-point one lists its own two points.
+    <Fact>
+    Public Sub FunctionsOfDifferentLengthsListTheirOwnPoints()
+        Dim r = Translate(M1 & "<function ID=""1"" type=""1"" x=""0 1 2"" y=""0 1 2"" />" &
+            "<function ID=""2"" type=""1"" x=""0 1"" y=""1 1"" />", "fn")
+        Dim i = Array.IndexOf(r.Lines, "TIMEFUNCTION NAME=3")
+        Assert.Equal({"TIMEFUNCTION NAME=3", "CLEAR", "  0.000000000000e+000  1.000000000000e+000",
+            "  1.000000000000e+000  1.000000000000e+000", "*"}, r.Lines.Skip(i).Take(5).ToArray())
+    End Sub
+
     ' M3: a force at a node whose output system is a rotated rectangular system.
     <Fact>
     Public Sub M3LoadOnSkewNodeIsWrittenInItsSystem()
@@ -338,5 +348,26 @@ Public Class MelvarelOutputTests
             "       DESCRIPT='Bolt'", "*", "ENODES GROUP=1", "           1           3           1           2", "*")
         Assert.Equal(1, r.Lines.Count(Function(l) l.StartsWith("EGROUP")))
         Assert.Equal("****END:SUMMARY", r.Lines.Last())
+    End Sub
+
+    ' output.exe itself, in a child process: the fixed key that 002's start accepts is refused
+    ' here like any key that does not fit the present time, and no file is written.
+    <Fact>
+    Public Sub StartWithTheFixedKeyIsRefusedAndWritesNoFile()
+        Dim out = IO.Path.Combine(dir, "output_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(out)
+        Using m As New ModelFixture("<model>" & M1 & ModelFixture.UserData("analyze_data", out, "m1", "T", False) & "</model>")
+            Dim exe = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "output.exe")
+            Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", """" & exe & """ -melvarel 9.9.9.9.9.9.9.9") With {
+                    .UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim line = p.StandardOutput.ReadLineAsync()
+                line.Wait(TimeSpan.FromSeconds(60))
+                ' The refusal's message box is up; the test closes the program.
+                If Not p.HasExited Then p.Kill()
+                Assert.Equal("Failed to obtain valid license.", line.Result)
+            End Using
+        End Using
+        Assert.Empty(IO.Directory.GetFiles(out))
+        IO.Directory.Delete(out)
     End Sub
 End Class
