@@ -21,4 +21,19 @@ Friend Module MessageBoxAnswer
             End Sub
         t.Start()
     End Sub
+
+    ' Opens a fresh dialog T, selects position in its number list named list (-1 keeps the one
+    ' Load shows), clicks Delete, answers the box with OK, then clicks OK; returns the numbers
+    ' listed at open.
+    Function OpenDeleteOk(Of T As {Form, New})(list As String, Optional position As Integer = -1) As String()
+        Dim f As New T()
+        f.Show()
+        Dim numbers = CType(f.Controls.Find(list, True)(0), ComboBox)
+        Dim listed = numbers.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
+        If position >= 0 Then numbers.SelectedIndex = position
+        AnswerOk()
+        CType(f.Controls.Find("Delete_Button", True)(0), Button).PerformClick()
+        CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+        Return listed
+    End Function
 End Module
