@@ -8,6 +8,7 @@ Partial Public Class Form1
     ''' chosen condition into them.
     ''' </summary>
     Private Sub initial_condition_number_SelectedIndexChanged(sender As Object, e As EventArgs) Handles initial_condition_number.SelectedIndexChanged
+        If initial_condition_number.SelectedIndex < 0 Then Exit Sub
         ' The collection is 1-based, so combo position 0 is entry 1 and position 2 is entry 3.
         selectedIndex = initial_condition_number.SelectedIndex + 1
 
