@@ -466,6 +466,7 @@ Public Class Form1
     ''' newly selected entry.
     ''' </summary>
     Private Sub initial_condition_number_SelectedIndexChanged(sender As Object, e As EventArgs) Handles initial_condition_number.SelectedIndexChanged
+        If initial_condition_number.SelectedIndex < 0 Then Exit Sub
         selectedIndex = initial_condition_number.SelectedIndex + 1
 
         ' The previous condition's editors are stored before the resets below overwrite them. At

@@ -151,6 +151,26 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' Deleting the middle, then the last, then the only entry (each confirmed, then OK) stores the
+    ' entries left, and the next open lists them.
+    <Fact>
+    Public Sub DeleteMiddleLastAndOnlyStoresTheRest()
+        Using m As New ModelFixture("<model>" &
+                ModelFixture.UserData("initial_data_2D", 3, 3, 1, 1, 2, 1, 3, 1) &
+                ModelFixture.UserData("initial_velocity_2D_1", 0, 0, 0.0, 1.0, 0.0, 0) &
+                ModelFixture.UserData("initial_velocity_2D_2", 0, 0, 0.0, 2.0, 0.0, 0) &
+                ModelFixture.UserData("initial_velocity_2D_3", 0, 0, 0.0, 3.0, 0.0, 0) & "</model>")
+            Assert.Equal({"1", "2", "3"}, OpenDeleteOk(Of Form1)("initial_condition_number", 1))
+            Assert.Equal("L2 L3 L1 L1 L3 L1", Typed(m, "initial_data_2D"))
+            Assert.Equal("L0 L0 D0 D3 D0 L0", Typed(m, "initial_velocity_2D_2"))
+            Assert.Equal({"1", "3"}, OpenDeleteOk(Of Form1)("initial_condition_number"))
+            Assert.Equal("L1 L2 L1 L1", Typed(m, "initial_data_2D"))
+            Assert.Equal("L0 L0 D0 D1 D0 L0", Typed(m, "initial_velocity_2D_1"))
+            Assert.Equal({"1"}, OpenDeleteOk(Of Form1)("initial_condition_number"))
+            Assert.Equal("L0 L0", Typed(m, "initial_data_2D"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CancelWritesNothing()
         Using m As New ModelFixture()
