@@ -434,6 +434,7 @@ Public Class Form1
     ''' one just added.
     ''' </summary>
     Private Sub prop_number_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles prop_number.SelectedIndexChanged
+        If prop_number.SelectedIndex < 0 Then Exit Sub
         ' Converted to the 1-based collection position.
         selectedIndex = prop_number.SelectedIndex + 1
         ' The save runs before Apply_to.Text is changed below. Apply_to still shows the previous

@@ -83,6 +83,26 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' Deleting the middle, then the last, then the only entry (each confirmed, then OK) stores the
+    ' entries left, and the next open lists them.
+    <Fact>
+    Public Sub DeleteMiddleLastAndOnlyStoresTheRest()
+        Dim records = ModelFixture.UserData("prop", 3, 3) &
+            ModelFixture.UserData("prop_1", 1, "1..Rod", 1.0, 0.0) &
+            ModelFixture.UserData("prop_2", 2, "1..Rod", 2.0, 0.0) &
+            ModelFixture.UserData("prop_3", 3, "1..Rod", 3.0, 0.0)
+        Using m As New ModelFixture(Model(records))
+            Assert.Equal({"1", "2", "3"}, OpenDeleteOk(Of Form1)("prop_number", 1))
+            Assert.Equal(New String() {"2", "3"}, m.Record("prop"))
+            Assert.Equal(New String() {"3", "1..Rod", "3", "0"}, m.Record("prop_2"))
+            Assert.Equal({"1", "3"}, OpenDeleteOk(Of Form1)("prop_number"))
+            Assert.Equal(New String() {"1", "2"}, m.Record("prop"))
+            Assert.Equal(New String() {"1", "1..Rod", "1", "0"}, m.Record("prop_1"))
+            Assert.Equal({"1"}, OpenDeleteOk(Of Form1)("prop_number"))
+            Assert.Equal(New String() {"0", "0"}, m.Record("prop"))
+        End Using
+    End Sub
+
     ' A record whose property is not in the model (99) is dropped at Load.
     <Fact>
     Public Sub LoadShowsStoredEntriesAndDropsOrphans()
