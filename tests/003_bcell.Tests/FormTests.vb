@@ -119,17 +119,6 @@ Public Class FormTests
         BcellSet(2, 2, "YES", {New Integer() {2}, New Integer() {2}, New Integer() {2}, New Integer() {2}, New Integer() {2}}),
         BcellSet(3, 3, "NO", {New Integer() {3}, New Integer() {3}, New Integer() {3}, New Integer() {3}, New Integer() {3}}))
 
-    ' Keys as a user types them: a key on the current cell opens its editing box, the text goes
-    ' in, and Tab goes on to the next cell; after the last text, key is pressed (None: nothing).
-    Private Shared Sub Type(g As DataGridView, key As Keys, ParamArray texts As String())
-        For i = 0 To texts.Length - 1
-            g.BeginEdit(True)
-            g.EditingControl.Text = texts(i)
-            Dim pressed = If(i < texts.Length - 1, Keys.Tab, key)
-            If pressed <> Keys.None Then g.EditingControl.PreProcessMessage(Message.Create(g.EditingControl.Handle, &H100, New IntPtr(pressed), IntPtr.Zero))
-        Next
-    End Sub
-
     ' Rows typed into the new-row line, ended with Enter, Tab and nothing, then one corrected.
     <Fact>
     Public Sub TypedRowsAreStoredAsTyped()

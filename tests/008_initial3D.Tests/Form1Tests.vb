@@ -83,6 +83,31 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' Typed into a one-column grid: rows ended with Enter, the new-row line clicked from the first
+    ' row, and an emptied cell, which the form refuses with its message.
+    <Fact>
+    Public Sub TypedSolidsAreStoredAsTyped()
+        Using m As New ModelFixture()
+            Dim f As New Form1()
+            f.Show()
+            f.Add_Button.PerformClick()
+            Dim g = f.DataGridView_velocity_1
+            g.CurrentCell = g(0, 0)
+            Type(g, Keys.Return, "3")
+            Type(g, Keys.Return, "5")
+            g.CurrentCell = g(0, 0)
+            g.CurrentCell = g(0, g.NewRowIndex)
+            Type(g, Keys.Return, "7")
+            g.CurrentCell = g(0, 0)
+            AnswerOk()
+            Type(g, Keys.Return, "")
+            Assert.Equal(New Drawing.Point(0, 0), g.CurrentCellAddress)
+            Type(g, Keys.Return, "4")
+            f.OK_Button.PerformClick()
+            Assert.Equal("L3 L4 L5 L7 L0 L0 D0 D0 D0 L0", Typed(m, "initial_velocity_3D_1"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SaveWritesNothingToTheModel()
         Using m As New ModelFixture()
