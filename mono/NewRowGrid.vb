@@ -20,9 +20,13 @@ Friend Class NewRowGrid
     Private starting As Boolean
     Private newRowCellEnded As Boolean
 
+    Private Function Manager() As System.Windows.Forms.CurrencyManager
+        Return CType(BindingContext(DataSource, DataMember), System.Windows.Forms.CurrencyManager)
+    End Function
+
     Private Function List() As System.Data.DataView
         If DataSource Is Nothing OrElse BindingContext Is Nothing Then Return Nothing
-        Return TryCast(CType(BindingContext(DataSource, DataMember), System.Windows.Forms.CurrencyManager).List, System.Data.DataView)
+        Return TryCast(Manager().List, System.Data.DataView)
     End Function
 
     ' The list row started in the new-row line and not committed yet (the last of the list).
@@ -30,6 +34,10 @@ Friend Class NewRowGrid
         Dim view = List()
         If view Is Nothing OrElse view.Count = 0 OrElse Not view(view.Count - 1).IsNew Then Return Nothing
         Return view(view.Count - 1)
+    End Function
+
+    Private Shared Function Empty(row As System.Data.DataRowView) As Boolean
+        Return row.IsNew AndAlso row.Row.ItemArray.All(Function(v) IsDBNull(v))
     End Function
 
     ' Checks the cell being edited; False keeps the user in the cell.
@@ -42,7 +50,7 @@ Friend Class NewRowGrid
     ' Commits a list row: a pending one is dropped when empty, else committed and the rows read
     ' anew. A commit the table refuses goes to DataError, and the user stays.
     Private Function Finish(row As System.Data.DataRowView) As Boolean
-        If row.IsNew AndAlso row.Row.ItemArray.All(Function(v) IsDBNull(v)) Then
+        If Empty(row) Then
             row.CancelEdit()
             Return True
         End If
@@ -57,7 +65,7 @@ Friend Class NewRowGrid
             Return False
         End Try
         If Not added Then Return True
-        CType(BindingContext(DataSource, DataMember), System.Windows.Forms.CurrencyManager).Refresh()
+        Manager().Refresh()
         If address.Y >= 0 AndAlso address.Y < RowCount AndAlso CurrentCellAddress <> address Then CurrentCell = Rows(address.Y).Cells(address.X)
         Return True
     End Function
@@ -110,8 +118,7 @@ Friend Class NewRowGrid
                 End If
                 ' Entering the new-row line, Mono moves the list position to the last row, and
                 ' from there the current cell back onto that row, unless it is there already.
-                Dim manager = CType(BindingContext(DataSource, DataMember), System.Windows.Forms.CurrencyManager)
-                If rowIndex = NewRowIndex AndAlso rowIndex = manager.Count AndAlso rowIndex > 0 Then manager.Position = manager.Count - 1
+                If rowIndex = NewRowIndex AndAlso rowIndex = view.Count AndAlso rowIndex > 0 Then Manager().Position = rowIndex - 1
             End If
         End If
         Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
@@ -156,6 +163,6 @@ Friend Class NewRowGrid
         If Not EditValid() Then Return
         MyBase.OnLeave(e)
         Dim row = Pending()
-        If row IsNot Nothing AndAlso row.Row.ItemArray.All(Function(v) IsDBNull(v)) Then row.CancelEdit()
+        If row IsNot Nothing AndAlso Empty(row) Then row.CancelEdit()
     End Sub
 End Class

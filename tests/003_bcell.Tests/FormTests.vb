@@ -119,15 +119,21 @@ Public Class FormTests
         BcellSet(2, 2, "YES", {New Integer() {2}, New Integer() {2}, New Integer() {2}, New Integer() {2}, New Integer() {2}}),
         BcellSet(3, 3, "NO", {New Integer() {3}, New Integer() {3}, New Integer() {3}, New Integer() {3}, New Integer() {3}}))
 
+    ' The form on an empty model with one set added and the grid's new-row line current.
+    Private Shared Function FormWithNewSet() As boundary_cell_form
+        Dim f As New boundary_cell_form()
+        f.Show()
+        f.Table_Add_Button.PerformClick()
+        f.DataGridView.CurrentCell = f.DataGridView(0, 0)
+        Return f
+    End Function
+
     ' Rows typed into the new-row line, ended with Enter, Tab and nothing, then one corrected.
     <Fact>
     Public Sub TypedRowsAreStoredAsTyped()
         Using m As New ModelFixture(Model())
-            Dim f As New boundary_cell_form()
-            f.Show()
-            f.Table_Add_Button.PerformClick()
+            Dim f = FormWithNewSet()
             Dim g = f.DataGridView
-            g.CurrentCell = g(0, 0)
             Type(g, Keys.Return, "1", "2", "3", "4", "5")
             g.CurrentCell = g(0, 1)
             Type(g, Keys.Tab, "6", "7", "8", "9", "10")
@@ -149,11 +155,8 @@ Public Class FormTests
     <Fact>
     Public Sub NewRowKeepsTheUserInACellTheFormRefuses()
         Using m As New ModelFixture(Model())
-            Dim f As New boundary_cell_form()
-            f.Show()
-            f.Table_Add_Button.PerformClick()
+            Dim f = FormWithNewSet()
             Dim g = f.DataGridView
-            g.CurrentCell = g(0, 0)
             AnswerOk()
             Type(g, Keys.Tab, ".")
             Assert.True(g.IsCurrentCellInEditMode)
