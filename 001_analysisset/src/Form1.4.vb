@@ -2,8 +2,8 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub OK_Click(sender As Object, e As EventArgs) Handles OK.Click
-        ' With On Error Resume Next in force, a failing statement is skipped and the next one
-        ' runs. Err.Number is the only trace of a failure, and it is checked only after GetObject.
+        ' While On Error Resume Next is in force, a failing statement is skipped and the next one
+        ' runs. Err.Number is checked after GetObject, and later failures go to SaveFailed.
         On Error Resume Next
         Dim Form1v As femap.model
         ' GetObject with an empty path attaches to an already running FEMAP model. If no model is
@@ -11,7 +11,8 @@ Partial Public Class Form1
         Form1v = GetObject(, "femap.model")
 
 
-        If Err.Number <> 0 Then Me.Close()
+        If Err.Number <> 0 Then Me.Close() : Exit Sub
+        On Error GoTo SaveFailed
 
         Dim rrr As Integer
 
@@ -630,6 +631,9 @@ Partial Public Class Form1
 
         ' Closing here keeps the dialog from being submitted twice with the same model.
         Me.Close()
+        Exit Sub
+SaveFailed:
+        MsgBox("The settings could not be saved: " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
 
 
     End Sub
@@ -894,15 +898,15 @@ Partial Public Class Form1
         outer_iteration_parameters(previousIndex_outer, 8) = Val(Tab4_GroupBox2a_TextBox10.Text)
 
         'show available values
-        Tab4_GroupBox2a_TextBox2.Text = outer_iteration_parameters(I, 0)
-        Tab4_GroupBox2a_TextBox3.Text = outer_iteration_parameters(I, 1)
-        Tab4_GroupBox2a_TextBox4.Text = outer_iteration_parameters(I, 2)
-        Tab4_GroupBox2a_TextBox5.Text = outer_iteration_parameters(I, 3)
-        Tab4_GroupBox2a_TextBox6.Text = outer_iteration_parameters(I, 4)
-        Tab4_GroupBox2a_TextBox7.Text = outer_iteration_parameters(I, 5)
-        Tab4_GroupBox2a_TextBox8.Text = outer_iteration_parameters(I, 6)
-        Tab4_GroupBox2a_TextBox9.Text = outer_iteration_parameters(I, 7)
-        Tab4_GroupBox2a_TextBox10.Text = outer_iteration_parameters(I, 8)
+        Tab4_GroupBox2a_TextBox2.Text = outer_iteration_parameters(I, 0).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2a_TextBox3.Text = outer_iteration_parameters(I, 1).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2a_TextBox4.Text = outer_iteration_parameters(I, 2).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2a_TextBox5.Text = outer_iteration_parameters(I, 3).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2a_TextBox6.Text = outer_iteration_parameters(I, 4).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2a_TextBox7.Text = outer_iteration_parameters(I, 5).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2a_TextBox8.Text = outer_iteration_parameters(I, 6).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2a_TextBox9.Text = outer_iteration_parameters(I, 7).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2a_TextBox10.Text = outer_iteration_parameters(I, 8).ToString(System.Globalization.CultureInfo.InvariantCulture)
 
         ' previousIndex_outer must always name the row currently shown in the text boxes, or the
         ' next switch saves into the wrong row.
