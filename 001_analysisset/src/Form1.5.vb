@@ -17,15 +17,15 @@ Partial Public Class Form1
         inner_iteration_parameters(previousIndex_inner, 6) = Val(Tab4_GroupBox2b_TextBox8.Text)
         inner_iteration_parameters(previousIndex_inner, 7) = Val(Tab4_GroupBox2b_TextBox9.Text)
         inner_iteration_parameters(previousIndex_inner, 8) = Val(Tab4_GroupBox2b_TextBox10.Text)
-        Tab4_GroupBox2b_TextBox2.Text = inner_iteration_parameters(i, 0)
-        Tab4_GroupBox2b_TextBox3.Text = inner_iteration_parameters(i, 1)
-        Tab4_GroupBox2b_TextBox4.Text = inner_iteration_parameters(i, 2)
-        Tab4_GroupBox2b_TextBox5.Text = inner_iteration_parameters(i, 3)
-        Tab4_GroupBox2b_TextBox6.Text = inner_iteration_parameters(i, 4)
-        Tab4_GroupBox2b_TextBox7.Text = inner_iteration_parameters(i, 5)
-        Tab4_GroupBox2b_TextBox8.Text = inner_iteration_parameters(i, 6)
-        Tab4_GroupBox2b_TextBox9.Text = inner_iteration_parameters(i, 7)
-        Tab4_GroupBox2b_TextBox10.Text = inner_iteration_parameters(i, 8)
+        Tab4_GroupBox2b_TextBox2.Text = inner_iteration_parameters(i, 0).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2b_TextBox3.Text = inner_iteration_parameters(i, 1).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2b_TextBox4.Text = inner_iteration_parameters(i, 2).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2b_TextBox5.Text = inner_iteration_parameters(i, 3).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2b_TextBox6.Text = inner_iteration_parameters(i, 4).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2b_TextBox7.Text = inner_iteration_parameters(i, 5).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2b_TextBox8.Text = inner_iteration_parameters(i, 6).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2b_TextBox9.Text = inner_iteration_parameters(i, 7).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Tab4_GroupBox2b_TextBox10.Text = inner_iteration_parameters(i, 8).ToString(System.Globalization.CultureInfo.InvariantCulture)
 
         ' This must run after both the save and the load. The next change then saves the on-screen
         ' values into the row they came from, not into some other row.
@@ -139,8 +139,9 @@ Partial Public Class Form1
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Each click makes a new Form2. ShowDialog blocks this form until that dialog closes.
-        Dim DisplayMaterialTable As New Form2
-        DisplayMaterialTable.ShowDialog()
+        Using DisplayMaterialTable As New Form2
+            DisplayMaterialTable.ShowDialog()
+        End Using
 
     End Sub
 
