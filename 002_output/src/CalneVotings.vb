@@ -121,7 +121,7 @@ Module CalneVotings
         usr.ReadLong(inner_iteration_print)
         td_array = Nothing
         ' 36 = 4 x 9. Element (ii, jj) is at jj*4 + ii, so (3, 2) comes from index 11.
-        usr.ReadDoubleArray(36, td_array)
+        l_idof = usr.ReadDoubleArray(36, td_array)
         If l_idof = zReturnCode.FE_OK Then
             For ii = 0 To 3
                 For jj = 0 To 8
