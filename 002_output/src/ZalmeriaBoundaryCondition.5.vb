@@ -119,13 +119,15 @@ Partial Module ZalmeriaBoundaryCondition
                                         & " FACTOR=" & Factor & " SLIP-BOUND=" & bs & " ANGLE=" & angle)
 
                             BelveNo.w.WriteLine("*")
-                            For k = 0 To bar_ends - 1
+                            For k = 0 To Math.Min(bar_ends, follower_ends) - 1
                                 BelveNo.w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", j + 1, end2(k), end1(k))
                             Next
                             BelveNo.w.WriteLine("*")
                             ' Cleared so the next pair's nodes are fetched into fresh arrays.
                             end2 = Nothing
                             end1 = Nothing
+                            bar_ends = 0
+                            follower_ends = 0
                         Next
                     End If
                     pc.Truncate(0)
