@@ -18,7 +18,7 @@ Module ZalmeriaMaterials
         Dim matid As Integer, mat_temp As Double
         Dim rho As Double, mu As Double, kappa_con As Double, cp As Double, sigma As Double, beta As Double, qb As Double, sa As String
         Dim grav_x As Double, grav_y As Double, grav_z As Double, xkcon As Double, cv As Double
-        Dim i As Integer, j As Integer
+        Dim i As Integer, j As Integer, written As Integer
         j = 0
 
         ' The header record holds the record count followed by a second value that is read into j
@@ -58,12 +58,13 @@ Module ZalmeriaMaterials
                 w.writeline("         GRAV-X=" & grav_x & " GRAV-Y=" & grav_y & " GRAV-Z=" & grav_z & " SIGMA=" & sigma & " KAPPA=" & kappa_con & " CV=" & cv & ",")
                 w.writeline("         MDESCRIP='" & sa & "'")
                 w.writeline("*")
+                written = written + 1
             End If
             usr.Truncate(0)
         Next i
-        ' The count shown is numparams, the number of stored records. It is not the number of
-        ' records written.
-        If numparams > 0 Then App.feAppMessage(zMessageColor.FCM_NORMAL, numparams & " Material(s) Translated.")
+        ' The count shown is written, the number of records actually written. It is not the
+        ' number of stored records.
+        If numparams > 0 Then App.feAppMessage(zMessageColor.FCM_NORMAL, written & " Material(s) Translated.")
     End Sub
 
     ''' <summary>
@@ -81,7 +82,7 @@ Module ZalmeriaMaterials
         Dim xkcon As Double, cp As Double, sigmak As Double, sigmae As Double, sigmat As Double
         Dim vonk As Double, xmu As Double, mat_type As String, qb As Double
         Dim mir2ly As Double, mar2ly As Double, lay2ly As Double, mdescrip As String
-        Dim i As Integer, matnum As Integer
+        Dim i As Integer, matnum As Integer, written As Integer
         ' GetTitle's return value is put into matnum only briefly; the next ReadLong overwrites it
         ' with a value from the header.
         matnum = usr.GetTitle("material_turbulent_KE")
@@ -137,10 +138,11 @@ Module ZalmeriaMaterials
                 w.writeline("         MIR2LY=" & mir2ly & " MAR2LY=" & mar2ly & " LAY2LY=" & lay2ly & ",")
                 w.writeline("         MDESCRIP='" & mdescrip & "'")
                 w.writeline("*")
+                written = written + 1
             End If
             usr.Truncate(0)
         Next i
-        If numparams > 0 Then App.feAppMessage(zMessageColor.FCM_NORMAL, numparams & " Material(s) Translated.")
+        If numparams > 0 Then App.feAppMessage(zMessageColor.FCM_NORMAL, written & " Material(s) Translated.")
     End Sub
 
 End Module
