@@ -490,6 +490,9 @@ Public Class boundary_cell_form
 
         Dim headerText As String = Me.DataGridView.Columns(e.ColumnIndex).Name()
 
+        ' An empty cell of the new-row line is not checked here; DataError refuses it in a typed row.
+        If Me.DataGridView.Rows(e.RowIndex).IsNewRow AndAlso String.IsNullOrEmpty(e.FormattedValue.ToString()) Then Exit Sub
+
         If headerText = "Cell #" Then
             ' Confirm that the cell is not empty. 
             If (String.IsNullOrEmpty(e.FormattedValue.ToString())) Then
@@ -582,6 +585,7 @@ Public Class boundary_cell_form
     Private Sub DataGridView_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView.EditingControlShowing
 
         ' Each editing control gets the key filter.
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
 
 
