@@ -218,7 +218,9 @@ Public Class Form1
         MyModel = GetObject(, "femap.model")
 
         If Err.Number Then
+            MsgBox("The FEMAP model could not be reached; the bolt settings were not saved.", MsgBoxStyle.Critical, "Error")
             Me.Close()
+            Exit Sub
         End If
         ' index 0 means there are no bolts, so there are no per-bolt fields to store; otherwise
         ' the fields on screen go into the selected bolt before the records are written.
@@ -319,6 +321,11 @@ Public Class Form1
 
         i = udLocal.PutTitle("bolt_option")
         udLocal.Truncate(0)
+        If Err.Number Then
+            MsgBox("The bolt settings could not be saved to the model.", MsgBoxStyle.Critical, "Error")
+            Err.Clear()
+            Exit Sub
+        End If
         Me.Close()
     End Sub
 
@@ -573,6 +580,10 @@ Public Class Form1
     Private Sub TextBox3_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TextBox3.Validating
         If Not IsNumeric(TextBox3.Text) Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+            e.Cancel = True
+            TextBox3.Select(0, TextBox3.Text.Length)
+        ElseIf Val(TextBox3.Text) <> Int(Val(TextBox3.Text)) Then
+            MsgBox("Please enter a whole number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox3.Select(0, TextBox3.Text.Length)
         ElseIf Val(TextBox3.Text) < 1 Or Val(TextBox3.Text) > 99999999 Then
