@@ -145,7 +145,9 @@ Public Class bolt_plane_form
     On Error Resume Next
     femapModel = GetObject(, "femap.model")
     If Err.Number <> 0 Then
+      MsgBox("The FEMAP model could not be reached; the bolt planes were not saved.", MsgBoxStyle.Critical, "Error")
       Close()
+      Exit Sub
     End If
 
     'save current bolt_plane
