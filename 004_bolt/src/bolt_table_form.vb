@@ -142,7 +142,9 @@ Public Class bolt_table_form
         ' Check for Femap connection
         myFemap = GetObject(Nothing, "femap.model")
         If Err.Number <> 0 Then
+            MsgBox("No connection to Femap. Bolt loading sequence tables could not be stored.", MsgBoxStyle.Critical, "Error")
             Me.Close()
+            Exit Sub
         End If
 
         ' Save current table
@@ -195,6 +197,11 @@ Public Class bolt_table_form
             Next i
 
         End With
+
+        If Err.Number <> 0 Then
+            MsgBox("Bolt loading sequence tables could not be stored in Femap.", MsgBoxStyle.Critical, "Error")
+            Exit Sub
+        End If
 
         Me.Close()
 
@@ -483,6 +490,10 @@ Public Class bolt_table_form
                 DataGridView.Rows(e.RowIndex).ErrorText = "Please enter a number"
                 MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
                 e.Cancel = True
+            ElseIf Val(e.FormattedValue) <> Int(Val(e.FormattedValue)) Then
+                DataGridView.Rows(e.RowIndex).ErrorText = "Please enter a whole number"
+                MsgBox("Please enter a whole number", MsgBoxStyle.Critical, "Error")
+                e.Cancel = True
             ElseIf Val(e.FormattedValue) < 1 Or Val(e.FormattedValue) > 99999999 Then
                 MsgBox("Specified value " & e.FormattedValue & " is not within allowable range ( 1 to 99999999 )", MsgBoxStyle.Critical, "Error")
                 e.Cancel = True
@@ -495,6 +506,10 @@ Public Class bolt_table_form
             ElseIf Not IsNumeric(e.FormattedValue) Then
                 DataGridView.Rows(e.RowIndex).ErrorText = "Please enter a number"
                 MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
+                e.Cancel = True
+            ElseIf Val(e.FormattedValue) <> Int(Val(e.FormattedValue)) Then
+                DataGridView.Rows(e.RowIndex).ErrorText = "Please enter a whole number"
+                MsgBox("Please enter a whole number", MsgBoxStyle.Critical, "Error")
                 e.Cancel = True
             End If
         ElseIf headerText = "Load Factor" Then
@@ -522,6 +537,7 @@ Public Class bolt_table_form
     ' Check DataGridView either only numeric or "backspace" is inputted
     Private Sub DataGridView_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView.EditingControlShowing
         ' Applies to all three columns.
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
