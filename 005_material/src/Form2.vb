@@ -379,7 +379,9 @@ Public Class Form2
         Dim model As femap.model
         model = GetObject(, "femap.model")
         If Err.Number Then
+            MsgBox("No FEMAP model could be reached. The materials were not written.", MsgBoxStyle.Critical, "Error")
             Me.Close()
+            Exit Sub
         End If
 
         ' Pushes the on-screen edits into the selected record first. Otherwise, changes made since
@@ -514,6 +516,11 @@ Public Class Form2
             ' Empties the buffer before the next material's record is built.
             outputUserData.Truncate(0)
         Next
+
+        If Err.Number Then
+            MsgBox("The materials could not be written to the model.", MsgBoxStyle.Critical, "Error")
+            Exit Sub
+        End If
 
         Me.Close()
     End Sub
@@ -1663,7 +1670,11 @@ Public Class Form2
         ' selectedIndex 0 means no record is shown, since the Collection has no position 0, so the
         ' comparison is skipped. Any other value counts as True.
         If selectedIndex Then
-            If (ComboBox1.Text = Material_Zalmeria_Turbulent_KE(selectedIndex).getLayer_model) Then
+            ' The shown entry is turned back into its stored code before comparing.
+            Dim shownCode As String = ComboBox1.Text
+            If shownCode = "with Default Constants" Then shownCode = "ON"
+            If shownCode = "with Input Constants" Then shownCode = "INPUT"
+            If (shownCode = Material_Zalmeria_Turbulent_KE(selectedIndex).getLayer_model) Then
                 Save_Button.Enabled = False
                 Discard_Button.Enabled = False
             Else
