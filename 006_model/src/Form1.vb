@@ -457,7 +457,9 @@ Public Class Form1
 
         app = GetObject(, "femap.model")
         If (Err.Number) Then
+            MsgBox("The FEMAP model could not be reached; the model settings were not saved.", MsgBoxStyle.Critical, "Error")
             Me.Close()
+            Exit Sub
         End If
 
         Dim x, y1 As Double
@@ -662,8 +664,8 @@ Public Class Form1
                         intgOrdr = 20
                 End Select
         End Select
-        ' TextBox5 holds digits and at most one "."; TextBox5_Validating only rejects an empty
-        ' box.
+        ' TextBox5 holds digits and at most one "."; TextBox5_Validating rejects an empty box
+        ' or a lone ".".
         intgTol = TextBox5.Text
         If (CheckBox24.CheckState = CheckState.Checked) Then
             inptFrmt = "3DSHELL"
@@ -907,7 +909,7 @@ Public Class Form1
                 ComboBox4.Items.Add("5")
                 ComboBox4.Items.Add("6")
                 ComboBox4.Text = "2"
-                ComboBox4.SelectedIndex = 1
+                ComboBox4.SelectedIndex = 0
             Case 1
                 ComboBox4.Items.Clear()
                 ComboBox4.Items.Add("3")
@@ -1015,7 +1017,7 @@ Public Class Form1
         ' IsNumeric Function always returns false if Alpha Characters are present in the string
         ' But, if user enters a "." or "-", then the string value gets changed to a number (0)
         ' Using IsNumeric results in Neg 0 (-0) and Pos 0 (+0) both being validated as a Zero (0)
-        If TextBox5.Text = "" Then
+        If TextBox5.Text = "" Or TextBox5.Text = "." Then
             MsgBox("Please Enter a Number", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
             e.Cancel = True
         End If
