@@ -221,7 +221,11 @@ Partial Public Class Form1
 
         ' Attach to an active FEMAP session.
         femap = GetObject(, "femap.model")
-        If Err.Number Then Me.Close()
+        If Err.Number Then
+            MsgBox("No active FEMAP model was found. The changes were not saved.", MsgBoxStyle.Critical, "Error")
+            Me.Close()
+            Exit Sub
+        End If
 
         ' Before writing the set, OK first stores the edits shown on screen. The selected list
         ' position + 1 is the 1-based collection position.
