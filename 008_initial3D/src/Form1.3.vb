@@ -117,7 +117,7 @@ Partial Public Class Form1
             ' indexAdded is cleared only here, after the save at the top has run. The save
             ' routines read it to pick the id.
             indexAdded = False
-        Else
+        ElseIf selectedIndex >= 1 AndAlso selectedIndex <= initial.Count Then
             ' Stored types 1 to 4 are velocity, pressure, temperature and turbulence, one above
             ' the matching initial_condition_type index. Each branch ends by setting that index,
             ' so the matching group box is shown.
@@ -548,8 +548,8 @@ Partial Public Class Form1
                     ' A different type stored at this number is swapped for a blank velocity entry
                     ' in the same position with the same id. This way, a condition whose type was
                     ' changed on screen is saved as velocity.
-                    initial.Remove(saveIndex)
                     initial.Add(New initial_velocity(save_id, Nothing, Nothing, Nothing, 0.0, 0.0, 0.0, 0), Before:=saveIndex)
+                    initial.Remove(saveIndex + 1)
             End Select
 
         'the following handles saving the solid values of the datatable into the array for the selected index and converts the values to int
