@@ -25,11 +25,11 @@ Partial Public Class Form1
             ' An entry reporting type 2 is kept as is. Any other type at this slot is swapped
             ' for an empty pressure entry that keeps the old ID.
             If initialType <> 2 Then
-                ' Removing first and then adding Before saveIndex puts the new entry back in
-                ' the same slot. With A, B, C and saveIndex 2, Remove leaves A, C and the
-                ' insert gives A, new, C.
-                initial.Remove(saveIndex)
+                ' Adding Before saveIndex and then removing the old entry, now at saveIndex + 1,
+                ' puts the new entry in the same slot. With A, B, C and saveIndex 2, the insert
+                ' gives A, new, B, C and Remove leaves A, new, C.
                 initial.Add(New initial_pressure(ID, Nothing, Nothing, Nothing, 0.0, 0), Nothing, saveIndex)
+                initial.Remove(saveIndex + 1)
             End If
 
         Dim dataRow As Object = Nothing
@@ -141,8 +141,8 @@ Partial Public Class Form1
             ' Type 3 entries are kept. Any other type is swapped in place for an empty
             ' temperature entry with the same ID, as in the pressure save.
             If initialType <> 3 Then
-                initial.Remove(saveIndex)
                 initial.Add(New initial_temperature(ID, Nothing, Nothing, Nothing, 0.0, 0), Nothing, saveIndex)
+                initial.Remove(saveIndex + 1)
             End If
 
         Dim dataRow As Object = Nothing
@@ -243,8 +243,8 @@ Partial Public Class Form1
             ' Type 4 entries are kept. Any other type is swapped in place for an empty
             ' turbulence entry with the same ID.
             If initialType <> 4 Then
-                initial.Remove(saveIndex)
                 initial.Add(New initial_turbulence(ID, Nothing, Nothing, Nothing, 0.0, 0.0, 0), Nothing, saveIndex)
+                initial.Remove(saveIndex + 1)
             End If
 
         Dim dataRow As Object = Nothing
