@@ -35,6 +35,8 @@ Partial Public Class Form1
                 set_solid = app.feSet
                 nID = set_solid.Select(femap.zDataType.FT_SOLID, True, _
                                                      "Please select solid to apply boundary conditions to")
+                ' A cancelled pick leaves the grid as it was.
+                If nID = femap.zReturnCode.FE_CANCEL Then Exit Select
                 ' After the message, execution still falls through to the Clear below. The IDs
                 ' from any earlier pick are dropped from this table.
                 If nID = femap.zReturnCode.FE_NOT_EXIST Then
@@ -60,6 +62,7 @@ Partial Public Class Form1
                 ' Same steps as the solid case. Here volume IDs go into the second table and grid.
                 nID = set_volume.Select(femap.zDataType.FT_VOLUME, True, _
                                                      "Please select volume to apply boundary conditions to")
+                If nID = femap.zReturnCode.FE_CANCEL Then Exit Select
                 If nID = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
@@ -78,6 +81,7 @@ Partial Public Class Form1
                 ' Same steps as the solid case. Here element IDs go into the third table and grid.
                 nID = set_element.Select(femap.zDataType.FT_ELEM, True, _
                                                      "Please select element to apply boundary conditions to")
+                If nID = femap.zReturnCode.FE_CANCEL Then Exit Select
                 If nID = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
@@ -255,6 +259,7 @@ Handles DataGridView_velocity_1.DataError
 ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_velocity_1.EditingControlShowing
         ' The grid creates or reuses the editing control each time a cell enters edit mode. The
         ' key filter is therefore attached here, at that moment, and not to the grid itself.
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 #End Region
@@ -293,6 +298,7 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_velo
 
     Private Sub DataGridView_velocity_2_EditingControlShowing(ByVal sender As Object, _
           ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_velocity_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 
@@ -329,6 +335,7 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_velo
 
     Private Sub DataGridView_velocity_3_EditingControlShowing(ByVal sender As Object, _
     ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_velocity_3.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 
@@ -367,6 +374,7 @@ Handles DataGridView_pressure_1.DataError
 
     Private Sub DataGridView_pressure_1_EditingControlShowing(ByVal sender As Object, _
 ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_pressure_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 #End Region
@@ -399,6 +407,7 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_pres
 
     Private Sub DataGridView_pressure_2_EditingControlShowing(ByVal sender As Object, _
           ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_pressure_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 
@@ -432,6 +441,7 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_pres
 
     Private Sub DataGridView_pressure_3_EditingControlShowing(ByVal sender As Object, _
     ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_pressure_3.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 
@@ -470,6 +480,7 @@ Handles DataGridView_temperature_1.DataError
 
     Private Sub DataGridView_temperature_1_EditingControlShowing(ByVal sender As Object, _
 ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_temperature_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 #End Region
@@ -502,6 +513,7 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_temp
 
     Private Sub DataGridView_temperature_2_EditingControlShowing(ByVal sender As Object, _
           ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_temperature_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 
@@ -535,6 +547,7 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_temp
 
     Private Sub DataGridView_temperature_3_EditingControlShowing(ByVal sender As Object, _
     ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_temperature_3.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 
@@ -573,6 +586,7 @@ Handles DataGridView_turbulence_1.DataError
 
     Private Sub DataGridView_turbulence_1_EditingControlShowing(ByVal sender As Object, _
 ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turbulence_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 #End Region
@@ -605,6 +619,7 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
 
     Private Sub DataGridView_turbulence_2_EditingControlShowing(ByVal sender As Object, _
           ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turbulence_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 
@@ -638,6 +653,7 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
 
     Private Sub DataGridView_turbulence_3_EditingControlShowing(ByVal sender As Object, _
     ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turbulence_3.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf Me.NumericValuesOnly
     End Sub
 
@@ -652,7 +668,7 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
     ''' </summary>
     Private Sub TextBox_velocity_1_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) _
                                                         Handles TextBox_velocity_1.Validating
-        ' IsNumeric is checked before Val, so the range test below only ever sees text that parses
+        ' IsNumeric is checked before CDbl, so the range test below only ever sees text that parses
         ' as a number.
         If Not IsNumeric(Me.TextBox_velocity_1.Text) Then
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
@@ -664,11 +680,11 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
             Exit Sub
         End If
 
-        ' Both bounds are inclusive. For example, 9.99E+30 is accepted, while 1E+31 gives Val =
+        ' Both bounds are inclusive. For example, 9.99E+30 is accepted, while 1E+31 gives CDbl =
         ' 1E+31, which is greater than 9.99E+30 and is rejected. Both sides of Or are always
-        ' evaluated, which only costs a second Val call.
-        If Val(Me.TextBox_velocity_1.Text) < -9.99E+30 Or
-            Val(Me.TextBox_velocity_1.Text) > 9.99E+30 Then
+        ' evaluated, which only costs a second CDbl call.
+        If CDbl(Me.TextBox_velocity_1.Text) < -9.99E+30 Or
+            CDbl(Me.TextBox_velocity_1.Text) > 9.99E+30 Then
             ' The message echoes the text as typed, not the parsed value.
             MsgBox("Specified value " & Me.TextBox_velocity_1.Text _
                 & " is not within allowable range ( -9.99E+30 to 9.99E+30 )",
@@ -690,8 +706,8 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
             Exit Sub
         End If
 
-        If Val(Me.TextBox_velocity_2.Text) < -9.99E+30 Or
-            Val(Me.TextBox_velocity_2.Text) > 9.99E+30 Then
+        If CDbl(Me.TextBox_velocity_2.Text) < -9.99E+30 Or
+            CDbl(Me.TextBox_velocity_2.Text) > 9.99E+30 Then
             MsgBox("Specified value " & Me.TextBox_velocity_2.Text _
                 & " is not within allowable range ( -9.99E+30 to 9.99E+30 )",
                 MsgBoxStyle.Critical, "Error")
@@ -713,8 +729,8 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
             Exit Sub
         End If
 
-        If Val(Me.TextBox_velocity_3.Text) < -9.99E+30 Or
-            Val(Me.TextBox_velocity_3.Text) > 9.99E+30 Then
+        If CDbl(Me.TextBox_velocity_3.Text) < -9.99E+30 Or
+            CDbl(Me.TextBox_velocity_3.Text) > 9.99E+30 Then
             MsgBox("Specified value " & Me.TextBox_velocity_3.Text _
                 & " is not within allowable range ( -9.99E+30 to 9.99E+30 )",
                 MsgBoxStyle.Critical, "Error")
@@ -740,8 +756,8 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
             Exit Sub
         End If
 
-        If Val(Me.TextBox_pressure_1.Text) < -9.99E+30 Or
-            Val(Me.TextBox_pressure_1.Text) > 9.99E+30 Then
+        If CDbl(Me.TextBox_pressure_1.Text) < -9.99E+30 Or
+            CDbl(Me.TextBox_pressure_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " & Me.TextBox_pressure_1.Text _
                 & " is not within allowable range ( -9.99E+30 to 9.99E+30 )",
                 MsgBoxStyle.Critical, "Error")
@@ -765,8 +781,8 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
             Exit Sub
         End If
 
-        If Val(Me.TextBox_temperature_1.Text) < -9.99E+30 Or
-            Val(Me.TextBox_temperature_1.Text) > 9.99E+30 Then
+        If CDbl(Me.TextBox_temperature_1.Text) < -9.99E+30 Or
+            CDbl(Me.TextBox_temperature_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " & Me.TextBox_temperature_1.Text _
                 & " is not within allowable range ( -9.99E+30 to 9.99E+30 )",
                 MsgBoxStyle.Critical, "Error")
@@ -790,8 +806,8 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
             Exit Sub
         End If
 
-        If Val(Me.TextBox_turbulence_1.Text) < -9.99E+30 Or
-            Val(Me.TextBox_turbulence_1.Text) > 9.99E+30 Then
+        If CDbl(Me.TextBox_turbulence_1.Text) < -9.99E+30 Or
+            CDbl(Me.TextBox_turbulence_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " & Me.TextBox_turbulence_1.Text _
                 & " is not within allowable range ( -9.99E+30 to 9.99E+30 )",
                 MsgBoxStyle.Critical, "Error")
@@ -812,8 +828,8 @@ ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turb
             Exit Sub
         End If
 
-        If Val(Me.TextBox_turbulence_2.Text) < -9.99E+30 Or
-            Val(Me.TextBox_turbulence_2.Text) > 9.99E+30 Then
+        If CDbl(Me.TextBox_turbulence_2.Text) < -9.99E+30 Or
+            CDbl(Me.TextBox_turbulence_2.Text) > 9.99E+30 Then
             MsgBox("Specified value " & Me.TextBox_turbulence_2.Text _
                 & " is not within allowable range ( -9.99E+30 to 9.99E+30 )",
                 MsgBoxStyle.Critical, "Error")

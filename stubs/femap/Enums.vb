@@ -2,6 +2,7 @@
 Public Enum zReturnCode
     FE_OK = -1
     FE_FAIL = 0
+    FE_CANCEL = 2
     FE_NOT_EXIST = 4
 End Enum
 

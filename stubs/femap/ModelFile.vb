@@ -64,11 +64,13 @@ Friend Module ModelFile
         Return "type" & entityType
     End Function
 
-    ' Plain prompt standing for FEMAP's pick dialog: the numbers typed on one line.
-    Function Prompt(title As String) As List(Of Integer)
+    ' Plain prompt standing for FEMAP's pick dialog: the numbers typed on one line. No line at
+    ' all (end of input) stands for a cancelled dialog.
+    Function Prompt(title As String, Optional ByRef cancelled As Boolean = False) As List(Of Integer)
         Console.WriteLine(title)
         Dim line = Console.In.ReadLine()
         Dim result As New List(Of Integer)
+        cancelled = line Is Nothing
         If line Is Nothing Then Return result
         For Each w In line.Split(New Char() {" "c, ","c, ";"c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
             Dim v As Integer

@@ -28,7 +28,10 @@ Public Class [Set]
         Dim tag = ModelFile.TagOf(entityTYPE)
         If ModelFile.Entities(tag).Count = 0 Then Return zReturnCode.FE_NOT_EXIST
         If clear Then Me.Clear()
-        For Each i In ModelFile.Prompt(title & " (" & tag & " IDs)")
+        Dim cancelled As Boolean
+        Dim picked = ModelFile.Prompt(title & " (" & tag & " IDs)", cancelled)
+        If cancelled Then Return zReturnCode.FE_CANCEL
+        For Each i In picked
             If ModelFile.Find(tag, i) IsNot Nothing Then ids.Add(i)
         Next
         CurrentID = 0
