@@ -746,7 +746,10 @@ Public Class Form1
                     ' front, still at position currentIndex.
                     sb_number.SelectedIndex = currentIndex - 1
 
-                    sb.Remove(currentIndex + 1)
+                    ' An entry added but never saved is not in sb.
+                    If currentIndex < sb.Count Then
+                        sb.Remove(currentIndex + 1)
+                    End If
 
                     ' Only deleting the last entry gives its number back, so the next Add reuses
                     ' it.
@@ -1205,6 +1208,7 @@ Public Class Form1
     Private Sub DataGridView_2d_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_2d_1.EditingControlShowing
         ' Attached each time the editing control appears, so typed characters pass through
         ' NumericValuesOnly.
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1222,6 +1226,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_2d_2_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_2d_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1257,6 +1262,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_3d_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_3d_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1292,6 +1298,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_3d_2_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_3d_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
