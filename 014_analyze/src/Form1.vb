@@ -264,10 +264,10 @@ Public Class Form1
             If MsgBoxResponse = MsgBoxResult.Yes Then
                 ' Shell returns without waiting here, so the .in file may not be written yet when
                 ' this handler ends.
-                Shell(IO.Path.Combine(MELVAREL_HOME, "femap", "transor.exe") & " -zalmeria", AppWinStyle.NormalFocus)
+                Shell(Chr(34) & IO.Path.Combine(MELVAREL_HOME, "femap", "transor.exe") & Chr(34) & " -zalmeria", AppWinStyle.NormalFocus)
             End If
         Else
-            Shell(IO.Path.Combine(MELVAREL_HOME, "femap", "transor.exe") & " -zalmeria", AppWinStyle.NormalFocus)
+            Shell(Chr(34) & IO.Path.Combine(MELVAREL_HOME, "femap", "transor.exe") & Chr(34) & " -zalmeria", AppWinStyle.NormalFocus)
         End If
 
     End Sub
@@ -457,7 +457,7 @@ Public Class Form1
 
         ' Passing True waits for the solver to exit, so the dialog stays blocked for the whole
         ' run.
-        Shell(zalmeria_exe & MEMT_all & zalmeria_dat, AppWinStyle.NormalFocus, True)
+        Shell(Chr(34) & zalmeria_exe.TrimEnd() & Chr(34) & " " & MEMT_all & zalmeria_dat, AppWinStyle.NormalFocus, True)
 
     End Sub
 
@@ -601,7 +601,7 @@ Public Class Form1
             If .ShowDialog = DialogResult.OK Then
                 path_name = myFolderBrowser.SelectedPath
                 ' Only the directory changes. The current model name is kept.
-                TextBox4.Text = path_name & "\" & model_name
+                TextBox4.Text = path_name & "\" & model_name & ".in"
             End If
         End With
     End Sub
