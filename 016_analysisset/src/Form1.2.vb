@@ -291,7 +291,7 @@ load_collapse:
 
     ''' <summary>
     ''' Only the displacement-based method enables CheckBox_melvarel_statics1. Text boxes 11 and 12 are
-    ''' disabled in every case here, and only CheckBox_melvarel_statics1_CheckedChanged enables them.
+    ''' disabled in every other case here; with the displacement-based method they follow the checkbox.
     ''' </summary>
     Private Sub ComboBox_melvarel_statics1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_melvarel_statics1.SelectedIndexChanged
         Select Case ComboBox_melvarel_statics1.SelectedIndex
@@ -308,8 +308,8 @@ load_collapse:
                 GroupBox_melvarel_statics3.Enabled = False
                 GroupBox_melvarel_statics4.Enabled = False
                 CheckBox_melvarel_statics1.Enabled = True
-                TextBox_melvarel_statics11.Enabled = False
-                TextBox_melvarel_statics12.Enabled = False
+                TextBox_melvarel_statics11.Enabled = (CheckBox_melvarel_statics1.CheckState = CheckState.Checked)
+                TextBox_melvarel_statics12.Enabled = (CheckBox_melvarel_statics1.CheckState = CheckState.Checked)
 
             Case 2 'pressure-displacement
                 GroupBox_melvarel_statics2.Enabled = False
