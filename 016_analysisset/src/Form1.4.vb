@@ -251,12 +251,14 @@ Partial Public Class Form1
         app_uD.WriteString(FlagVal_1)
         app_uD.WriteDouble(Val3)
         app_uD.WriteDouble(Val4)
-        ' A value other than "Default" goes through CInt before it is written as a string.
-        ' Example: "5.0" is stored as "5".
+        ' A numeric value goes through CInt before it is written as a string, and other text is
+        ' stored as "Default". Example: "5.0" is stored as "5".
         If FlagVal_2 = "Default" Then
             app_uD.WriteString(FlagVal_2)
-        Else
+        ElseIf IsNumeric(FlagVal_2) Then
             app_uD.WriteString(CInt(FlagVal_2))
+        Else
+            app_uD.WriteString("Default")
         End If
 
         Dim FlagVal_3, FlagVal_4, FlagVal_5, FlagVal_6, FlagVal_7, FlagVal_8 As String
@@ -283,8 +285,10 @@ Partial Public Class Form1
         app_uD.WriteString(FlagVal_3)
         If FlagVal_4 = "Default" Then
             app_uD.WriteString(FlagVal_4)
-        Else
+        ElseIf IsNumeric(FlagVal_4) Then
             app_uD.WriteString(CInt(FlagVal_4))
+        Else
+            app_uD.WriteString("Default")
         End If
         ' Unlike the combo above, this combo's text is written exactly as typed.
         app_uD.WriteString(FlagVal_5)
