@@ -309,6 +309,7 @@ Public Class Form1
 
         ' Indexes follow ComboBox4's items: 0 is Normal FSI with no switch, 1 is Fluid Only with
         ' -xf, and 2 is Structure Only with -xa. Any other index launches nothing.
+        Err.Clear()
         Select Case ComboBox4.SelectedIndex
             Case 0
                 ' With Wait set to True, Shell blocks this handler until adfsi.exe exits, so the
@@ -319,6 +320,9 @@ Public Class Form1
             Case 2
                 Call Shell(MELVAREL_FSI & "-xa " & MEMORY_STRING & MELVAREL_STRUCTURE, AppWinStyle.NormalFocus, True)
         End Select
+        If Err.Number <> 0 Then
+            MsgBox("Cannot start " & """" & MELVAREL_FSI.Trim() & """" & ": " & Err.Description, MsgBoxStyle.Critical, "Error")
+        End If
 
     End Sub
 
@@ -335,9 +339,15 @@ Public Class Form1
             ComboBox3.Enabled = True
             TextBox2.Enabled = True
             TextBox3.Enabled = True
+            If ComboBox1.Text = "Max. Memory for Solution" Then
+                MMAX = Val(TextBox2.Text)
+            Else
+                MMAX = 0
+            End If
+            Exit Sub
         End If
 
-        ' Whichever way the Automatic box is toggled, MMAX becomes 80% of physical RAM in the
+        ' When the Automatic box is ticked, MMAX becomes 80% of physical RAM in the
         ' ComboBox2 unit. For 16 GiB (17179869184 bytes) that is 13107.2 MB, which CULng rounds to
         ' 13107. In GB it is 12.8, which rounds to 13. The product 1024*1024*1024 is 1073741824,
         ' still inside Integer range.
