@@ -95,7 +95,7 @@ Partial Module MelvarelConnections
                 ElseIf feset = 8 Then
                     ' Only faces whose last hex digit is 0 are written, so 16 ("10") passes and 17
                     ' ("11") is skipped silently.
-                    If Right(Hex(face_type(i)), 1) = 0 Then
+                    If Right(Hex(face_type(i)), 1) = "0" Then
                         elem.Get(Badj_data(i))
 
                         rec_type = elem.Prop.type
