@@ -24,7 +24,7 @@ Partial Module MelvarelElement
             ' elem_id is a running count shared across calls, so the progress message fires every
             ' 1000 elements overall, not per property.
             elem_id = elem_id + 1
-            If Array.IndexOf(status, elem_id) > 0 Then
+            If Array.IndexOf(status, elem_id) >= 0 Then
                 App.feAppStatusUpdate(elem_id)
             End If
             If elem_id Mod 1000 = 0 Then
@@ -70,6 +70,7 @@ Partial Module MelvarelElement
 
             ' Update array of release DOF status
             j = 0
+            Array.Clear(iReleaseID, 0, iReleaseID.Length)
             For i = 0 To 11
                 ' Releases are stored twelve flags per element, and each set flag is written as
                 ' its one-based position. For example, element 2 with flags at offsets 27 and 33
@@ -78,7 +79,7 @@ Partial Module MelvarelElement
                     iReleaseID(j) = i + 1
                     j = j + 1
                 End If
-                If j > 6 Then Exit For
+                If j > 5 Then Exit For
             Next
 
             ' Elements with no released DOF get no end release table and are left out of the
@@ -86,7 +87,7 @@ Partial Module MelvarelElement
             If j = 0 Then Continue For
 
             ' Update array of element ID with release DOF status
-            releaseElement.Add(iElementID)
+            If Array.IndexOf(bolt_element.ToArray(), elem_entID(iElementID)) < 0 Then releaseElement.Add(iElementID)
 
             ' Output end release table
             w.WriteLine("ENDRELEASE NAME=" & elem_entID(iElementID) & " MOMENT1=" & iReleaseID(0) & " MOMENT2=" & iReleaseID(1) & " MOMENT3=" & iReleaseID(2) & " MOMENT4=" & iReleaseID(3) & ",")
@@ -122,7 +123,7 @@ Partial Module MelvarelElement
                         elem_nodes(iElementID * 20 + 0), _
                         elem_nodes(iElementID * 20 + 1))
                     elem_id = elem_id + 1
-                    If Array.IndexOf(status, elem_id) > 0 Then
+                    If Array.IndexOf(status, elem_id) >= 0 Then
                         App.feAppStatusUpdate(elem_id)
                     End If
                     If elem_id Mod 1000 = 0 Then
@@ -140,7 +141,7 @@ Partial Module MelvarelElement
                 w.WriteLine("EDATA GROUP=" & EG)
                 w.WriteLine("ENTRIES EL XO YO ZO XYZOSYSTEM")
                 For iElementID = 0 To numElem - 1
-                    If elem_orientID(iElementID) = 0 Then
+                    If elem_orientID(iElementID) = 0 AndAlso Array.IndexOf(bolt_element.ToArray(), elem_entID(iElementID)) < 0 Then
                         ' The e12 format writes scientific notation with twelve decimals in a
                         ' 21-character field.
                         w.WriteLine("{0,12:d}{1,21:e12}{2,21:e12}{3,21:e12}{4,9:s}", _
