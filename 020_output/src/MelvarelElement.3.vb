@@ -20,12 +20,12 @@ Partial Module MelvarelElement
                     relFlag(j) = (k + 1)
                     j += 1
                 End If
-                If j > 6 Then Exit For
+                If j > 5 Then Exit For
             Next k
             If j <> 0 Then
                 ' Keeps the array position, not the entity ID, so later lines can index the
                 ' per-element arrays.
-                rec.Add(i)
+                If Array.IndexOf(bolt_element.ToArray, elem_entID(i)) < 0 Then rec.Add(i)
                 MelvarelOutput.w.WriteLine("ENDRELEASE NAME=" & elem_entID(i) _
                                         & " MOMENT1=" & relFlag(0) _
                                         & " MOMENT2=" & relFlag(1) _
@@ -50,7 +50,7 @@ Partial Module MelvarelElement
                     ' elem_nodes has 20 slots per element; only the first two nodes are written.
                     MelvarelOutput.w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", elem_entID(i), elem_orientID(i), elem_nodes((i * 20) + 0), elem_nodes((i * 20) + 1))
                     elem_id = elem_id + 1
-                    If Array.IndexOf(status, elem_id) > 0 Then Call main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then Call main.App.feAppStatusUpdate(elem_id)
                     If (elem_id Mod 1000) = 0 Then Call main.App.feAppMessage(zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
                 End If
             Next
@@ -61,7 +61,7 @@ Partial Module MelvarelElement
                 For i = 0 To numElem - 1
                     ' elem_orient holds three components per element; element 4 reads positions 12
                     ' to 14.
-                    If elem_orientID(i) = 0 Then MelvarelOutput.w.WriteLine("{0,12:d}{1,21:e12}{2,21:e12}{3,21:e12}{4,9:s}", elem_entID(i), elem_orient(3 * i), elem_orient(3 * i + 1), elem_orient(3 * i + 2), "'GLOBAL'")
+                    If elem_orientID(i) = 0 AndAlso Array.IndexOf(bolt_element.ToArray, elem_entID(i)) < 0 Then MelvarelOutput.w.WriteLine("{0,12:d}{1,21:e12}{2,21:e12}{3,21:e12}{4,9:s}", elem_entID(i), elem_orient(3 * i), elem_orient(3 * i + 1), elem_orient(3 * i + 2), "'GLOBAL'")
                 Next
             End If
             MelvarelOutput.w.WriteLine("*")
