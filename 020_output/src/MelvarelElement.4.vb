@@ -10,7 +10,7 @@ Partial Module MelvarelElement
         ' The same CID value goes on every element row below.
         If prop.flagI(0) = 0 Then f = -1 Else f = prop.refcs
 
-        w.WriteLine("PSET-6DOF NAME=" & prop.ID & " K1=" & prop.pval(36) & " K1=" & prop.pval(36) & " K2=" & prop.pval(37) & " K3=" & prop.pval(38) & " K4=" & prop.pval(39) & " K5=" & prop.pval(40) & " K6=" & prop.pval(41) & ",")
+        w.WriteLine("PSET-6DOF NAME=" & prop.ID & " K1=" & prop.pval(36) & " K2=" & prop.pval(37) & " K3=" & prop.pval(38) & " K4=" & prop.pval(39) & " K5=" & prop.pval(40) & " K6=" & prop.pval(41) & ",")
         w.WriteLine("          NK1=" & prop.pval(60) & " NK2=" & prop.pval(61) & " NK3=" & prop.pval(62) & " NK4=" & prop.pval(63) & " NK5=" & prop.pval(64) & " NK6=" & prop.pval(65) & ",")
         w.WriteLine("          C1=" & prop.pval(42) & " C2=" & prop.pval(43) & " C3=" & prop.pval(44) & " C4=" & prop.pval(45) & " C5=" & prop.pval(46) & " C6=" & prop.pval(47))
         w.WriteLine("*")
@@ -24,7 +24,7 @@ Partial Module MelvarelElement
             w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elem_entID(i), elem_nodes(i * 20 + 0), 0, elem_nodes(i * 20 + 1), 0)
 
             elem_id += 1
-            If Array.IndexOf(status, elem_id) > 0 Then
+            If Array.IndexOf(status, elem_id) >= 0 Then
                 App.feAppStatusUpdate(elem_id)
             End If
             ' elem_id counts across calls, so the message appears at every 1000th element overall.
