@@ -27,7 +27,7 @@ Partial Module MelvarelElement
             If (nd_permBC(k * 6 + 0) = 1 And nd_permBC(k * 6 + 1) = 1 And nd_permBC(k * 6 + 2) = 1 And nd_permBC(k * 6 + 3) = 1 And nd_permBC(k * 6 + 4) = 1 And nd_permBC(k * 6 + 5) = 1) Then
                 ' When the first node is fixed in all six DOFs, only the second node is written,
                 ' and zeros fill the second node's fields.
-                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elem_entID(i), elem_nodes(i * 20 + 1), prop.flagI(2), "0", "0")
+                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elem_entID(i), elem_nodes(i * 20 + 1), prop.flagI(3), "0", "0")
             ElseIf (nd_permBC(l * 6 + 0) = 1 And nd_permBC(l * 6 + 1) = 1 And nd_permBC(l * 6 + 2) = 1 And nd_permBC(l * 6 + 3) = 1 And nd_permBC(l * 6 + 4) = 1 And nd_permBC(l * 6 + 5) = 1) Then
                 w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elem_entID(i), elem_nodes(i * 20 + 0), prop.flagI(2), "0", "0")
             Else
@@ -37,7 +37,7 @@ Partial Module MelvarelElement
             End If
 
             elem_id = elem_id + 1
-            If (Array.IndexOf(status, elem_id) > 0) Then
+            If (Array.IndexOf(status, elem_id) >= 0) Then
                 App.feAppStatusUpdate(CInt(elem_id))
             End If
 
@@ -92,7 +92,7 @@ Partial Module MelvarelElement
             w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elem_entID(i), elem_nodes(i * 20 + 0), prop.flagI(2), elem_nodes(i * 20 + 1), prop.flagI(3))
 
             elem_id = elem_id + 1
-            If (Array.IndexOf(status, elem_id) > 0) Then
+            If (Array.IndexOf(status, elem_id) >= 0) Then
                 App.feAppStatusUpdate(CInt(elem_id))
             End If
 
