@@ -63,7 +63,7 @@ Partial Module MelvarelElement
                     Next m
                     w.WriteLine("")
                     elem_id += 1
-                    If Array.IndexOf(status, elem_id) > 0 Then
+                    If Array.IndexOf(status, elem_id) >= 0 Then
                         App.feAppStatusUpdate(elem_id)
                     End If
                     ' elem_id is ByRef and keeps counting across properties, so this message
@@ -98,7 +98,7 @@ Partial Module MelvarelElement
                     Next m
                     w.WriteLine("")
                     elem_id += 1
-                    If Array.IndexOf(status, elem_id) > 0 Then
+                    If Array.IndexOf(status, elem_id) >= 0 Then
                         App.feAppStatusUpdate(elem_id)
                     End If
                     If elem_id Mod 1000 = 0 Then
@@ -117,7 +117,7 @@ Partial Module MelvarelElement
                     Next m
                     w.WriteLine("")
                     elem_id += 1
-                    If Array.IndexOf(status, elem_id) > 0 Then
+                    If Array.IndexOf(status, elem_id) >= 0 Then
                         App.feAppStatusUpdate(elem_id)
                     End If
                     If elem_id Mod 1000 = 0 Then
@@ -145,7 +145,7 @@ Partial Module MelvarelElement
                     Next m
                     w.WriteLine("")
                     elem_id += 1
-                    If Array.IndexOf(status, elem_id) > 0 Then
+                    If Array.IndexOf(status, elem_id) >= 0 Then
                         App.feAppStatusUpdate(elem_id)
                     End If
                     If elem_id Mod 1000 = 0 Then
@@ -160,14 +160,16 @@ Partial Module MelvarelElement
         End If
 
         matl.Get(prop.matlID)
-        If matl.type >= 1 And matl.type <= 4 Then
+        If (t1.Count + t2.Count + t5.Count + t6.Count) > 0 And matl.type >= 1 And matl.type <= 4 Then
             ' EG was already incremented, so EG - 1 refers to the group just written.
             w.WriteLine("EDATA GROUP=" & EG - 1)
             For i = 0 To numElem - 1
-                elem.Get(elem_entID(i))
-                ' This loop covers all numElem elements, including those skipped above. Each line
-                ' is the ID and material ID, then a tab and the material angle.
-                w.WriteLine("{0,12:d}{1,12:d}" + Chr(9) + "{2,12:e}", elem.ID, elem.Matl.ID, elem.MaterialAngle)
+                If t1.Contains(i) Or t2.Contains(i) Or t5.Contains(i) Or t6.Contains(i) Then
+                    elem.Get(elem_entID(i))
+                    ' Only elements written to the group above are listed. Each line
+                    ' is the ID and material ID, then a tab and the material angle.
+                    w.WriteLine("{0,12:d}{1,12:d}" + Chr(9) + "{2,12:e}", elem.ID, elem.Matl.ID, elem.MaterialAngle)
+                End If
             Next i
             w.WriteLine("*")
         End If
