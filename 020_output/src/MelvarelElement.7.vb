@@ -73,7 +73,7 @@ Partial Module MelvarelElement
                     w.WriteLine("")
                     ' elem_id is ByRef and counts elements across calls. The status bar updates
                     ' only when the count matches an entry of status.
-                    elem_id = elem_id + 1 : If Array.IndexOf(status, elem_id) > 0 Then App.feAppStatusUpdate(elem_id)
+                    elem_id = elem_id + 1 : If Array.IndexOf(status, elem_id) >= 0 Then App.feAppStatusUpdate(elem_id)
                     ' Prints a progress message once every 1000 elements.
                     If elem_id Mod 1000 = 0 Then App.feAppMessage(femap.zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
                 Next i
@@ -105,7 +105,7 @@ Partial Module MelvarelElement
                         w.Write("{0,12:d}", elem_nodes(j * 20 + anodes(k)))
                     Next k
                     w.WriteLine("")
-                    elem_id = elem_id + 1 : If Array.IndexOf(status, elem_id) > 0 Then App.feAppStatusUpdate(elem_id)
+                    elem_id = elem_id + 1 : If Array.IndexOf(status, elem_id) >= 0 Then App.feAppStatusUpdate(elem_id)
                     If elem_id Mod 1000 = 0 Then App.feAppMessage(femap.zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
                 Next i
                 prop_topo(prop_id.IndexOf(prop.ID), 3) = EG
@@ -120,7 +120,7 @@ Partial Module MelvarelElement
                         w.Write("{0,12:d}", elem_nodes(j * 20 + k))
                     Next k
                     w.WriteLine("")
-                    elem_id = elem_id + 1 : If Array.IndexOf(status, elem_id) > 0 Then App.feAppStatusUpdate(elem_id)
+                    elem_id = elem_id + 1 : If Array.IndexOf(status, elem_id) >= 0 Then App.feAppStatusUpdate(elem_id)
                     If elem_id Mod 1000 = 0 Then App.feAppMessage(femap.zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
                 Next i
                 prop_topo(prop_id.IndexOf(prop.ID), 4) = EG
@@ -144,7 +144,7 @@ Partial Module MelvarelElement
                         w.Write("{0,12:d}", elem_nodes(j * 20 + k))
                     Next k
                     w.WriteLine("")
-                    elem_id = elem_id + 1 : If Array.IndexOf(status, elem_id) > 0 Then App.feAppStatusUpdate(elem_id)
+                    elem_id = elem_id + 1 : If Array.IndexOf(status, elem_id) >= 0 Then App.feAppStatusUpdate(elem_id)
                     If elem_id Mod 1000 = 0 Then App.feAppMessage(femap.zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
                 Next i
                 prop_topo(prop_id.IndexOf(prop.ID), 5) = EG
@@ -198,14 +198,15 @@ Partial Module MelvarelElement
         '/* Write material angle */
         femMat.Get(prop.matlID)
         If (femMat.type >= 1) And (femMat.type <= 4) Then
-            If (femMat.type >= 1) And (femMat.type <= 4) Then
+            If aElem3.Count <> 0 Or aElem3T.Count <> 0 Or aElem4.Count <> 0 Or aElem4T.Count <> 0 Then
                 ' EG was already advanced, so EG - 1 is the group whose header was written above.
                 w.WriteLine("EDATA GROUP=" & EG - 1)
-                ' Loops over every element of numElem, including rigid-contact ones and topologies
-                ' left out of the groups.
+                ' Only elements written to the group above are listed.
                 For i = 0 To numElem - 1
-                    femElem.Get(elem_entID(i))
-                    w.WriteLine("{0,12:d}{1,12:d}" & vbTab & "{2,12:e}", femElem.ID, femElem.Matl.ID, femElem.MaterialAngle)
+                    If aElem3.Contains(i) Or aElem3T.Contains(i) Or aElem4.Contains(i) Or aElem4T.Contains(i) Then
+                        femElem.Get(elem_entID(i))
+                        w.WriteLine("{0,12:d}{1,12:d}" & vbTab & "{2,12:e}", femElem.ID, femElem.Matl.ID, femElem.MaterialAngle)
+                    End If
                 Next i
                 w.WriteLine("*")
             End If
