@@ -75,15 +75,15 @@ Partial Module MelvarelElement
                     If normal(0) <> 0 Then
                         w.WriteLine("{0,12:d},", elem_entID(j))
                         ' With normal_index = 1 this tests normal(0), so nodes are written in a
-                        ' node order whose normal points along +X, and reversed when the normal is
-                        ' -1.
-                        If normal(normal_index - 1) = 1 Then
+                        ' node order whose normal points along +X, and reversed when the normal
+                        ' points along -X.
+                        If normal(normal_index - 1) > 0 Then
                             For node_id = 0 To 2
                                 ' elem_nodes holds 20 slots per element, so element index 3 reads
                                 ' its nodes from slots 60 to 62.
                                 w.Write("{0,12:d}", elem_nodes(j * 20 + node_id))
                             Next
-                        ElseIf normal(normal_index - 1) = -1 Then
+                        ElseIf normal(normal_index - 1) < 0 Then
                             'turn element to use outer normal rhs
                             For node_id = 2 To 0 Step -1
                                 w.Write("{0,12:d}", elem_nodes(j * 20 + node_id))
@@ -102,7 +102,7 @@ Partial Module MelvarelElement
                     ' every element processed across calls.
                     elem_id += 1
                     ' The status bar is updated only at the element counts listed in status.
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     If elem_id Mod 1000 = 0 Then main.App.feAppMessage(zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
                 Next
 
@@ -120,13 +120,13 @@ Partial Module MelvarelElement
                     If normal(0) <> 0 Then
                         w.WriteLine("{0,12:d},", elem_entID(j))
                         ' The nodes are ordered in order to fit Melvarel's definition
-                        If normal(normal_index - 1) = 1 Then
+                        If normal(normal_index - 1) > 0 Then
                             For node_id = 0 To 5
                                 ' The mapping skips slot 3, so the corners come from slots 0 to 2
                                 ' and the midside nodes from slots 4 to 6.
                                 w.Write("{0,12:d}", elem_nodes(j * 20 + node_order(node_id)))
                             Next
-                        ElseIf normal(normal_index - 1) = -1 Then
+                        ElseIf normal(normal_index - 1) < 0 Then
                             'turn element to use outer normal rhs
                             For node_id = 2 To 0 Step -1
                                 ' Reversing the corners to 2, 1, 0 moves the edges, so the midside
@@ -148,7 +148,7 @@ Partial Module MelvarelElement
                     End If
                     normal = Nothing
                     elem_id += 1
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     If elem_id Mod 1000 = 0 Then main.App.feAppMessage(zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
                 Next
                 prop_topo(prop_id.IndexOf(prop.ID), 3) = EG
@@ -162,11 +162,11 @@ Partial Module MelvarelElement
                     myElem.GetFaceNormal(1, normal)
                     If normal(0) <> 0 Then
                         w.WriteLine("{0,12:d},", elem_entID(j))
-                        If normal(normal_index - 1) = 1 Then
+                        If normal(normal_index - 1) > 0 Then
                             For node_id = 0 To 3
                                 w.Write("{0,12:d}", elem_nodes(j * 20 + node_id))
                             Next
-                        ElseIf normal(normal_index - 1) = -1 Then
+                        ElseIf normal(normal_index - 1) < 0 Then
                             For node_id = 3 To 0 Step -1
                                 w.Write("{0,12:d}", elem_nodes(j * 20 + node_id))
                             Next
@@ -181,7 +181,7 @@ Partial Module MelvarelElement
                     End If
                     normal = Nothing
                     elem_id += 1
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     If elem_id Mod 1000 = 0 Then main.App.feAppMessage(zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
                 Next
 
@@ -196,7 +196,7 @@ Partial Module MelvarelElement
                     myElem.GetFaceNormal(1, normal)
                     If normal(0) <> 0 Then
                         w.WriteLine("{0,12:d},", elem_entID(j))
-                        If normal(normal_index - 1) = 1 Then
+                        If normal(normal_index - 1) > 0 Then
                             For node_id = 0 To 3
                                 w.Write("{0,12:d}", elem_nodes(j * 20 + node_id))
                             Next
@@ -206,7 +206,7 @@ Partial Module MelvarelElement
                             For node_id = 4 To 7
                                 w.Write("{0,12:d}", elem_nodes(j * 20 + node_id))
                             Next
-                        ElseIf normal(normal_index - 1) = -1 Then
+                        ElseIf normal(normal_index - 1) < 0 Then
                             ' With the corners reversed to 3, 2, 1, 0, the midside nodes follow
                             ' their edges: 3-2 uses slot 6, 2-1 slot 5, 1-0 slot 4 and 0-3 slot 7.
                             For node_id = 3 To 0 Step -1
@@ -228,7 +228,7 @@ Partial Module MelvarelElement
                     End If
                     normal = Nothing
                     elem_id += 1
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     If elem_id Mod 1000 = 0 Then main.App.feAppMessage(zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
                 Next
                 prop_topo(prop_id.IndexOf(prop.ID), 5) = EG
