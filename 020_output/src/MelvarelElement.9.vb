@@ -54,7 +54,7 @@ Partial Module MelvarelElement
         ' Topology 8 writes slots 4 to 7 before slots 0 to 3.
         corner_seq_wedge = {4, 5, 6, 7, 0, 1, 2, 3}
         '2nd order tet
-        quad_seq_tet = {0, 1, 2, 4, 8, 9, 10, 13, 14, 12}
+        quad_seq_tet = {0, 1, 2, 4, 8, 9, 10, 12, 13, 14}
         '2nd order wedge
         quad_seq_wedge = {4, 5, 6, 4, 0, 1, 2, 0, 16, 17, 18, 4, 8, 9, 10, 0, 12, 13, 14, 12}
         '2nd order hex
@@ -155,8 +155,8 @@ Partial Module MelvarelElement
                     'Update progress bar status
                     elem_id = elem_id + 1
                     ' elem_id keeps counting across properties. The status bar moves only when the
-                    ' new count matches an entry of status past its first.
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    ' new count matches an entry of status.
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     'Send message everytime 1000 elements are processed.
                     If (elem_id Mod 1000) = 0 Then
                         ' This message is raised at every multiple of 1000, counted across all
@@ -189,7 +189,7 @@ Partial Module MelvarelElement
                     w.WriteLine("")
                     'Update progress bar status
                     elem_id = elem_id + 1
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     'Send message everytime 1000 elements are processed.
                     If (elem_id Mod 1000) = 0 Then
                         App.feAppMessage(femap.zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
@@ -219,7 +219,7 @@ Partial Module MelvarelElement
                     w.WriteLine("")
                     'Update progress bar status
                     elem_id = elem_id + 1
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     'Send message everytime 1000 elements are processed.
                     If (elem_id Mod 1000) = 0 Then
                         App.feAppMessage(femap.zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
@@ -251,7 +251,7 @@ Partial Module MelvarelElement
                     w.WriteLine("")
                     'Update progress bar status
                     elem_id = elem_id + 1
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     'Send message everytime 1000 elements are processed.
                     If (elem_id Mod 1000) = 0 Then
                         App.feAppMessage(femap.zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
@@ -294,7 +294,7 @@ Partial Module MelvarelElement
                     w.WriteLine("")
                     'Update progress bar status
                     elem_id = elem_id + 1
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     'Send message everytime 1000 elements are processed.
                     If (elem_id Mod 1000) = 0 Then
                         App.feAppMessage(femap.zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
@@ -334,7 +334,7 @@ Partial Module MelvarelElement
                     w.WriteLine("")
                     'Update progress bar status
                     elem_id = elem_id + 1
-                    If Array.IndexOf(status, elem_id) > 0 Then main.App.feAppStatusUpdate(elem_id)
+                    If Array.IndexOf(status, elem_id) >= 0 Then main.App.feAppStatusUpdate(elem_id)
                     'Send message everytime 1000 elements are processed.
                     If (elem_id Mod 1000) = 0 Then
                         App.feAppMessage(femap.zMessageColor.FCM_NORMAL, "Processing Element " & elem_id & " ...")
@@ -354,7 +354,7 @@ Partial Module MelvarelElement
         'Define elementset and apply it to current femap group
         theMatl.Get(prop.matlID)
         'Define elementset material
-        If theMatl.type >= 1 And theMatl.type <= 4 Then
+        If theMatl.type >= 1 And theMatl.type <= 4 And ((tet_id.Count() <> 0) Or (quad_id.Count() <> 0) Or (tri_id.Count() <> 0) Or (penta_id.Count() <> 0) Or (wedge_id.Count() <> 0) Or (hex_id.Count() <> 0)) Then
             '----------------------------------------------------------------------
             w.WriteLine("ELEMENTSET NAME=" & elementset & " GROUP=" & EG - 1)
             ' The element set points at EG - 1 because EG was already advanced past the group just
