@@ -97,11 +97,12 @@ Module MelvarelInitialConditions
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
                                         ' A load counts as uniform only when both the node's
-                                        ' output system and the load's own system are global (0).
+                                        ' output system and the load's own system are global (0)
+                                        ' and its vector equals the first such load's vector.
                                         ' Such nodes go into one node set and share a single
                                         ' value. Any other node gets its own record in the
                                         ' per-node lists that are written further down.
-                                        If vload_mesh.CSys = 0 Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
                                             If [global] = True Then
                                                 ' The node set header is written once per
                                                 ' definition, on its first global load. [global] =
@@ -109,10 +110,10 @@ Module MelvarelInitialConditions
                                                 ' not been opened yet.
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
-                                                ' Only the first global load's vector is kept as the
+                                                ' The first global load's vector is kept as the
                                                 ' value for the whole node set. Later global loads
-                                                ' in this definition add their node IDs but not
-                                                ' their values.
+                                                ' in this definition with the same vector add only
+                                                ' their node IDs.
                                                 vload_csys = vload_mesh.vload
                                                 [global] = False
                                             End If
@@ -165,7 +166,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -206,7 +207,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -247,7 +248,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -288,7 +289,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -328,7 +329,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -365,29 +366,35 @@ Module MelvarelInitialConditions
                                 End If
                                 vload_csys = Nothing
                             Case 9 'temperature
-                                ' Every nodal temperature goes into the node set, with no
-                                ' coordinate-system check, and the first one's temperature stands
-                                ' for the whole set.
+                                ' Nodal temperatures equal to the first one go into the node set,
+                                ' with no coordinate-system check, and that temperature stands for
+                                ' the whole set. Other temperatures are written node by node.
                                 Do Until vload_def.NextLoad(vload_ntemp) = 0
                                     If [global] = True Then
                                         w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                         vload_csys = vload_ntemp.temp
                                         [global] = False
+                                    ElseIf vload_ntemp.temp <> vload_csys Then
+                                        node_ID_array.Add(vload_ntemp.ID)
+                                        temp_array.Add(vload_ntemp.temp)
+                                        Continue Do
                                     End If
                                     w.WriteLine("{0,12:d}", vload_ntemp.ID)
                                 Loop
-                                ' Unlike cases 3 to 8, this block is written with no check on
-                                ' whether any load was found, so nodeset advances once for every
-                                ' temperature definition.
-                                w.WriteLine("*")
+                                ' Like cases 3 to 8, this block is written only when a load was
+                                ' found, so nodeset advances only for a definition that opened a
+                                ' node set.
+                                If [global] = False Then
+                                    w.WriteLine("*")
+                                    w.WriteLine("INITIAL-CONDITION NAME=" & vload_def.ID)
+                                    w.WriteLine("*")
+                                    w.WriteLine("'TEMPERATURE' " & vload_csys)
+                                    w.WriteLine("*")
+                                    IDs.Add(vload_def.ID)
+                                    nodeset_array.Add(nodeset)
+                                    nodeset = nodeset + 1
+                                End If
                                 [global] = True
-                                w.WriteLine("INITIAL-CONDITION NAME=" & vload_def.ID)
-                                w.WriteLine("*")
-                                w.WriteLine("'TEMPERATURE' " & vload_csys)
-                                w.WriteLine("*")
-                                IDs.Add(vload_def.ID)
-                                nodeset_array.Add(nodeset)
-                                nodeset = nodeset + 1
                                 vload_csys = Nothing
                         End Select
                     Loop
