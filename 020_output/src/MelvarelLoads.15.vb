@@ -22,7 +22,7 @@ Partial Module MelvarelLoads
         app_elem.Get(load_mesh.meshID)
 
         ' Only the first face's normal is read, once per call. Only edge faces of plane-strain and
-        ' axisymmetric elements use it. Its x component, compared for exactly 1 or -1, picks
+        ' axisymmetric elements use it. The sign of its x component picks
         ' between two solver face numbers for triangle faces 3 and 4 and quad faces 3 and 5. For
         ' other edge faces both branches give the same number.
         app_elem.GetFaceNormal(1, face_normal)
@@ -67,26 +67,26 @@ Partial Module MelvarelLoads
                         End If
 
                     Case 3
-                        ePressure_id.Add(load_mesh.meshID)
-                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
-
                         If app_elem.type = femap.zElementType.FET_L_MEMBRANE Or app_elem.type = femap.zElementType.FET_P_MEMBRANE _
                              Or app_elem.type = femap.zElementType.FET_L_PLATE Or app_elem.type = femap.zElementType.FET_P_PLATE Then
                             ' Membrane and plate elements reject edge faces. Leaving here means
-                            ' this face gets no face number, load type, pressures or function. Its
-                            ' ID and group are already appended.
+                            ' this face gets no ID, group, face number, load type, pressures or
+                            ' function.
                             App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Pressure load is not supported on face " & load_mesh.FaceNumber & " of element " & app_elem.ID)
                             Exit Sub
                         End If
 
+                        ePressure_id.Add(load_mesh.meshID)
+                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
+
                         If app_elem.type = femap.zElementType.FET_L_PLANE_STRAIN Or app_elem.type = femap.zElementType.FET_P_PLANE_STRAIN _
                             Or app_elem.type = femap.zElementType.FET_L_AXISYM Or app_elem.type = femap.zElementType.FET_P_AXISYM Then
                             ' Plane-strain and axisymmetric edge faces always get load type 2. A
-                            ' face number is added only when the normal's x component is exactly 1
-                            ' or -1.
-                            If face_normal(0) = 1 Then
+                            ' face number is always added, chosen by the sign of the normal's x
+                            ' component.
+                            If face_normal(0) > 0 Then
                                 ePressure_face.Add(3)
-                            ElseIf face_normal(0) = -1 Then
+                            Else
                                 ePressure_face.Add(1)
                             End If
 
@@ -94,20 +94,20 @@ Partial Module MelvarelLoads
                         End If
 
                     Case 4
-                        ePressure_id.Add(load_mesh.meshID)
-                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
-
                         If app_elem.type = femap.zElementType.FET_L_MEMBRANE Or app_elem.type = femap.zElementType.FET_P_MEMBRANE _
                            Or app_elem.type = femap.zElementType.FET_L_PLATE Or app_elem.type = femap.zElementType.FET_P_PLATE Then
                             App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Pressure load is not supported on face " & load_mesh.FaceNumber & " of element " & app_elem.ID)
                             Exit Sub
                         End If
 
+                        ePressure_id.Add(load_mesh.meshID)
+                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
+
                         If app_elem.type = femap.zElementType.FET_L_PLANE_STRAIN Or app_elem.type = femap.zElementType.FET_P_PLANE_STRAIN _
                             Or app_elem.type = femap.zElementType.FET_L_AXISYM Or app_elem.type = femap.zElementType.FET_P_AXISYM Then
-                            If face_normal(0) = 1 Then
+                            If face_normal(0) > 0 Then
                                 ePressure_face.Add(1)
-                            ElseIf face_normal(0) = -1 Then
+                            Else
                                 ePressure_face.Add(3)
                             End If
 
@@ -115,20 +115,20 @@ Partial Module MelvarelLoads
                         End If
 
                     Case 5
-                        ePressure_id.Add(load_mesh.meshID)
-                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
-
                         If app_elem.type = femap.zElementType.FET_L_MEMBRANE Or app_elem.type = femap.zElementType.FET_P_MEMBRANE _
                          Or app_elem.type = femap.zElementType.FET_L_PLATE Or app_elem.type = femap.zElementType.FET_P_PLATE Then
                             App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Pressure load is not supported on face " & load_mesh.FaceNumber & " of element " & app_elem.ID)
                             Exit Sub
                         End If
 
+                        ePressure_id.Add(load_mesh.meshID)
+                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
+
                         If app_elem.type = femap.zElementType.FET_L_PLANE_STRAIN Or app_elem.type = femap.zElementType.FET_P_PLANE_STRAIN _
                             Or app_elem.type = femap.zElementType.FET_L_AXISYM Or app_elem.type = femap.zElementType.FET_P_AXISYM Then
-                            If face_normal(0) = 1 Then
+                            If face_normal(0) > 0 Then
                                 ePressure_face.Add(2)
-                            ElseIf face_normal(0) = -1 Then
+                            Else
                                 ePressure_face.Add(2)
                             End If
 
@@ -171,14 +171,14 @@ Partial Module MelvarelLoads
                         End If
 
                     Case 3
-                        ePressure_id.Add(load_mesh.meshID)
-                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
-
                         If app_elem.type = femap.zElementType.FET_L_MEMBRANE Or app_elem.type = femap.zElementType.FET_P_MEMBRANE _
                                 Or app_elem.type = femap.zElementType.FET_L_PLATE Or app_elem.type = femap.zElementType.FET_P_PLATE Then
                             App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Pressure load is not supported on face " & load_mesh.FaceNumber & " of element " & app_elem.ID)
                             Exit Sub
                         End If
+
+                        ePressure_id.Add(load_mesh.meshID)
+                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
 
                         If app_elem.type = femap.zElementType.FET_L_PLANE_STRAIN Or app_elem.type = femap.zElementType.FET_P_PLANE_STRAIN _
                             Or app_elem.type = femap.zElementType.FET_L_AXISYM Or app_elem.type = femap.zElementType.FET_P_AXISYM Then
@@ -186,9 +186,9 @@ Partial Module MelvarelLoads
                             ' Quad edge faces map by normal sign as follows. Face 3 gives 2 or -2,
                             ' face 5 gives -2 or 2, face 4 always gives -1, and face 6 always
                             ' gives 1.
-                            If face_normal(0) = 1 Then
+                            If face_normal(0) > 0 Then
                                 ePressure_face.Add(2)
-                            ElseIf face_normal(0) = -1 Then
+                            Else
                                 ePressure_face.Add(-2)
                             End If
 
@@ -196,21 +196,21 @@ Partial Module MelvarelLoads
                         End If
 
                     Case 4
-                        ePressure_id.Add(load_mesh.meshID)
-                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
-
                         If app_elem.type = femap.zElementType.FET_L_MEMBRANE Or app_elem.type = femap.zElementType.FET_P_MEMBRANE _
                         Or app_elem.type = femap.zElementType.FET_L_PLATE Or app_elem.type = femap.zElementType.FET_P_PLATE Then
                             App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Pressure load is not supported on face " & load_mesh.FaceNumber & " of element " & app_elem.ID)
                             Exit Sub
                         End If
 
+                        ePressure_id.Add(load_mesh.meshID)
+                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
+
                         If app_elem.type = femap.zElementType.FET_L_PLANE_STRAIN Or app_elem.type = femap.zElementType.FET_P_PLANE_STRAIN _
                             Or app_elem.type = femap.zElementType.FET_L_AXISYM Or app_elem.type = femap.zElementType.FET_P_AXISYM Then
 
-                            If face_normal(0) = 1 Then
+                            If face_normal(0) > 0 Then
                                 ePressure_face.Add(-1)
-                            ElseIf face_normal(0) = -1 Then
+                            Else
                                 ePressure_face.Add(-1)
                             End If
 
@@ -218,20 +218,20 @@ Partial Module MelvarelLoads
                         End If
 
                     Case 5
-                        ePressure_id.Add(load_mesh.meshID)
-                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
-
                         If app_elem.type = femap.zElementType.FET_L_MEMBRANE Or app_elem.type = femap.zElementType.FET_P_MEMBRANE _
                         Or app_elem.type = femap.zElementType.FET_L_PLATE Or app_elem.type = femap.zElementType.FET_P_PLATE Then
                             App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Pressure load is not supported on face " & load_mesh.FaceNumber & " of element " & app_elem.ID)
                             Exit Sub
                         End If
 
+                        ePressure_id.Add(load_mesh.meshID)
+                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
+
                         If app_elem.type = femap.zElementType.FET_L_PLANE_STRAIN Or app_elem.type = femap.zElementType.FET_P_PLANE_STRAIN _
                             Or app_elem.type = femap.zElementType.FET_L_AXISYM Or app_elem.type = femap.zElementType.FET_P_AXISYM Then
-                            If face_normal(0) = 1 Then
+                            If face_normal(0) > 0 Then
                                 ePressure_face.Add(-2)
-                            ElseIf face_normal(0) = -1 Then
+                            Else
                                 ePressure_face.Add(2)
                             End If
 
@@ -239,20 +239,20 @@ Partial Module MelvarelLoads
                         End If
 
                     Case 6
-                        ePressure_id.Add(load_mesh.meshID)
-                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
-
                         If app_elem.type = femap.zElementType.FET_L_MEMBRANE Or app_elem.type = femap.zElementType.FET_P_MEMBRANE _
                         Or app_elem.type = femap.zElementType.FET_L_PLATE Or app_elem.type = femap.zElementType.FET_P_PLATE Then
                             App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Pressure load is not supported on face " & load_mesh.FaceNumber & " of element " & app_elem.ID)
                             Exit Sub
                         End If
 
+                        ePressure_id.Add(load_mesh.meshID)
+                        ePressure_group.Add(prop_topo(prop_id.IndexOf(app_elem.propID), app_elem.topology))
+
                         If app_elem.type = femap.zElementType.FET_L_PLANE_STRAIN Or app_elem.type = femap.zElementType.FET_P_PLANE_STRAIN _
                             Or app_elem.type = femap.zElementType.FET_L_AXISYM Or app_elem.type = femap.zElementType.FET_P_AXISYM Then
-                            If face_normal(0) = 1 Then
+                            If face_normal(0) > 0 Then
                                 ePressure_face.Add(1)
-                            ElseIf face_normal(0) = -1 Then
+                            Else
                                 ePressure_face.Add(1)
                             End If
 
@@ -284,9 +284,10 @@ Partial Module MelvarelLoads
                 ePressure_face.Add(order_4_face((load_mesh.FaceNumber) - 1))
 
             Case Else
-                ' An unsupported topology is reported without leaving the sub. The corner
-                ' pressures and function below are still appended for this face.
+                ' An unsupported topology is reported and the sub is left. The corner
+                ' pressures and function below are not appended for this face.
                 App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Pressure load is not supported on the topology of element " & app_elem.ID)
+                Exit Sub
 
         End Select
 
