@@ -89,6 +89,11 @@ Partial Module MelvarelLoads
                     topoual = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
                     feElem.GetFaceNormal(1, nface)
                     sortface = feElem.Prop().type
+                    new_edgeset_to_nodeset_triangle(0) = 2
+                    new_edgeset_to_nodeset_triangle(1) = -1
+                    new_edgeset_to_nodeset_triangle(2) = -2
+                    new_edgeset_to_nodeset_quad(0) = 2
+                    new_edgeset_to_nodeset_quad(2) = -2
                     ' For property types 19, 20, 23 and 24 the edge numbers depend on face 1's
                     ' normal: one numbering when its first component is exactly -1, another
                     ' otherwise. Other types keep the default tables.
