@@ -197,7 +197,11 @@ Partial Module MelvarelMaterials
                 w.WriteLine("         TREF=" & gask.RefTemp & " DENSITY=" & gask.Density & " YIELD-CURVE=" & mat_fval(0) & ",")
                 w.WriteLine("         G-G=" & mat_mval(3) & " E-G=" & mat_mval(0) & ",")
                 w.WriteLine("         E-INPLANE=" & gask.Ex & " NU-INPLANE=" & gask.Nuxy & " ALPHA-INPLANE=" & gask.Alphaxx & ",")
-                w.WriteLine("         NPOINTS=" & tabid)
+                Dim npoints As Integer = 0
+                For i = 1 To 10
+                    If (mat_fval(i) > 0) Then npoints = npoints + 1
+                Next
+                w.WriteLine("         NPOINTS=" & npoints)
 
                 ' The list starts at 1 because slot 0 is already given as YIELD-CURVE. Only IDs
                 ' above 0 are listed.
