@@ -156,7 +156,7 @@ Module MelvarelMaterials
                     'Constant Young's modulus and Poisson's ratio
                     'write as MATERIAL ELASTIC
                     MelvarelOutput.w.WriteLine("* " & mat.title)
-                    MelvarelOutput.w.WriteLine("MATERIAL ELASTIC NAME=" & mat.ID & " E=" & mat_mval(0) & " NU=" & mat_mval(6) & " DENSITY=" & mat_mval(49) _
+                    MelvarelOutput.w.WriteLine("MATERIAL ELASTIC NAME=" & mat.ID & " E=" & young & " NU=" & mat_mval(6) & " DENSITY=" & mat_mval(49) _
                         & " ALPHA=" & mat_mval(36) & ",")
                     MelvarelOutput.w.WriteLine("         MDESCRIP='" & mat.title & "'")
                     MelvarelOutput.w.WriteLine("*")
@@ -213,10 +213,10 @@ Module MelvarelMaterials
                         MelvarelOutput.w.WriteLine("* " & mat.title)
                         ' mat_ival(3) indexes mat_ival_shden, so only values 0 to 2 are valid. Any
                         ' other value throws.
-                        MelvarelOutput.w.WriteLine("MATERIAL PLASTIC-BILINEAR NAME=" & mat.ID & " HARDENING=" & mat_ival_shden(mat_ival(3)) & " E=" & mat_mval(0) & " NU=" & mat_mval(6) & ",")
+                        MelvarelOutput.w.WriteLine("MATERIAL PLASTIC-BILINEAR NAME=" & mat.ID & " HARDENING=" & mat_ival_shden(mat_ival(3)) & " E=" & young & " NU=" & mat_mval(6) & ",")
                         ' ET is computed as E*H/(E+H), with H taken from mat_mval(84). For
                         ' example, E=200000 and H=2000 give ET of about 1980.2.
-                        MelvarelOutput.w.WriteLine("     YIELD=" & mat_mval(85) & " ET=" & mat_mval(0) * mat_mval(84) / (mat_mval(0) + mat_mval(84)) & " DENSITY=" & mat_mval(49) & " ALPHA=" & mat_mval(36) & " TREF=" & mat_mval(51) & ",")
+                        MelvarelOutput.w.WriteLine("     YIELD=" & mat_mval(85) & " ET=" & young * mat_mval(84) / (young + mat_mval(84)) & " DENSITY=" & mat_mval(49) & " ALPHA=" & mat_mval(36) & " TREF=" & mat_mval(51) & ",")
                         MelvarelOutput.w.WriteLine("     MDESCRIP='" & mat.title & "'")
                         MelvarelOutput.w.WriteLine("*")
                     Else
@@ -267,7 +267,7 @@ Module MelvarelMaterials
                                     mat_ival(3) = 0
                                 End If
                                 MelvarelOutput.w.WriteLine("* " & mat.title)
-                                MelvarelOutput.w.WriteLine("MATERIAL PLASTIC-MULTILINEAR NAME=" & mat.ID & " HARDENING=" & mat_ival_shden(mat_ival(3)) & " E=" & mat_mval(0) & " NU=" & mat_mval(6) & ",")
+                                MelvarelOutput.w.WriteLine("MATERIAL PLASTIC-MULTILINEAR NAME=" & mat.ID & " HARDENING=" & mat_ival_shden(mat_ival(3)) & " E=" & young & " NU=" & mat_mval(6) & ",")
                                 MelvarelOutput.w.WriteLine("     DENSITY=" & mat_mval(49) & " ALPHA=" & mat_mval(36) & " TREF=" & mat_mval(51) & ",")
                                 MelvarelOutput.w.WriteLine("     DCURVE=" & fi & " MDESCRIP=" & "'" & mat.title & "'")
                                 MelvarelOutput.w.WriteLine("*")
@@ -288,8 +288,8 @@ Module MelvarelMaterials
                 Else
 
                     MelvarelOutput.w.WriteLine("* " & mat.title)
-                    MelvarelOutput.w.WriteLine("MATERIAL PLASTIC-BILINEAR NAME=" & mat.ID & " HARDENING=" & mat_ival_shden(mat_ival(3)) & " E=" & mat_mval(0) & " NU=" & mat_mval(6) & ",")
-                    MelvarelOutput.w.WriteLine("     YIELD=" & mat_mval(85) & " ET=" & mat_mval(0) * mat_mval(84) / (mat_mval(0) + mat_mval(84)) & " DENSITY=" & mat_mval(49) & " ALPHA=" & mat_mval(36) & " TREF=" & mat_mval(51) & ",")
+                    MelvarelOutput.w.WriteLine("MATERIAL PLASTIC-BILINEAR NAME=" & mat.ID & " HARDENING=" & mat_ival_shden(mat_ival(3)) & " E=" & young & " NU=" & mat_mval(6) & ",")
+                    MelvarelOutput.w.WriteLine("     YIELD=" & mat_mval(85) & " ET=" & young * mat_mval(84) / (young + mat_mval(84)) & " DENSITY=" & mat_mval(49) & " ALPHA=" & mat_mval(36) & " TREF=" & mat_mval(51) & ",")
                     MelvarelOutput.w.WriteLine("     MDESCRIP='" & mat.title & "'")
                     MelvarelOutput.w.WriteLine("*")
                 End If
