@@ -901,8 +901,8 @@ Partial Module MelvarelMaterials
                 MelvarelOutput.w.Write("{0,20:e12}" & vbTab, a(i))
                 MelvarelOutput.w.WriteLine("{0,20:e12}" & vbTab & "{1,20:e12}" & vbTab & "{2,20:e12},", m_e_1, m_e_2, m_e_3)
                 MelvarelOutput.w.WriteLine("                        {0,20:e12}" & vbTab & "{1,20:e12}" & vbTab & "{2,20:e12},", m_nu_12, m_nu_13, m_nu_23)
-                ' Shear columns in each row are written in the order G12, G23, G13.
-                MelvarelOutput.w.WriteLine("                        {0,20:e12}" & vbTab & "{1,20:e12}" & vbTab & "{2,20:e12},", m_g_12, m_g_23, m_g_13)
+                ' Shear columns in each row are written in the order G12, G13, G23.
+                MelvarelOutput.w.WriteLine("                        {0,20:e12}" & vbTab & "{1,20:e12}" & vbTab & "{2,20:e12},", m_g_12, m_g_13, m_g_23)
                 ' As in the header lines, each line of an entry ends with a comma except the last.
                 MelvarelOutput.w.WriteLine("                        {0,20:e12}" & vbTab & "{1,20:e12}" & vbTab & "{2,20:e12}", m_alfa_1, m_alfa_2, m_alfa_3)
             Next
