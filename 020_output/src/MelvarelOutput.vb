@@ -41,6 +41,7 @@ Module MelvarelOutput
         Catch ex As System.Exception
             App.feAppMessage(zMessageColor.FCM_ERROR, "Cannot write to '" & model_name & ".in" & "'" & " file under " & "'" & path_name & "'")
             MsgBox("Cannot write to '" & model_name & ".in" & "'" & " file under " & "'" & path_name & "'", MsgBoxStyle.Critical, "Error")
+            fs.Close()
             Exit Sub
         End Try
 
@@ -187,6 +188,7 @@ Module MelvarelOutput
         Do While bcset.Next
             If bcset.ID = bcset.Active Then
                 bcset.Expand()
+                Exit Do
             End If
         Loop
         'Processing Node
@@ -209,12 +211,14 @@ Module MelvarelOutput
                     MsgBox("2D model is in XZ plane which is not supported", MsgBoxStyle.Critical, "Error")
                     App.feAppMessage(zMessageColor.FCM_ERROR, "2D model is in XZ plane which is not supported")
                     w.Flush()
+                    bcset.Compress()
                     Exit Sub
                 End If
                 If normal(2) <> 0 Then
                     MsgBox("2D model is in XY plane which is not supported", MsgBoxStyle.Critical, "Error")
                     App.feAppMessage(zMessageColor.FCM_ERROR, "2D model is in XY plane which is not supported")
                     w.Flush()
+                    bcset.Compress()
                     Exit Sub
                 End If
             End If
@@ -251,7 +255,7 @@ Module MelvarelOutput
             ' Nodes with a non-zero output system are collected for the DOF-SYSTEM block written
             ' after the loads.
             If node_outcsys(i_NodeIndex) > 0 Then active_nodes.Add(p_node_array(i_NodeIndex))
-            If Array.IndexOf(i_PercentageIndex, i_NodeIndex) > 0 Then
+            If Array.IndexOf(i_PercentageIndex, i_NodeIndex) >= 0 Then
                 App.feAppStatusUpdate(i_NodeIndex)
             End If
             node_c += 1
@@ -624,7 +628,7 @@ Module MelvarelOutput
                             ' so element i's nodes start at 20*i, e.g. i=3 reads slots 60 and 61.
                             w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", p_element_array(element_i), p_element_orientinc_array(element_i), p_element_plotid(0 + element_i * 20), p_element_plotid(1 + element_i * 20))
                             element_c += 1
-                            If Array.IndexOf(i_PercentageIndex, element_c) > 0 Then
+                            If Array.IndexOf(i_PercentageIndex, element_c) >= 0 Then
                                 App.feAppStatusUpdate(element_c)
                             End If
 
@@ -854,7 +858,7 @@ Module MelvarelOutput
                     connectDofs = Nothing
                 End If
                 element_c += 1
-                If Array.IndexOf(i_PercentageIndex, element_c) > 0 Then
+                If Array.IndexOf(i_PercentageIndex, element_c) >= 0 Then
                     App.feAppStatusUpdate(element_c)
                 End If
                 If element_c Mod 1000 = 0 Then
