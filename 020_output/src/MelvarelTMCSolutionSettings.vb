@@ -53,6 +53,7 @@ Module MelvarelTMCSolutionSettings
 
         ud_tmc_set = myModel.feUserData
         title = ud_tmc_set.GetTitle("tmc_set")
+        If title <> femap.zReturnCode.FE_OK Then Exit Sub
 
         ud_tmc_set.ReadString(tmc_model)
         ud_tmc_set.ReadString(tmc_analysis)
