@@ -134,7 +134,7 @@ Partial Module MelvarelConnections
                             ' Only entries whose value ends in hexadecimal digit 0 are written,
                             ' that is, multiples of 16 (32 gives "20" and passes, 33 gives "21"
                             ' and fails). Any other entry is skipped with no message.
-                            If (Microsoft.VisualBasic.Right(Hex(xyz_array(i)), 1) = 0) Then
+                            If (Microsoft.VisualBasic.Right(Hex(xyz_array(i)), 1) = "0") Then
                                 elem.Get(ent(i))
                                 Select Case elem.Prop.type
                                     Case 13, 14
@@ -438,7 +438,7 @@ Partial Module MelvarelConnections
                     Case 8
                         ' Same filter as the face set branch: only values whose last hexadecimal
                         ' digit is 0 are written, and all others are skipped silently.
-                        If (Microsoft.VisualBasic.Right(Hex(xyz_array(i)), 1) = 0) Then
+                        If (Microsoft.VisualBasic.Right(Hex(xyz_array(i)), 1) = "0") Then
                             elem.Get(ent(i))
                             ' In the element branch, fcs(i) is the face number itself. Nodes are
                             ' written in the order returned, with no flip.
