@@ -33,7 +33,7 @@ Partial Module MelvarelElement
             ' elem_id is ByRef so numbering carries on across element groups. The status and
             ' progress checks use the updated count.
             elem_id += 1
-            If Array.IndexOf(status, elem_id) > 0 Then
+            If Array.IndexOf(status, elem_id) >= 0 Then
                 App.feAppStatusUpdate(elem_id)
             End If
             If (elem_id Mod 1000 = 0) Then
@@ -51,7 +51,7 @@ Partial Module MelvarelElement
             w.WriteLine("{0,12:d}{1,21:e12}{2,21:e12}{3,21:e12},", elem_nodes(i * 20 + 0), prop.pval(0), prop.pval(7), prop.pval(14))
             w.WriteLine("{0,12:d}{1,21:e12}{2,21:e12}{3,21:e12}", "", prop.pval(21), prop.pval(28), prop.pval(35))
             elem_id += 1
-            If Array.IndexOf(status, elem_id) > 0 Then
+            If Array.IndexOf(status, elem_id) >= 0 Then
                 App.feAppStatusUpdate(elem_id)
             End If
             If (elem_id Mod 1000 = 0) Then
