@@ -235,9 +235,9 @@ Partial Module MelvarelLoads
                     Case Else
                         App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Pressure load is not supported on the topology of element " & elem.ID)
                 End Select
-                ' Stores load(0) + 1, the same offset used for load_pressure_func below. For
-                ' example, load(0) = 4 stores 5.
-                ePressure_func.Add(load(0) + 1) 'OK
+                ' Stores load(0) + 1, the same offset used for load_pressure_func below, for a
+                ' load that added a row above. For example, load(0) = 4 stores 5.
+                If ePressure_func.Count < ePressure_id.Count Then ePressure_func.Add(load(0) + 1) 'OK
                 id = load(0)
                 constant = True
             End If
