@@ -211,6 +211,17 @@ Public Class MelvarelOutputTests
         Assert.Contains("MATERIAL ELASTIC NAME=1 E=200000 NU=0.25 DENSITY=0 ALPHA=0,", r.Lines)
     End Sub
 
+    ' A bilinear plastic material given by its shear modulus: E and ET from E = 2 G (1 + nu).
+    <Fact>
+    Public Sub PlasticMaterialWithShearModulusOnlyGetsItsYoungsModulus()
+        Dim mmat = Enumerable.Repeat("0", 86).ToArray()
+        mmat(3) = "80000" : mmat(6) = "0.25" : mmat(84) = "2000" : mmat(85) = "250"
+        Dim r = Translate(M1.Replace("mmat=""200000 0 0 0 0 0 0.3""", "imat=""0 0 3 0 0 0"" mmat=""" & String.Join(" ", mmat) & """"), "bilinear")
+        Dim i = Array.IndexOf(r.Lines, "MATERIAL PLASTIC-BILINEAR NAME=1 HARDENING=ISOTROPIC E=200000 NU=0.25,")
+        Assert.True(i >= 0)
+        Assert.StartsWith("     YIELD=250 ET=1980.198", r.Lines(i + 1))
+    End Sub
+
     ' An 8-node brick: a THREEDSOLID group, its nodes written top face first.
     <Fact>
     Public Sub SolidBrickWritesThreeDSolidGroup()
@@ -265,6 +276,32 @@ Public Class MelvarelOutputTests
             "SET-INITCONDITION NODE-SET", "*", "2 3", "*")
         Assert.DoesNotContain("APPLY VELOCITIES", r.Lines)
         Assert.Contains("Initial Condition Set 2 Translated.", r.Messages)
+    End Sub
+
+    ' Initial displacements and temperatures that differ from node to node: the first value's
+    ' nodes share a node set, the others are written node by node. A temperature definition
+    ' with no nodal temperatures writes no condition.
+    <Fact>
+    Public Sub InitialConditionsWriteDifferingValuesNodeByNode()
+        Dim xml = M1 & "<userdata title=""initial_load_set""><L>2</L></userdata><loadset ID=""2"" />" &
+            "<loaddefinition ID=""3"" setID=""2"" loadType=""3"" />" &
+            "<loadmesh ID=""1"" setID=""2"" LoadDefinitionID=""3"" meshID=""1"" type=""3"" x=""1"" XOn=""1"" />" &
+            "<loadmesh ID=""2"" setID=""2"" LoadDefinitionID=""3"" meshID=""2"" type=""3"" x=""2"" XOn=""1"" />" &
+            "<loaddefinition ID=""4"" setID=""2"" loadType=""9"" />" &
+            "<loadntemp ID=""1"" setID=""2"" LoadDefinitionID=""4"" temp=""20"" />" &
+            "<loadntemp ID=""2"" setID=""2"" LoadDefinitionID=""4"" temp=""30"" />" &
+            "<loaddefinition ID=""5"" setID=""2"" loadType=""9"" />"
+        Dim r = Translate(xml, "icdiff")
+        AssertInOrder(r.Lines, "NODESET NAME=1 OPTION=NODE", "*", "           1", "*",
+            "INITIAL-CONDITION NAME=3", "*", "'X-TRANSLATION' 1", "*",
+            "NODESET NAME=2 OPTION=NODE", "           1", "*",
+            "INITIAL-CONDITION NAME=4", "*", "'TEMPERATURE' 20", "*",
+            "INITIAL DISPLACEMENTS", "*", String.Format("{0,12:d}{1,24:e12}{2,21:e12}{3,21:e12},", 2, 2.0, 0.0, 0.0),
+            "INITIAL TEMPERATURES", "*", String.Format("{0,12:d}{1,21:e12}", 2, 30.0),
+            "SET-INITCONDITION NODE-SET", "*", "1 3", "2 4", "*")
+        Assert.DoesNotContain("           2", r.Lines)
+        Assert.DoesNotContain("INITIAL-CONDITION NAME=5", r.Lines)
+        Assert.DoesNotContain("3 5", r.Lines)
     End Sub
 
     ' Two plates; FSI on a face of the first (fsi_data) and a contact pair between faces of both.
@@ -329,6 +366,19 @@ Public Class MelvarelOutputTests
             "LOAD PRESSURE NAME=6 MAGNITUD=5", "*",
             "APPLY-LOAD BODY=0", "1 'PRESSURE' 6 'ELEMENT-EDGE' 1 0 1", "*")
         Assert.DoesNotContain(r.Lines, Function(l) l.StartsWith("ELFACESET"))
+        Assert.Equal("****END:SUMMARY", r.Lines.Last())
+    End Sub
+
+    ' Pressures on plate faces: one on an edge face, which plates refuse, then one on face 1.
+    ' Only the accepted face makes a row, with its own element, group and face.
+    <Fact>
+    Public Sub RefusedPressureFaceLeavesNoPartOfARow()
+        Dim xml = Plates & "<loadset ID=""1"" active=""1"" />" &
+            "<loadmesh ID=""1"" setID=""1"" meshID=""1"" type=""42"" FaceNumber=""3"" vload=""5"" />" &
+            "<loadmesh ID=""2"" setID=""1"" meshID=""2"" type=""42"" FaceNumber=""1"" vload=""7"" />"
+        Dim r = Translate(xml, "platep")
+        Assert.Contains("Pressure load is not supported on face 3 of element 1", r.Messages)
+        AssertInOrder(r.Lines, "APPLY PRESSURES", "*", "2 1 -3 7 7 7 7 1", "*")
         Assert.Equal("****END:SUMMARY", r.Lines.Last())
     End Sub
     ' A bolt: its beam elements are read back from FEMAP's Data Table (copied to the clipboard)
