@@ -31,7 +31,7 @@ Public Class MelvarelOutputTests
 
     ' Runs the translation on a model file; returns the .in file's lines and what went to FEMAP's
     ' message window.
-    Private Function Translate(xml As String, name As String, Optional model_type As Integer = 0, Optional interactive As Boolean = False) As (Lines As String(), Messages As String)
+    Friend Function Translate(xml As String, name As String, Optional model_type As Integer = 0, Optional interactive As Boolean = False) As (Lines As String(), Messages As String)
         Using m As New ModelFixture("<model>" & xml & "</model>")
             Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
             Dim out As New IO.StringWriter()
