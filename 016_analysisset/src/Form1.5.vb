@@ -439,7 +439,7 @@ Partial Public Class Form1
         If IsNumeric(ComboBox_melvarel_freq1.Text) Then
             ' Numbers must fall between 1 and Int32.MaxValue inclusive, so 0 is refused even
             ' though ComboBox_melvarel_freq2 allows it.
-            If Val(ComboBox_melvarel_freq1.Text) < 1 Or Val(ComboBox_melvarel_freq1.Text) > 2147483647 Then
+            If CDbl(ComboBox_melvarel_freq1.Text) < 1 Or CDbl(ComboBox_melvarel_freq1.Text) > 2147483647 Then
                 MsgBox("Specified Value " & ComboBox_melvarel_freq1.Text & " is not within Allowable Range ( 1 to 2147483647 )", MsgBoxStyle.Critical, "Error")
                 e.Cancel = True
             End If
@@ -457,7 +457,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub ComboBox_melvarel_freq2_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ComboBox_melvarel_freq2.Validating
         If IsNumeric(ComboBox_melvarel_freq2.Text) Then
-            If Val(ComboBox_melvarel_freq2.Text) < 0 Or Val(ComboBox_melvarel_freq2.Text) > 2147483647 Then
+            If CDbl(ComboBox_melvarel_freq2.Text) < 0 Or CDbl(ComboBox_melvarel_freq2.Text) > 2147483647 Then
                 MsgBox("Specified Value " & ComboBox_melvarel_freq2.Text & " is not within Allowable Range ( 0 to 2147483647 )", MsgBoxStyle.Critical, "Error")
                 e.Cancel = True
             End If
