@@ -263,9 +263,9 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' When checked, the memory inputs are disabled. MMAX is always set to 80% of physical RAM in
-    ''' the ComboBox2 unit, on check and on uncheck. For 16 GiB in MB: 17179869184 × 0.8 / 1048576 =
-    ''' 13107.2, which CULng rounds to 13107. An unmatched unit keeps the previous MMAX.
+    ''' When checked, the memory inputs are disabled and MMAX is set to 80% of physical RAM in the
+    ''' ComboBox2 unit; on uncheck it follows TextBox2 again. For 16 GiB in MB: 17179869184 × 0.8 /
+    ''' 1048576 = 13107.2, which CULng rounds to 13107. An unmatched unit keeps the previous MMAX.
     ''' </summary>
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         If CheckBox1.Checked = True Then
@@ -280,6 +280,12 @@ Public Class Form1
             ComboBox3.Enabled = True
             TextBox2.Enabled = True
             TextBox3.Enabled = True
+            If ComboBox1.Text = "Max. Memory for Solution" Then
+                MMAX = Val(TextBox2.Text)
+            Else
+                MMAX = 0
+            End If
+            Exit Sub
         End If
         If ComboBox2.Text = "KB" Then
             MMAX = My.Computer.Info.TotalPhysicalMemory * 0.8 / 1024
