@@ -75,4 +75,51 @@ Public Class Form1Tests
             f.Dispose()
         End Using
     End Sub
+
+    ' Ticked under ATS, then None and ATS again: the two factor boxes follow the ticked box.
+    <Fact>
+    Public Sub LowSpeedDynamicsBoxesFollowTheCheckBoxBackOnAts()
+        Using m As New ModelFixture()
+            Dim f As New Form1()
+            f.Show()
+            f.CheckBox_melvarel_statics1.Checked = True
+            f.ComboBox_melvarel_statics1.SelectedIndex = 0
+            f.ComboBox_melvarel_statics1.SelectedIndex = 1
+            Assert.True(f.TextBox_melvarel_statics11.Enabled And f.TextBox_melvarel_statics12.Enabled)
+            f.Dispose()
+        End Using
+    End Sub
+
+    ' "3,000,000,000" is out of the iteration combo's range; the save would read it with CInt.
+    <Fact>
+    Public Sub IterationComboRefusesALargeCountWithSeparators()
+        Using m As New ModelFixture()
+            Dim f As New Form1()
+            f.Show()
+            f.ComboBox_melvarel_freq1.Text = "3,000,000,000"
+            Dim args As New ComponentModel.CancelEventArgs()
+            MessageBoxAnswer.AnswerOk()
+            GetType(Windows.Forms.Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ComboBox_melvarel_freq1, New Object() {args})
+            Assert.True(args.Cancel)
+            f.Dispose()
+        End Using
+    End Sub
+
+    ' A record one field short, as a save that skipped the first combo left it: the combo shows
+    ' "NO", and saving again writes all 19 fields with "Default" in its place.
+    <Fact>
+    Public Sub FrequencySaveWritesDefaultForAComboTextThatIsNoNumber()
+        Using m As New ModelFixture("<model>" & ModelFixture.UserData("melvarel_analysis_set", "MELVAREL", 3) &
+                ModelFixture.UserData("melvarel_freq", 1, 0, "NO", 0.0, 100000000.0, "NO", "Default", "Default", "LANCZOS", 0,
+                    "SUBSPACE-ITERATION", "NO", "NO", "AUTO", 50, "NO", 0.0, "Default") & "</model>")
+            Dim f As New Form1()
+            f.Show()
+            Assert.Equal("NO", f.ComboBox_melvarel_freq1.Text)
+            GetType(Form1).GetMethod("melvarel_freq_save", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+            Dim r = m.Record("melvarel_freq")
+            Assert.Equal(19, r.Length)
+            Assert.Equal("Default", r(5))
+            f.Dispose()
+        End Using
+    End Sub
 End Class
