@@ -86,6 +86,20 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' Automatic ticked and unticked again, max memory 0: Run passes -m and -ms, not -mm.
+    <Fact>
+    Public Sub RunAfterUntickingAutomaticUsesTheBoxes()
+        Using m As New ModelFixture("<model>" & SingleFileRecords() & "</model>")
+            Dim f = Open()
+            f.ComboBox1.SelectedIndex = 0
+            f.CheckBox1.Checked = True
+            f.CheckBox1.Checked = False
+            f.Run_model.PerformClick()
+            Assert.Equal(New String() {"adfsi.exe -m 256MB -ms 0MB -t 1 " & P & "\s.dat " & P & "\c.dat"}, MelvarelHome.Calls())
+            f.Dispose()
+        End Using
+    End Sub
+
     ' OK saves and closes; the older analyze.Form1 reads the same record back.
     <Fact>
     Public Sub OkSavesTheRecordThatBothVersionsLoad()
