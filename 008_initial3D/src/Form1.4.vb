@@ -356,9 +356,10 @@ Partial Public Class Form1
                 Dim count As Integer
 
                 count = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
+                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
                 ' Only a return of 4 is reported, both in a message box and in the session's
-                ' message pane. The table below is cleared in every case, so after this
-                ' message the grid is empty.
+                ' message pane. The table below is cleared in every case but a cancel, so
+                ' after this message the grid is empty.
                 If count = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                           MsgBoxStyle.OkOnly, "Error")
@@ -386,6 +387,7 @@ Partial Public Class Form1
                 Dim count As Integer
 
                 count = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
+                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
                 If count = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
@@ -406,6 +408,7 @@ Partial Public Class Form1
 
                 Dim count As Integer
                 count = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
                 If count = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
@@ -446,6 +449,7 @@ Partial Public Class Form1
 
                 Dim count As Integer
                 count = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
+                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
                 ' As in the velocity pick, only a return of 4 is reported, and the table is
                 ' cleared anyway.
                 If count = 4 Then
@@ -470,6 +474,7 @@ Partial Public Class Form1
                 Dim count As Integer
 
                 count = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
+                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
                 If count = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
@@ -490,6 +495,7 @@ Partial Public Class Form1
 
                 Dim count As Integer
                 count = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
                 If count = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
@@ -530,6 +536,7 @@ Partial Public Class Form1
 
                 Dim count As Integer
                 count = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
+                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
                 If count = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                           MsgBoxStyle.OkOnly, "Error")
@@ -552,6 +559,7 @@ Partial Public Class Form1
                 Dim count As Integer
 
                 count = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
+                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
                 If count = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
@@ -572,6 +580,7 @@ Partial Public Class Form1
 
                 Dim count As Integer
                 count = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
                 If count = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
