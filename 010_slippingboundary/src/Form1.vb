@@ -1081,6 +1081,8 @@ Public Class Form1
 
                         set_curve = app.feSet
                         err_message = set_curve.Select(femap.zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                        ' A cancelled pick leaves the grid as it was.
+                        If err_message = femap.zReturnCode.FE_CANCEL Then Exit Select
 
                         ' display error message if selecting wrong dimension entity
                         If err_message = 4 Then
@@ -1138,6 +1140,7 @@ Public Class Form1
 
                         set_surface = app.feSet
                         err_message = set_surface.Select(femap.zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                        If err_message = femap.zReturnCode.FE_CANCEL Then Exit Select
 
                         ' display error message if selecting wrong dimension entity
                         If err_message = 4 Then
