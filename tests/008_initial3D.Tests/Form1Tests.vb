@@ -223,6 +223,33 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' A cancelled pick (no answer at the prompt) leaves the grid as it was: the rows picked
+    ' before, or a newly added condition's empty grid.
+    <Fact>
+    Public Sub CancelledPickLeavesTheGrid()
+        Using m As New ModelFixture("<model><volume ID=""2"" /><volume ID=""6"" /></model>")
+            Using f As New Form1()
+                f.Show()
+                f.Add_Button.PerformClick()
+                f.ComboBox_velocity_1.SelectedIndex = 1
+                Console.SetIn(New IO.StringReader("6 2" & vbLf))
+                f.Pick_Button_velocity.PerformClick()
+                f.Pick_Button_velocity.PerformClick()
+                Assert.Equal({"2", "6"}, Ids(f.DataGridView_velocity_2))
+                f.initial_condition_type.SelectedIndex = 3
+                f.ComboBox_turbulence_1.SelectedIndex = 1
+                Console.SetIn(New IO.StringReader("6 2" & vbLf))
+                f.Pick_Button_turbulence.PerformClick()
+                f.Pick_Button_turbulence.PerformClick()
+                Assert.Equal({"2", "6"}, Ids(f.DataGridView_turbulence_2))
+                f.Add_Button.PerformClick()
+                f.ComboBox_turbulence_1.SelectedIndex = 1
+                f.Pick_Button_turbulence.PerformClick()
+                Assert.Empty(Ids(f.DataGridView_turbulence_2))
+            End Using
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ApplyToShowsItsGrid()
         Using m As New ModelFixture()
