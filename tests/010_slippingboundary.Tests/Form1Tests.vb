@@ -131,6 +131,41 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' Deleting an entry just added (never saved) keeps the stored ones and gives its number back.
+    <Fact>
+    Public Sub DeleteAddedEntryKeepsTheStoredOnes()
+        Dim header = New Object() {2, 2, 1, 2, 7, 2, 2, 7}
+        Using m As New ModelFixture(Model(
+                ModelFixture.UserData("slipping_boundary_data", header),
+                ModelFixture.UserData("slipping_boundary_3d_1", 2, 5, 6, 0, 0, 0),
+                ModelFixture.UserData("slipping_boundary_3d_2", 1, 5, 0, 0, 0)))
+            Dim f As New Global.slipping_boundary.Form1()
+            f.Show()
+            f.Add_Button.PerformClick()
+            ConfirmNextBox(f)
+            f.Delete_Button.PerformClick()
+            Assert.Equal(New Object() {1, 2}, f.sb_number.Items.Cast(Of Object)().ToArray())
+            f.OK_Button.PerformClick()
+            Assert.Equal(header.Select(Function(v) v.ToString()).ToArray(), m.Record("slipping_boundary_data"))
+            Assert.Equal(New String() {"1", "5", "0", "0", "0"}, m.Record("slipping_boundary_3d_2"))
+        End Using
+    End Sub
+
+    ' A cancelled pick (no answer at the prompt) keeps the surfaces picked before.
+    <Fact>
+    Public Sub CancelledPickKeepsTheGrid()
+        Using m As New ModelFixture(Model())
+            Dim f As New Global.slipping_boundary.Form1()
+            f.Show()
+            f.Add_Button.PerformClick()
+            Answer("5 6")
+            f.Pick_Button.PerformClick()
+            f.Pick_Button.PerformClick()
+            Assert.Equal(New String() {"5", "6"}, Rows(f.DataGridView_3d_1))
+            f.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CancelClosesWithoutWriting()
         Using m As New ModelFixture(Model())
