@@ -128,6 +128,7 @@ Public Class Form1Tests
             Dim f As New Form1()
             f.Show()
             Assert.Empty(f.Apply_to.Items)
+            AnswerOk()
             f.OK_Button.PerformClick()
             Assert.True(f.IsDisposed)
             Assert.Null(m.Record("bolt"))

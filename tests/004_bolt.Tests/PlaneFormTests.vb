@@ -102,6 +102,7 @@ Public Class PlaneFormTests
             Dim f As New bolt_plane_form()
             f.Show()
             Assert.Empty(f.plane_number.Items)
+            AnswerOk()
             f.Plane_OK_Button.PerformClick()
             Assert.True(f.IsDisposed)
             Assert.Null(m.Record("bolt_plane"))

@@ -89,6 +89,22 @@ Public Class TableFormTests
         End Using
     End Sub
 
+    ' Seq. # and Bolt # are stored as whole numbers: a typed "2.5" was accepted and stored as 2.
+    <Fact>
+    Public Sub DecimalSequenceNumberIsRefused()
+        Using m As New ModelFixture(Form1Tests.Model())
+            Dim f As New bolt_table_form()
+            f.Show()
+            f.Table_Add_Button.PerformClick()
+            Dim g = f.DataGridView
+            g.CurrentCell = g(0, 0)
+            AnswerOk()
+            Type(g, Keys.Tab, "2.5")
+            Assert.Equal(New Drawing.Point(0, 0), g.CurrentCellAddress)
+            Assert.Equal("Please enter a whole number", g.Rows(0).ErrorText)
+        End Using
+    End Sub
+
     ' Under Mono, Close validated the empty, disabled time box and the dialog stayed open.
     <Fact>
     Public Sub CancelWithoutTablesClosesAndWritesNothing()
@@ -109,6 +125,7 @@ Public Class TableFormTests
             Dim f As New bolt_table_form()
             f.Show()
             Assert.Empty(f.table_number.Items)
+            AnswerOk()
             f.Table_OK_Button.PerformClick()
             Assert.True(f.IsDisposed)
             Assert.Null(m.Record("bolt_table"))
