@@ -148,6 +148,7 @@ Public Class Form2Tests
         Dim f As New Form2()
         f.Show()
         Assert.Equal(0, f.material_id.Items.Count)
+        AnswerOk()
         f.OK_Button.PerformClick()
         Assert.False(f.Visible)
     End Sub
