@@ -59,10 +59,40 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' Switching back to Gauss showed and stored order 3 although its text said 2.
+    <Fact>
+    Public Sub SwitchToGaussShowsAndStoresOrderTwo()
+        Using m As New ModelFixture()
+            Dim f As New Form1()
+            f.Show()
+            f.ComboBox3.SelectedIndex = 1
+            f.ComboBox3.SelectedIndex = 0
+            Assert.Equal("2", f.ComboBox4.Text)
+            f.OK.PerformClick()
+            Assert.Equal("2", m.Record("model_set")(17))
+        End Using
+    End Sub
+
+    ' A lone "." passed the check and OK stored the old tolerance in its place.
+    <Fact>
+    Public Sub LoneDotToleranceIsRefused()
+        Using m As New ModelFixture()
+            Dim f As New Form1()
+            f.Show()
+            f.ActiveControl = f.TextBox5
+            f.TextBox5.Text = "."
+            AnswerOk()
+            f.ActiveControl = f.TextBox3
+            Assert.Same(f.TextBox5, f.ActiveControl)
+            f.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub WithoutFemapOkClosesAndWritesNothing()
         Dim f As New Form1()
         f.Show()
+        AnswerOk()
         f.OK.PerformClick()
         Assert.False(f.Visible)
     End Sub
