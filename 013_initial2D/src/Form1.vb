@@ -1234,6 +1234,8 @@ Public Class Form1
             Case 0
                 set_surface = app.feSet
                 rc = set_surface.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                ' A cancelled pick leaves the grid as it was.
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 ' A return of 4 is reported with the no-entities message, and the table is still
                 ' cleared below.
@@ -1256,6 +1258,7 @@ Public Class Form1
             Case 1
                 set_element = app.feSet
                 rc = set_element.Select(zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -1294,6 +1297,7 @@ Public Class Form1
             Case 0
                 set_surface = app.feSet
                 rc = set_surface.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -1310,6 +1314,7 @@ Public Class Form1
             Case 1
                 set_element = app.feSet
                 rc = set_element.Select(zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -1348,6 +1353,7 @@ Public Class Form1
             Case 0
                 set_surface = app.feSet
                 rc = set_surface.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -1364,6 +1370,7 @@ Public Class Form1
             Case 1
                 set_element = app.feSet
                 rc = set_element.Select(zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -1402,6 +1409,7 @@ Public Class Form1
             Case 0
                 set_surface = app.feSet
                 rc = set_surface.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -1418,6 +1426,7 @@ Public Class Form1
             Case 1
                 set_element = app.feSet
                 rc = set_element.Select(zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
