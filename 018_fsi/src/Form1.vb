@@ -730,6 +730,8 @@ leave_edit:
                         curve_Set = model.feSet
                         data_type = curve_Set.Select(femap.zDataType.FT_CURVE, True, _
                                                     "Please select curve to apply boundary conditions to")
+                        ' A cancelled pick leaves the grid as it was.
+                        If (data_type = femap.zReturnCode.FE_CANCEL) Then Exit Select
                         ' After the message the loop below still runs on the empty set, leaving
                         ' the curve table cleared.
                         If (data_type = femap.zReturnCode.FE_NOT_EXIST) Then
@@ -773,6 +775,7 @@ leave_edit:
                         surface_Set = model.feSet
                         data_type = surface_Set.Select(femap.zDataType.FT_SURFACE, True, _
                                                     "Please select surface to apply boundary conditions to")
+                        If (data_type = femap.zReturnCode.FE_CANCEL) Then Exit Select
                         If (data_type = femap.zReturnCode.FE_NOT_EXIST) Then
                             MsgBox("No entities of the selected type exist", _
                                 MsgBoxStyle.Critical, "Error")
