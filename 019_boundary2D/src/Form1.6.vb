@@ -30,6 +30,8 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
+                ' A cancelled pick leaves the grid as it was.
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 ' When Select returns 4, the message is shown both in a dialog and in the host's
                 ' message pane. Execution still goes on, so the table below is cleared either way.
@@ -53,6 +55,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -68,6 +71,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -83,6 +87,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -115,6 +120,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -167,6 +173,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -209,6 +216,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -256,6 +264,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -303,6 +312,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -358,6 +368,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 ' When Select returns 4, the message is shown both in a dialog and in the host's
                 ' message pane. Execution still goes on, so the table below is cleared either way.
@@ -381,6 +392,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -396,6 +408,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -411,6 +424,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -447,6 +461,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 ' When Select returns 4, the message is shown both in a dialog and in the host's
                 ' message pane. Execution still goes on, so the table below is cleared either way.
@@ -470,6 +485,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -485,6 +501,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
@@ -500,6 +517,7 @@ Partial Public Class Form1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
                 set_id = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
+                If set_id = zReturnCode.FE_CANCEL Then Exit Select
 
                 If set_id = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
