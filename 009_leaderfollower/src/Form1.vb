@@ -1208,7 +1208,7 @@ Public Class Form1
     Private Sub TextBox1_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox1.Validating
         If IsNumeric(TextBox1.Text) Then
             ' The range is inclusive: 0 and 90 pass, while 90.5 or -1 keep the focus in the box.
-            If (Val(TextBox1.Text) < 0 Or Val(TextBox1.Text) > 90) Then
+            If (CDbl(TextBox1.Text) < 0 Or CDbl(TextBox1.Text) > 90) Then
                 MsgBox("Specified Value " & TextBox1.Text & " is not within Allowable Range (0.0 to 90.0)", MsgBoxStyle.Critical, "Error")
                 e.Cancel = True
                 Return
@@ -1223,7 +1223,7 @@ Public Class Form1
     Private Sub TextBox2_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox2.Validating
         If IsNumeric(TextBox2.Text) Then
             ' Zero is accepted, and only negative factors are rejected.
-            If Val(TextBox2.Text) < 0 Then
+            If CDbl(TextBox2.Text) < 0 Then
                 MsgBox("Specified Value " & TextBox2.Text & " is Less Than 0", MsgBoxStyle.Critical, "Error")
                 e.Cancel = True
                 Return
