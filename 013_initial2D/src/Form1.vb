@@ -1744,7 +1744,7 @@ Public Class Form1
             ' Cancel keeps focus in the box, and the text is selected so it can be retyped.
             e.Cancel = True
             TextBox_velocity_2.Select(0, TextBox_velocity_2.Text.Length)
-        ElseIf Val(TextBox_velocity_2.Text) < -9.99E+30 Or Val(TextBox_velocity_2.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_velocity_2.Text) < -9.99E+30 Or CDbl(TextBox_velocity_2.Text) > 9.99E+30 Then
             ' Values outside ±9.99E+30 are rejected. Example: 1E31 is refused, while 9.99E+30
             ' itself is accepted.
             MsgBox("Specified value " & TextBox_velocity_2.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
@@ -1758,7 +1758,7 @@ Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_velocity_3.Select(0, TextBox_velocity_3.Text.Length)
-        ElseIf Val(TextBox_velocity_3.Text) < -9.99E+30 Or Val(TextBox_velocity_3.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_velocity_3.Text) < -9.99E+30 Or CDbl(TextBox_velocity_3.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_velocity_3.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_velocity_3.Select(0, TextBox_velocity_3.Text.Length)
@@ -1769,7 +1769,7 @@ Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_pressure_1.Select(0, TextBox_pressure_1.Text.Length)
-        ElseIf Val(TextBox_pressure_1.Text) < -9.99E+30 Or Val(TextBox_pressure_1.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_pressure_1.Text) < -9.99E+30 Or CDbl(TextBox_pressure_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_pressure_1.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_pressure_1.Select(0, TextBox_pressure_1.Text.Length)
@@ -1780,7 +1780,7 @@ Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_temperature_1.Select(0, TextBox_temperature_1.Text.Length)
-        ElseIf Val(TextBox_temperature_1.Text) < -9.99E+30 Or Val(TextBox_temperature_1.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_temperature_1.Text) < -9.99E+30 Or CDbl(TextBox_temperature_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_temperature_1.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_temperature_1.Select(0, TextBox_temperature_1.Text.Length)
@@ -1791,7 +1791,7 @@ Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_turbulence_1.Select(0, TextBox_turbulence_1.Text.Length)
-        ElseIf Val(TextBox_turbulence_1.Text) < -9.99E+30 Or Val(TextBox_turbulence_1.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_turbulence_1.Text) < -9.99E+30 Or CDbl(TextBox_turbulence_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_turbulence_1.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_turbulence_1.Select(0, TextBox_turbulence_1.Text.Length)
@@ -1802,7 +1802,7 @@ Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_turbulence_2.Select(0, TextBox_turbulence_2.Text.Length)
-        ElseIf Val(TextBox_turbulence_2.Text) < -9.99E+30 Or Val(TextBox_turbulence_2.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_turbulence_2.Text) < -9.99E+30 Or CDbl(TextBox_turbulence_2.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_turbulence_2.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_turbulence_2.Select(0, TextBox_turbulence_2.Text.Length)
