@@ -171,7 +171,7 @@ Partial Public Class Form1
             e.Cancel = True
             ' Selecting the whole text lets the user retype the entry at once.
             TextBox_wall_1.Select(0, TextBox_wall_1.Text.Length)
-        ElseIf Val(TextBox_wall_1.Text) < -9.99E+30 Or Val(TextBox_wall_1.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_wall_1.Text) < -9.99E+30 Or CDbl(TextBox_wall_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_wall_1.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_1.Select(0, TextBox_wall_1.Text.Length)
@@ -185,7 +185,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_2.Select(0, TextBox_wall_2.Text.Length)
-        ElseIf Val(TextBox_wall_2.Text) < -9.99E+30 Or Val(TextBox_wall_2.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_wall_2.Text) < -9.99E+30 Or CDbl(TextBox_wall_2.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_wall_2.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_2.Select(0, TextBox_wall_2.Text.Length)
@@ -199,7 +199,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_3.Select(0, TextBox_wall_3.Text.Length)
-        ElseIf Val(TextBox_wall_3.Text) < -9.99E+30 Or Val(TextBox_wall_3.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_wall_3.Text) < -9.99E+30 Or CDbl(TextBox_wall_3.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_wall_3.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_3.Select(0, TextBox_wall_3.Text.Length)
@@ -213,7 +213,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_4.Select(0, TextBox_wall_4.Text.Length)
-        ElseIf Val(TextBox_wall_4.Text) < -9.99E+30 Or Val(TextBox_wall_4.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_wall_4.Text) < -9.99E+30 Or CDbl(TextBox_wall_4.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_wall_4.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_4.Select(0, TextBox_wall_4.Text.Length)
@@ -227,7 +227,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_5.Select(0, TextBox_wall_5.Text.Length)
-        ElseIf Val(TextBox_wall_5.Text) < -9.99E+30 Or Val(TextBox_wall_5.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_wall_5.Text) < -9.99E+30 Or CDbl(TextBox_wall_5.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_wall_5.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_5.Select(0, TextBox_wall_5.Text.Length)
@@ -241,7 +241,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_6.Select(0, TextBox_wall_6.Text.Length)
-        ElseIf Val(TextBox_wall_6.Text) < -9.99E+30 Or Val(TextBox_wall_6.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_wall_6.Text) < -9.99E+30 Or CDbl(TextBox_wall_6.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_wall_6.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_6.Select(0, TextBox_wall_6.Text.Length)
@@ -255,7 +255,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_7.Select(0, TextBox_wall_7.Text.Length)
-        ElseIf Val(TextBox_wall_7.Text) < -9.99E+30 Or Val(TextBox_wall_7.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_wall_7.Text) < -9.99E+30 Or CDbl(TextBox_wall_7.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_wall_7.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_7.Select(0, TextBox_wall_7.Text.Length)
@@ -269,7 +269,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_8.Select(0, TextBox_wall_8.Text.Length)
-        ElseIf Val(TextBox_wall_8.Text) < -9.99E+30 Or Val(TextBox_wall_8.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_wall_8.Text) < -9.99E+30 Or CDbl(TextBox_wall_8.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_wall_8.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_wall_8.Select(0, TextBox_wall_8.Text.Length)
@@ -284,7 +284,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_1.Select(0, TextBox_fsi_1.Text.Length)
-        ElseIf Val(TextBox_fsi_1.Text) < 0.0 Or Val(TextBox_fsi_1.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fsi_1.Text) < 0.0 Or CDbl(TextBox_fsi_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_fsi_1.Text + " is not within allowable range ( 0.0 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_1.Select(0, TextBox_fsi_1.Text.Length)
@@ -299,7 +299,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_2.Select(0, TextBox_fsi_2.Text.Length)
-        ElseIf Val(TextBox_fsi_2.Text) < -9.99E+30 Or Val(TextBox_fsi_2.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fsi_2.Text) < -9.99E+30 Or CDbl(TextBox_fsi_2.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_fsi_2.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_2.Select(0, TextBox_fsi_2.Text.Length)
@@ -313,7 +313,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_3.Select(0, TextBox_fsi_3.Text.Length)
-        ElseIf Val(TextBox_fsi_3.Text) < -9.99E+30 Or Val(TextBox_fsi_3.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fsi_3.Text) < -9.99E+30 Or CDbl(TextBox_fsi_3.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_fsi_3.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_3.Select(0, TextBox_fsi_3.Text.Length)
@@ -327,7 +327,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_4.Select(0, TextBox_fsi_4.Text.Length)
-        ElseIf Val(TextBox_fsi_4.Text) < -9.99E+30 Or Val(TextBox_fsi_4.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fsi_4.Text) < -9.99E+30 Or CDbl(TextBox_fsi_4.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_fsi_4.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_4.Select(0, TextBox_fsi_4.Text.Length)
@@ -341,7 +341,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_5.Select(0, TextBox_fsi_5.Text.Length)
-        ElseIf Val(TextBox_fsi_5.Text) < -9.99E+30 Or Val(TextBox_fsi_5.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fsi_5.Text) < -9.99E+30 Or CDbl(TextBox_fsi_5.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_fsi_5.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_5.Select(0, TextBox_fsi_5.Text.Length)
@@ -355,7 +355,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_6.Select(0, TextBox_fsi_6.Text.Length)
-        ElseIf Val(TextBox_fsi_6.Text) < -9.99E+30 Or Val(TextBox_fsi_6.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fsi_6.Text) < -9.99E+30 Or CDbl(TextBox_fsi_6.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_fsi_6.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_6.Select(0, TextBox_fsi_6.Text.Length)
@@ -369,7 +369,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_7.Select(0, TextBox_fsi_7.Text.Length)
-        ElseIf Val(TextBox_fsi_7.Text) < -9.99E+30 Or Val(TextBox_fsi_7.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fsi_7.Text) < -9.99E+30 Or CDbl(TextBox_fsi_7.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_fsi_7.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_7.Select(0, TextBox_fsi_7.Text.Length)
@@ -383,7 +383,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_8.Select(0, TextBox_fsi_8.Text.Length)
-        ElseIf Val(TextBox_fsi_8.Text) < -9.99E+30 Or Val(TextBox_fsi_8.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fsi_8.Text) < -9.99E+30 Or CDbl(TextBox_fsi_8.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_fsi_8.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_8.Select(0, TextBox_fsi_8.Text.Length)
@@ -397,7 +397,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_9.Select(0, TextBox_fsi_9.Text.Length)
-        ElseIf Val(TextBox_fsi_9.Text) < -9.99E+30 Or Val(TextBox_fsi_9.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fsi_9.Text) < -9.99E+30 Or CDbl(TextBox_fsi_9.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_fsi_9.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_fsi_9.Select(0, TextBox_fsi_9.Text.Length)
@@ -411,7 +411,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_boundary_pressure_1.Select(0, TextBox_boundary_pressure_1.Text.Length)
-        ElseIf Val(TextBox_boundary_pressure_1.Text) < -9.99E+30 Or Val(TextBox_boundary_pressure_1.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_boundary_pressure_1.Text) < -9.99E+30 Or CDbl(TextBox_boundary_pressure_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " + TextBox_boundary_pressure_1.Text + " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_boundary_pressure_1.Select(0, TextBox_boundary_pressure_1.Text.Length)
