@@ -21,7 +21,7 @@ Partial Public Class Form1
             e.Cancel = True
             ' Selecting the whole text lets the next keystroke replace the rejected entry.
             TextBox_fixed_pressure_1.Select(0, TextBox_fixed_pressure_1.Text.Length)
-        ElseIf Val(TextBox_fixed_pressure_1.Text) < -9.99E+30 Or Val(TextBox_fixed_pressure_1.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_fixed_pressure_1.Text) < -9.99E+30 Or CDbl(TextBox_fixed_pressure_1.Text) > 9.99E+30 Then
             ' The range in this message is typed by hand and must be kept equal to the bounds in
             ' the test above. The pressure may be negative, and both ends are accepted: 9.99E+30
             ' passes and 1E+31 is refused.
@@ -41,7 +41,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_inlet_turbulence_1.Select(0, TextBox_inlet_turbulence_1.Text.Length)
-        ElseIf Val(TextBox_inlet_turbulence_1.Text) < 0.00001 Or Val(TextBox_inlet_turbulence_1.Text) > 1 Then
+        ElseIf CDbl(TextBox_inlet_turbulence_1.Text) < 0.00001 Or CDbl(TextBox_inlet_turbulence_1.Text) > 1 Then
             ' The message text must stay in step with the bounds 0.00001 and 1 used in the test.
             MsgBox("Specified value " & TextBox_inlet_turbulence_1.Text & " is not within allowable range ( 1.0E-5 to 1.0 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
@@ -59,7 +59,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_inlet_turbulence_2.Select(0, TextBox_inlet_turbulence_2.Text.Length)
-        ElseIf Val(TextBox_inlet_turbulence_2.Text) < 0 Or Val(TextBox_inlet_turbulence_2.Text) > 100000000 Then
+        ElseIf CDbl(TextBox_inlet_turbulence_2.Text) < 0 Or CDbl(TextBox_inlet_turbulence_2.Text) > 100000000 Then
             MsgBox("Specified value " & TextBox_inlet_turbulence_2.Text & " is not within allowable range ( 0.0 to 1.0E+8 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_inlet_turbulence_2.Select(0, TextBox_inlet_turbulence_2.Text.Length)
@@ -76,7 +76,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_inlet_turbulence_3.Select(0, TextBox_inlet_turbulence_3.Text.Length)
-        ElseIf Val(TextBox_inlet_turbulence_3.Text) < 0.00000001 Or Val(TextBox_inlet_turbulence_3.Text) > 100000000 Then
+        ElseIf CDbl(TextBox_inlet_turbulence_3.Text) < 0.00000001 Or CDbl(TextBox_inlet_turbulence_3.Text) > 100000000 Then
             MsgBox("Specified value " & TextBox_inlet_turbulence_3.Text & " is not within allowable range ( 1.0E-8 to 1.0E+8 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_inlet_turbulence_3.Select(0, TextBox_inlet_turbulence_3.Text.Length)
@@ -91,7 +91,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_gap_1.Select(0, TextBox_gap_1.Text.Length)
-        ElseIf Val(TextBox_gap_1.Text) < 0 Or Val(TextBox_gap_1.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_gap_1.Text) < 0 Or CDbl(TextBox_gap_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_gap_1.Text & " is not within allowable range ( 0.0 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_gap_1.Select(0, TextBox_gap_1.Text.Length)
@@ -107,7 +107,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_gap_2.Select(0, TextBox_gap_2.Text.Length)
-        ElseIf Val(TextBox_gap_2.Text) < 0 Or Val(TextBox_gap_2.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_gap_2.Text) < 0 Or CDbl(TextBox_gap_2.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_gap_2.Text & " is not within allowable range ( 0.0 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_gap_2.Select(0, TextBox_gap_2.Text.Length)
@@ -122,7 +122,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_1.Select(0, TextBox_moving_wall_1.Text.Length)
-        ElseIf Val(TextBox_moving_wall_1.Text) < 0 Or Val(TextBox_moving_wall_1.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_1.Text) < 0 Or CDbl(TextBox_moving_wall_1.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_1.Text & " is not within allowable range ( 0.0 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_1.Select(0, TextBox_moving_wall_1.Text.Length)
@@ -134,7 +134,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_2.Select(0, TextBox_moving_wall_2.Text.Length)
-        ElseIf Val(TextBox_moving_wall_2.Text) < 0 Or Val(TextBox_moving_wall_2.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_2.Text) < 0 Or CDbl(TextBox_moving_wall_2.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_2.Text & " is not within allowable range ( 0.0 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_2.Select(0, TextBox_moving_wall_2.Text.Length)
@@ -150,7 +150,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_3.Select(0, TextBox_moving_wall_3.Text.Length)
-        ElseIf Val(TextBox_moving_wall_3.Text) < -9.99E+30 Or Val(TextBox_moving_wall_3.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_3.Text) < -9.99E+30 Or CDbl(TextBox_moving_wall_3.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_3.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_3.Select(0, TextBox_moving_wall_3.Text.Length)
@@ -162,7 +162,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_4.Select(0, TextBox_moving_wall_4.Text.Length)
-        ElseIf Val(TextBox_moving_wall_4.Text) < -9.99E+30 Or Val(TextBox_moving_wall_4.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_4.Text) < -9.99E+30 Or CDbl(TextBox_moving_wall_4.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_4.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_4.Select(0, TextBox_moving_wall_4.Text.Length)
@@ -174,7 +174,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_5.Select(0, TextBox_moving_wall_5.Text.Length)
-        ElseIf Val(TextBox_moving_wall_5.Text) < -9.99E+30 Or Val(TextBox_moving_wall_5.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_5.Text) < -9.99E+30 Or CDbl(TextBox_moving_wall_5.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_5.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_5.Select(0, TextBox_moving_wall_5.Text.Length)
@@ -186,7 +186,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_6.Select(0, TextBox_moving_wall_6.Text.Length)
-        ElseIf Val(TextBox_moving_wall_6.Text) < -9.99E+30 Or Val(TextBox_moving_wall_6.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_6.Text) < -9.99E+30 Or CDbl(TextBox_moving_wall_6.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_6.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_6.Select(0, TextBox_moving_wall_6.Text.Length)
@@ -198,7 +198,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_7.Select(0, TextBox_moving_wall_7.Text.Length)
-        ElseIf Val(TextBox_moving_wall_7.Text) < -9.99E+30 Or Val(TextBox_moving_wall_7.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_7.Text) < -9.99E+30 Or CDbl(TextBox_moving_wall_7.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_7.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_7.Select(0, TextBox_moving_wall_7.Text.Length)
@@ -210,7 +210,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_8.Select(0, TextBox_moving_wall_8.Text.Length)
-        ElseIf Val(TextBox_moving_wall_8.Text) < -9.99E+30 Or Val(TextBox_moving_wall_8.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_8.Text) < -9.99E+30 Or CDbl(TextBox_moving_wall_8.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_8.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_8.Select(0, TextBox_moving_wall_8.Text.Length)
@@ -222,7 +222,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_9.Select(0, TextBox_moving_wall_9.Text.Length)
-        ElseIf Val(TextBox_moving_wall_9.Text) < -9.99E+30 Or Val(TextBox_moving_wall_9.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_9.Text) < -9.99E+30 Or CDbl(TextBox_moving_wall_9.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_9.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_9.Select(0, TextBox_moving_wall_9.Text.Length)
@@ -234,7 +234,7 @@ Partial Public Class Form1
             MsgBox("Please enter a number", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_10.Select(0, TextBox_moving_wall_10.Text.Length)
-        ElseIf Val(TextBox_moving_wall_10.Text) < -9.99E+30 Or Val(TextBox_moving_wall_10.Text) > 9.99E+30 Then
+        ElseIf CDbl(TextBox_moving_wall_10.Text) < -9.99E+30 Or CDbl(TextBox_moving_wall_10.Text) > 9.99E+30 Then
             MsgBox("Specified value " & TextBox_moving_wall_10.Text & " is not within allowable range ( -9.99E+30 to 9.99E+30 )", MsgBoxStyle.Critical, "Error")
             e.Cancel = True
             TextBox_moving_wall_10.Select(0, TextBox_moving_wall_10.Text.Length)
