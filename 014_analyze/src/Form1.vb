@@ -475,11 +475,17 @@ Public Class Form1
             ComboBox3.Enabled = True
             TextBox2.Enabled = True
             TextBox3.Enabled = True
+            If ComboBox1.Text = "Max. Memory for Solution" Then
+                MMAX = Val(TextBox2.Text)
+            Else
+                MMAX = 0
+            End If
+            Exit Sub
         End If
 
         If ComboBox2.Text = "KB" Then
-            ' MMAX becomes 80% of physical memory in the unit chosen in ComboBox2. Example: 16 GiB
-            ' with "GB" gives 12.8; with "MB" it gives 13107.2.
+            ' When ticked, MMAX becomes 80% of physical memory in the unit chosen in ComboBox2.
+            ' Example: 16 GiB with "GB" gives 12.8; with "MB" it gives 13107.2.
             MMAX = My.Computer.Info.TotalPhysicalMemory * 0.8 / 1024
         End If
         If ComboBox2.Text = "MB" Then
