@@ -201,6 +201,22 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' A cancelled pick (no answer at the prompt) keeps the surfaces picked before.
+    <Fact>
+    Public Sub CancelledPickKeepsTheGrid()
+        Using m As New ModelFixture("<model><surface ID=""2"" /><surface ID=""6"" /></model>")
+            Using f As New Form1()
+                f.Show()
+                f.Add_Button.PerformClick()
+                f.ComboBox_velocity_1.SelectedIndex = 0
+                Console.SetIn(New IO.StringReader("6 2" & vbLf))
+                f.Pick_Button_velocity.PerformClick()
+                f.Pick_Button_velocity.PerformClick()
+                Assert.Equal({"2", "6"}, Ids(f.DataGridView_velocity_1))
+            End Using
+        End Using
+    End Sub
+
     ' The element flag comes from the solver settings that 001 writes.
     <Fact>
     Public Sub ElementIsOfferedOnlyForCenterFormulation()
