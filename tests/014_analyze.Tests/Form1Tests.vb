@@ -112,6 +112,23 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' Automatic ticked and unticked again, max memory 0: Run passes -m and -ms, not -mm.
+    <Fact>
+    Public Sub RunAfterUntickingAutomaticUsesTheBoxes()
+        Using m As New ModelFixture(Mesh)
+            Dim dat = IO.Path.ChangeExtension(m.Path, ".dat")
+            IO.File.WriteAllText(dat, "*" & vbLf)
+            Dim f = Open()
+            f.ComboBox1.SelectedIndex = 0
+            f.CheckBox1.Checked = True
+            f.CheckBox1.Checked = False
+            f.Run_model.PerformClick()
+            Assert.Equal(New String() {"zalmeria.exe -m 256MB -ms 0MB -t 1 " & Job(m) & ".dat"}, MelvarelHome.Calls())
+            IO.File.Delete(dat)
+            f.Dispose()
+        End Using
+    End Sub
+
     ' The restart file that 002 names in its record is copied beside the .dat as <job>.res.
     <Fact>
     Public Sub RunCopiesTheRestartFileToTheJob()
