@@ -185,6 +185,21 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' A cancelled pick (no answer at the prompt) keeps the surfaces picked before.
+    <Fact>
+    Public Sub CancelledPickKeepsTheGrid()
+        Using m As New ModelFixture(Model())
+            Dim f As New Global.fsi.Form1()
+            f.Show()
+            f.Add_Button.PerformClick()
+            Answer("5 6")
+            f.Pick_Button.PerformClick()
+            f.Pick_Button.PerformClick()
+            Assert.Equal(New String() {"5", "6"}, Rows(f.DataGridView_3d_1))
+            f.Close()
+        End Using
+    End Sub
+
     ' Answers the next modal box with OK (a forms Timer closes it, DESIGN §8).
     Private Shared Sub ConfirmNextBox(owner As Form)
         Dim t As New Timer With {.Interval = 200}
