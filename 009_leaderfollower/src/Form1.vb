@@ -950,6 +950,7 @@ Public Class Form1
     Private Sub DataGridView_point_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_point.EditingControlShowing
         ' The grid reuses its editing TextBox, so this adds another KeyPress handler each time
         ' editing starts. Repeated handlers only set Handled again.
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1021,6 +1022,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_line_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_line.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1094,6 +1096,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_surface_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_Surface.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1165,6 +1168,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_node_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_Node.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
