@@ -1549,6 +1549,7 @@ Public Class Form1
     Private Sub DataGridView_velocity_1_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_velocity_1.EditingControlShowing
         ' Attached to the grid's editing control, so keystrokes are filtered while a cell is being
         ' edited.
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1575,6 +1576,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_velocity_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_velocity_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1601,6 +1603,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_pressure_1_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_pressure_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1627,6 +1630,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_pressure_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_pressure_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1653,6 +1657,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_temperature_1_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_temperature_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1679,6 +1684,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_temperature_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_temperature_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1705,6 +1711,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_turbulence_1_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turbulence_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1731,6 +1738,7 @@ Public Class Form1
     End Sub
 
     Private Sub DataGridView_turbulence_2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_turbulence_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
