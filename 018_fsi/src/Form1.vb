@@ -824,6 +824,7 @@ leave_edit:
     End Sub
 
     Private Sub DataGridView_2d_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_2d_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -837,6 +838,7 @@ leave_edit:
     End Sub
 
     Private Sub DataGridView_2d_2_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_2d_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -861,6 +863,7 @@ leave_edit:
     End Sub
 
     Private Sub DataGridView_3d_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_3d_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -883,6 +886,7 @@ leave_edit:
     End Sub
 
     Private Sub DataGridView_3d_2_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_3d_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
