@@ -891,6 +891,7 @@ Partial Public Class Form1
     Private Sub DataGridView_wall_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_wall_1.EditingControlShowing
         ' Keystrokes are filtered by NumericValuesOnly. CellValidating still checks the final text
         ' of the cell.
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -917,6 +918,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub DataGridView_wall_2_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_wall_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -945,6 +947,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub DataGridView_fsi_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_fsi_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -969,6 +972,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub DataGridView_fsi_2_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_fsi_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -995,6 +999,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub DataGridView_boundary_pressure_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_boundary_pressure_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -1019,6 +1024,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub DataGridView_boundary_pressure_2_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_boundary_pressure_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
