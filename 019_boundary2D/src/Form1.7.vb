@@ -46,6 +46,7 @@ Partial Public Class Form1
         ' The grid reuses its editing control, so the same handler can be subscribed more than
         ' once. NumericValuesOnly must do nothing except set e.Handled, so that repeated calls
         ' change nothing.
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -84,6 +85,7 @@ Partial Public Class Form1
     Private Sub DataGridView_fixed_pressure_2_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_fixed_pressure_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -120,6 +122,7 @@ Partial Public Class Form1
     Private Sub DataGridView_fixed_pressure_3_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_fixed_pressure_3.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -156,6 +159,7 @@ Partial Public Class Form1
     Private Sub DataGridView_fixed_pressure_4_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_fixed_pressure_4.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -191,6 +195,7 @@ Partial Public Class Form1
     Private Sub DataGridView_inlet_velocity_1_EditingControlShowing(
          ByVal sender As Object,
          ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_inlet_velocity_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -227,6 +232,7 @@ Partial Public Class Form1
     Private Sub DataGridView_inlet_velocity_2_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_inlet_velocity_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -262,6 +268,7 @@ Partial Public Class Form1
     Private Sub DataGridView_inlet_velocity_3_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_inlet_velocity_3.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -298,6 +305,7 @@ Partial Public Class Form1
     Private Sub DataGridView_inlet_velocity_4_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_inlet_velocity_4.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -335,6 +343,7 @@ Partial Public Class Form1
     Private Sub DataGridView_inlet_turbulence_1_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_inlet_turbulence_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -371,6 +380,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles Dat
     Private Sub DataGridView_inlet_turbulence_2_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_inlet_turbulence_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -407,6 +417,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles Dat
     Private Sub DataGridView_inlet_turbulence_3_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_inlet_turbulence_3.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -443,6 +454,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles Dat
     Private Sub DataGridView_inlet_turbulence_4_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_inlet_turbulence_4.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -478,6 +490,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles Dat
     Private Sub DataGridView_gap_1_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_gap_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -514,6 +527,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles Dat
     Private Sub DataGridView_gap_2_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_gap_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -549,6 +563,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles Dat
     Private Sub DataGridView_moving_wall_1_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_moving_wall_1.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
@@ -585,6 +600,7 @@ ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles Dat
     Private Sub DataGridView_moving_wall_2_EditingControlShowing(
      ByVal sender As Object,
      ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_moving_wall_2.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf NumericValuesOnly
         AddHandler e.Control.KeyPress, AddressOf NumericValuesOnly
     End Sub
 
