@@ -480,13 +480,15 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim Form_bolt As New bolt_table_form
-        Form_bolt.ShowDialog()
+        Using Form_bolt As New bolt_table_form
+            Form_bolt.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim Form_bolt_plane As New bolt_plane_form
-        Form_bolt_plane.ShowDialog()
+        Using Form_bolt_plane As New bolt_plane_form
+            Form_bolt_plane.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Apply_to_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Apply_to.SelectedValueChanged
