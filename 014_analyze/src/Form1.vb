@@ -187,8 +187,9 @@ Public Class Form1
     End Sub
 
     Private Sub system_info_Click(sender As Object, e As EventArgs) Handles system_info.Click
-        Dim MemoInfoDialog As New MemoInfo
-        MemoInfoDialog.ShowDialog()
+        Using MemoInfoDialog As New MemoInfo
+            MemoInfoDialog.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Create_in_Click(sender As Object, e As EventArgs) Handles Create_in.Click
