@@ -164,8 +164,9 @@ Public Class Form1
     End Sub
 
     Private Sub system_info_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles system_info.Click
-        Dim m As New MemoInfo
-        m.ShowDialog()
+        Using m As New MemoInfo
+            m.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Run_model_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Run_model.Click
