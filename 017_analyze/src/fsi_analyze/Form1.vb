@@ -175,8 +175,9 @@ Public Class Form1
     End Sub
 
     Private Sub system_info_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles system_info.Click
-        Dim MemoInfo1 As MemoInfo = New MemoInfo()
-        MemoInfo1.ShowDialog()
+        Using MemoInfo1 As MemoInfo = New MemoInfo()
+            MemoInfo1.ShowDialog()
+        End Using
 
     End Sub
 
