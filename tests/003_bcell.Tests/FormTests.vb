@@ -171,6 +171,20 @@ Public Class FormTests
         End Using
     End Sub
 
+    ' An empty cell of the new-row line can be left; a bad value there is still refused.
+    <Fact>
+    Public Sub UntouchedNewRowLineCanBeLeft()
+        Using m As New ModelFixture(Model())
+            Dim g = FormWithNewSet().DataGridView
+            AnswerOk()
+            Type(g, Keys.Tab, "")
+            Assert.Equal(New Drawing.Point(1, 0), g.CurrentCellAddress)
+            Type(g, Keys.Tab, ".")
+            Assert.True(g.IsCurrentCellInEditMode)
+            Assert.Equal(New Drawing.Point(1, 0), g.CurrentCellAddress)
+        End Using
+    End Sub
+
     Private Shared Sub DeleteSelected(f As boundary_cell_form)
         AnswerOk()
         f.Table_Delete_Button.PerformClick()
