@@ -145,6 +145,44 @@ Public Class AnalysisSetTests
         End Using
     End Sub
 
+    ' On a machine whose locale writes a decimal comma, the rows shown keep their fractions.
+    <Fact>
+    Public Sub TableRowsKeepFractionsUnderACommaLocale()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Using m As New ModelFixture()
+                Dim f As New Form1()
+                f.Show()
+                f.Tab4_GroupBox2_ComboBox1.SelectedIndex = 1
+                f.Tab4_GroupBox2_ComboBox1.SelectedIndex = 0
+                f.Tab4_GroupBox2_ComboBox2.SelectedIndex = 1
+                f.Tab4_GroupBox2_ComboBox2.SelectedIndex = 0
+                Assert.Equal(New String() {"0.75", "0.01"}, Texts(f.Tab4_GroupBox2a_TextBox2, f.Tab4_GroupBox2b_TextBox2))
+                f.OK.PerformClick()
+                Dim seg = m.Record("zalmeria_segregated_solver")
+                Assert.Equal(New String() {"0.75", "0.01"}, {seg(1), seg(1 + 99 + 1)})
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    ' A value that OK cannot store gets a box; its record is not written and the dialog stays.
+    <Fact>
+    Public Sub OkReportsAValueItCannotStore()
+        Using m As New ModelFixture()
+            Dim f As New Form1()
+            f.Show()
+            f.Tab4_GroupBox1_TextBox1.Text = "1E10"
+            AnswerOk()
+            f.OK.PerformClick()
+            Assert.True(f.Visible)
+            Assert.Null(m.Record("zalmeria_solver"))
+            f.Dispose()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SolverListAndTurbulenceSwitchTheirInputs()
         Using m As New ModelFixture()
