@@ -96,6 +96,7 @@ Partial Public Class Form2
             Me.Close()
             Exit Sub
         End If
+        On Error GoTo SaveFailed
 
         Dim iDatasets As femap.UserData
         iDatasets = app.feUserData()
@@ -143,6 +144,9 @@ Partial Public Class Form2
         iDatasets.PutTitle("outer_iteration_advanced_setings")
 
         Me.Close()
+        Exit Sub
+SaveFailed:
+        MsgBox("The settings could not be saved: " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
     End Sub
 
     Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles Cancel.Click
