@@ -132,7 +132,9 @@ Public Class boundary_cell_form
         Femp_model = GetObject(, "femap.model") ' Get active object.
 
         If Err.Number <> 0 Then
+            MsgBox("The FEMAP model could not be reached; the boundary cell tables were not saved.", MsgBoxStyle.Critical, "Error")
             Me.Close()
+            Exit Sub
         End If
         ' Make sure no error.
 
