@@ -260,6 +260,7 @@ Public Class FormTests
             Dim f As New boundary_cell_form()
             f.Show()
             Assert.Empty(f.table_number.Items)
+            AnswerOk()
             f.Table_OK_Button.PerformClick()
             Assert.True(f.IsDisposed)
             Assert.Null(m.Record("boundary_cell_table"))
