@@ -203,7 +203,9 @@ Public Class Form1
         On Error Resume Next
         app = GetObject(, "femap.model")
         If Err.Number <> 0 Then
+            MsgBox("The FEMAP model could not be reached; the leader-follower relations were not saved.", MsgBoxStyle.Critical, "Error")
             Close()
+            Exit Sub
         End If
 
         ' Form edits reach lf only on a selection change or Save, so the shown relation is copied
