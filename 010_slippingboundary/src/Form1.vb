@@ -239,7 +239,9 @@ Public Class Form1
         app = GetObject(, "femap.model")
 
         If Err.Number Then
+            MsgBox("The FEMAP model could not be reached; the slipping boundaries were not saved.", MsgBoxStyle.Critical, "Error")
             Me.Close()
+            Exit Sub
         End If
 
 
