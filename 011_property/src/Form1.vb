@@ -290,7 +290,11 @@ Public Class Form1
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         On Error Resume Next
         Dim app As femap.model = GetObject(, "femap.model")
-        If Err.Number <> 0 Then Me.Close()
+        If Err.Number <> 0 Then
+            MsgBox("The FEMAP model could not be reached; the property settings were not saved.", MsgBoxStyle.Critical, "Error")
+            Me.Close()
+            Exit Sub
+        End If
 
         With app
             Dim applyToText As String = ""
