@@ -283,7 +283,10 @@ Public Class Form1
         model1 = GetObject(, "femap.model")
 
         'Check for error getting database
-        If Err.Number <> 0 Then Exit Sub
+        If Err.Number <> 0 Then
+            MsgBox("The FEMAP model could not be reached; the output requests were not saved.", MsgBoxStyle.Critical, "Error")
+            Exit Sub
+        End If
 
         Dim uData As femap.UserData
         uData = model1.feUserData()
