@@ -283,7 +283,9 @@ Public Class Form1
         On Error Resume Next
         app = GetObject(, "femap.model")
         If Err.Number <> 0 Then
+            MsgBox("The FEMAP model could not be reached; the initial conditions were not saved.", MsgBoxStyle.Critical, "Error")
             Me.Close()
+            Exit Sub
         End If
 
         ' index is 0 only when no condition has been numbered. Otherwise the editors of the
