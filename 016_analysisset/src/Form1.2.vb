@@ -234,6 +234,7 @@ load_collapse:
         Dim App As femap.model
         App = GetObject(, "femap.model")
         If Err.Number <> 0 Then
+            MsgBox("The FEMAP model could not be reached; the analysis settings were not saved.", MsgBoxStyle.Critical, "Error")
             End 'If the Femap broke
         End If
         Dim uData As femap.UserData
