@@ -151,7 +151,9 @@ Public Class Form1
         Dim model As femap.model
         model = GetObject(, "femap.model")
         If Err.Number <> 0 Then
+            MsgBox("The FEMAP model could not be reached; the FSI boundaries were not saved.", MsgBoxStyle.Critical, "Error")
             Me.Close()
+            Exit Sub
         End If
 
         ' Copies the grid of the boundary on screen into fsi first, so edits not yet saved are
