@@ -368,7 +368,11 @@ Public Class Form1
         '---Get model object
         On Error Resume Next
         myModel = GetObject(, "femap.model")
-        If Err().Number Then Me.Close()
+        If Err().Number Then
+            MsgBox("The FEMAP model could not be reached; the heat transfer settings were not saved.", vbCritical, "Error")
+            Me.Close()
+            Exit Sub
+        End If
 
         '---Get user data object
         ent = myModel.feUserData
