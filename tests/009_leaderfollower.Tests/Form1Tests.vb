@@ -190,6 +190,7 @@ Public Class Form1Tests
         Assert.Equal(0, f.lf_number.Items.Count)
         Assert.True(f.ComboBox_3D.Enabled)
         Assert.Equal("Points", f.ComboBox_3D.Text)
+        ConfirmNextBox(f)
         f.OK_Button.PerformClick()
         Assert.True(f.IsDisposed)
         Assert.False(IO.File.Exists(path))
