@@ -73,6 +73,7 @@ Public Class Form1Tests
     Public Sub WithoutFemapOkWritesNothingAndStaysOpen()
         Dim f As New Form1()
         f.Show()
+        AnswerOk()
         f.OK.PerformClick()
         Assert.True(f.Visible)
         f.Dispose()
