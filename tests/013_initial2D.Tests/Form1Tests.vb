@@ -249,6 +249,7 @@ Public Class Form1Tests
             Environment.SetEnvironmentVariable("FEMAP_MODEL", Nothing)
             Dim f As New Form1()
             f.Show()
+            AnswerOk()
             f.OK_Button.PerformClick()
             Assert.True(f.IsDisposed)
             Assert.Equal(before, IO.File.ReadAllText(m.Path))
