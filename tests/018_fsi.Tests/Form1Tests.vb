@@ -236,6 +236,7 @@ Public Class Form1Tests
         Dim f As New Global.fsi.Form1()
         f.Show()
         Assert.Equal(0, f.fsi_number.Items.Count)
+        ConfirmNextBox(f)
         f.OK_Button.PerformClick()
         Assert.True(f.IsDisposed)
         Assert.False(IO.File.Exists(path))
