@@ -87,6 +87,7 @@ Public Class Form1Tests
     Public Sub WithoutFemapOkClosesAndWritesNothing()
         Dim f As New Form1()
         f.Show()
+        AnswerOk()
         f.OK.PerformClick()
         Assert.False(f.Visible)
     End Sub
