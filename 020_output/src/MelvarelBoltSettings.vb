@@ -276,22 +276,22 @@ Module MelvarelBoltSettings
                                             " NZ=" & nz)
                 Case "Two Points"
                     planetitle = pt.Get(ptid)
-                    If (planetitle <> feErrorCode.FE_OK) Then
+                    If (planetitle <> zReturnCode.FE_OK) Then
                         femap.feAppMessage(zMessageColor.FCM_ERROR, "The Specified Point " & ptid & " Does Not Exist.")
                     Else
 
                         ' node1 must be taken here, before pt is reloaded with the second point
                         ' below.
                         planetitle = pt.Nodes(numelems, node1)
-                        If (planetitle <> feErrorCode.FE_OK) Then
+                        If (planetitle <> zReturnCode.FE_OK) Then
                             femap.feAppMessage(zMessageColor.FCM_ERROR, "No Nodes Were Attached To the Point " & ptid & ".")
                         Else
                             planetitle = pt.Get(ndpt)
-                            If (planetitle <> feErrorCode.FE_OK) Then
+                            If (planetitle <> zReturnCode.FE_OK) Then
                                 femap.feAppMessage(zMessageColor.FCM_ERROR, "The Specified Point " & ndpt & " Does Not Exist.")
                             Else
                                 planetitle = pt.Nodes(numelems, node2)
-                                If (planetitle <> feErrorCode.FE_OK) Then
+                                If (planetitle <> zReturnCode.FE_OK) Then
                                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No Nodes Were Attached To the Point " & ndpt & ".")
                                 Else
                                     MelvarelOutput.w.WriteLine("BOLT-PLANE NAME=" & planename & " OPTION=TWONODE" & " NODE1=" & node1(0) & " NODE2=" & node2(0) & ",")
@@ -310,11 +310,11 @@ Module MelvarelBoltSettings
 
                 Case "One Point, Auto Normal"
                     planetitle = pt.Get(ptid)
-                    If (planetitle <> feErrorCode.FE_OK) Then
+                    If (planetitle <> zReturnCode.FE_OK) Then
                         femap.feAppMessage(zMessageColor.FCM_ERROR, "The Specified Point " & ptid & " Does Not Exist.")
                     Else
                         planetitle = pt.Nodes(numelems, node1)
-                        If (planetitle <> feErrorCode.FE_OK) Then
+                        If (planetitle <> zReturnCode.FE_OK) Then
                             femap.feAppMessage(zMessageColor.FCM_ERROR, "No Nodes Were Attached To the Point " & ptid & ".")
                         Else
                             MelvarelOutput.w.WriteLine("BOLT-PLANE NAME=" & planename & " OPTION=NODEAUTO" & " NODE1=" & node1(0) & ",")
@@ -325,11 +325,11 @@ Module MelvarelBoltSettings
                     End If
                 Case "One Point, Normal"
                     planetitle = pt.Get(ptid)
-                    If (planetitle <> feErrorCode.FE_OK) Then
+                    If (planetitle <> zReturnCode.FE_OK) Then
                         femap.feAppMessage(zMessageColor.FCM_ERROR, "The Specified Point " & ptid & " Does Not Exist.")
                     Else
                         planetitle = pt.Nodes(numelems, node1)
-                        If (planetitle <> feErrorCode.FE_OK) Then
+                        If (planetitle <> zReturnCode.FE_OK) Then
                             femap.feAppMessage(zMessageColor.FCM_ERROR, "No Nodes Were Attached To the Point " & ptid & ".")
                         Else
                             MelvarelOutput.w.WriteLine("BOLT-PLANE NAME=" & planename & " OPTION=NODENORMAL" & " NODE1=" & node1(0) & ",")

@@ -63,7 +63,7 @@ Module MelvarelModelSettings
         id(4) = 0
         id(5) = 0
         Dim default_dof As Integer() = id
-        If (ttl <> feErrorCode.FE_OK) Then
+        If (ttl <> zReturnCode.FE_OK) Then
             idof = default_dof
         End If
 
