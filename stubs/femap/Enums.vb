@@ -6,12 +6,6 @@ Public Enum zReturnCode
     FE_NOT_EXIST = 4
 End Enum
 
-' Not a FEMAP name: 020 uses it as the success code.
-Public Enum feErrorCode
-    FE_OK = -1
-    FE_FAIL = 0
-End Enum
-
 Public Enum zMessageColor
     FCM_NORMAL = 0
     FCM_WARNING = 2
