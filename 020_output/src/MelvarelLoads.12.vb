@@ -6,12 +6,12 @@ Partial Module MelvarelLoads
     ''' </summary>
     Public Sub LoadGemo_Case07(ByVal load_mesh, ByVal nAcceleration_id, ByVal nAcceleration_xOn, ByVal nAcceleration_yOn, ByVal nAcceleration_zOn, _
                                ByVal nAcceleration_x, ByVal nAcceleration_y, ByVal nAcceleration_z, ByVal nAcceleration_func, ByVal load_func_array)
-        Dim cancel As femap.Node = App.feNode
+        Dim feNode As femap.Node = App.feNode
         Dim Coordinate As femap.CSys = App.feCSys ''坐标系
         Dim x As Double, y As Double, z As Double
         Dim i As Integer
-        cancel.Get(load_mesh.meshID)
-        If cancel.outCSys = 0 Then
+        feNode.Get(load_mesh.meshID)
+        If feNode.outCSys = 0 Then
             nAcceleration_id.Add(load_mesh.meshID)
             nAcceleration_xOn.Add(load_mesh.XOn)
             nAcceleration_yOn.Add(load_mesh.YOn)
@@ -26,7 +26,7 @@ Partial Module MelvarelLoads
             load_func_array.Add(load_mesh.[Function](i))
         Else
             '如果节点自身存在坐标系的话在消除
-            LoadSkew(cancel, Coordinate, load_mesh, x, y, z)
+            LoadSkew(feNode, Coordinate, load_mesh, x, y, z)
 
             nAcceleration_id.Add(load_mesh.meshID)
             nAcceleration_xOn.Add(load_mesh.XOn)

@@ -7,12 +7,12 @@ Partial Module MelvarelLoads
     Public Sub LoadGemo_Case08(ByVal load_mesh, ByVal nRotAcceleration_id, ByVal nRotAcceleration_xOn, ByVal nRotAcceleration_yOn, ByVal nRotAcceleration_zOn, ByVal nRotAcceleration_x, ByVal nRotAcceleration_y, ByVal nRotAcceleration_z, ByVal nRotAcceleration_func, ByVal load_func_array)
         Dim feCSys As femap.CSys
         Dim x, y, z As Double
-        Dim feMesh As femap.Node = App.feNode
+        Dim feNode As femap.Node = App.feNode
         feCSys = App.feCSys
-        feMesh.Get(load_mesh.meshID)
+        feNode.Get(load_mesh.meshID)
 
         ' With output system zero, the stored x, y and z are recorded unchanged.
-        If feMesh.outCSys = 0 Then
+        If feNode.outCSys = 0 Then
             nRotAcceleration_id.Add(load_mesh.meshID)
             nRotAcceleration_xOn.Add(load_mesh.XOn)
             nRotAcceleration_yOn.Add(load_mesh.YOn)
@@ -25,7 +25,7 @@ Partial Module MelvarelLoads
             load_func_array.Add(load_mesh.Function(0))
         Else
             ' Otherwise the recorded values are x, y and z from LoadSkew.
-            Call LoadSkew(feMesh, feCSys, load_mesh, x, y, z)
+            Call LoadSkew(feNode, feCSys, load_mesh, x, y, z)
             nRotAcceleration_id.Add(load_mesh.meshID)
             nRotAcceleration_xOn.Add(load_mesh.XOn)
             nRotAcceleration_yOn.Add(load_mesh.YOn)

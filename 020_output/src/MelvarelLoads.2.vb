@@ -52,7 +52,7 @@ Partial Module MelvarelLoads
         '*QUADRILATERALEDGE8NODE96
         '*QUADRILATERALEDGE8NODE107
         '=====================face 1 2 3 4 (1 2) (2 3) (3 4) (4 1)
-        Dim FENODE As femap.curve = App.feCurve
+        Dim feCurve As femap.curve = App.feCurve
         Dim topoual As Integer
         Dim elems As Object = Nothing
         Dim nodeo As Object = Nothing
@@ -77,9 +77,9 @@ Partial Module MelvarelLoads
         new_edgeset_to_nodeset_quad(2) = -2
         new_edgeset_to_nodeset_quad(3) = 1
         ' A return value of -1 means the curve was found. Any other result writes nothing.
-        If FENODE.Get(load_gemo.geomID) = -1 Then
-            eflag = FENODE.ElementsWithFaces(nnodes, elems)
-            nflag = FENODE.Nodes(True, True, jface, nodeo)
+        If feCurve.Get(load_gemo.geomID) = -1 Then
+            eflag = feCurve.ElementsWithFaces(nnodes, elems)
+            nflag = feCurve.Nodes(True, True, jface, nodeo)
             ' Both the element list and the node list must succeed before any line is written.
             If (eflag = -1) And (nflag = -1) Then
                 For i = 0 To nnodes - 1
@@ -155,7 +155,7 @@ Partial Module MelvarelLoads
         '3Jtetraadinanodeset.jpg
         '4Jbirckadinanodeset.jpg
         '5Jwedgeadinanodeset.jpg
-        Dim FENODE As femap.Surface = App.feSurface
+        Dim feSurface As femap.Surface = App.feSurface
         Dim feElem As femap.Elem = App.feElem
         Dim topoual As Integer
         Dim i As Integer
@@ -196,10 +196,10 @@ Partial Module MelvarelLoads
         new_faceset_to_nodeset_5face(2) = 2
         new_faceset_to_nodeset_5face(3) = -1
         new_faceset_to_nodeset_5face(4) = -2
-        If FENODE.Get(load_gemo.geomID) = -1 Then
+        If feSurface.Get(load_gemo.geomID) = -1 Then
             ' For each i, nodes(i) holds the face number of element elems(i) that lies on the
             ' surface.
-            eflag = FENODE.ElementFaces(True, True, False, nnodes, elems, nodes)
+            eflag = feSurface.ElementFaces(True, True, False, nnodes, elems, nodes)
             If (eflag = -1) Then
                 For i = 0 To nnodes - 1
                     feElem.Get(elems(i))

@@ -6,8 +6,8 @@ Partial Module MelvarelMaterials
     ''' at indices 0–8, 36, 39 and 41. Returns early on the first failed table check.
     ''' </summary>
     Public Sub mat_s_ortho_3D(ByVal mat, ByVal mat_ival, ByVal mat_mval, ByVal mat_tval, ByVal model_type)
-        Dim FeFunctionMAterialIsoTropic As femap.Function
-        FeFunctionMAterialIsoTropic = main.App.feFunction
+        Dim feFunction As femap.Function
+        feFunction = main.App.feFunction
 
         Dim num_rec As Integer
         Dim i As Integer
@@ -147,9 +147,9 @@ Partial Module MelvarelMaterials
                 ' One function object is reused for every table, and each Get replaces its
                 ' contents. Each table's points survive only in the arrays passed to
                 ' GetFunctionList, so those variables must stay distinct.
-                FeFunctionMAterialIsoTropic.Get(mat_tval(0))
+                feFunction.Get(mat_tval(0))
 
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_f1, x1, y1)
+                feFunction.GetFunctionList(num_f1, x1, y1)
                 ' Each table read overwrites num_rec and a. The row count and temperature column
                 ' written later therefore come from the last non-zero ID in the order E1, E2, E3,
                 ' G12, G23, G13, nu12, nu23, nu13, A1, A2, A3. That only works because the
@@ -159,7 +159,7 @@ Partial Module MelvarelMaterials
                 a = x1
                 ' function_check1 sets func_error when the table is unusable. Exiting here leaves
                 ' nothing written for this material.
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_f1, "Stiffness E1", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_f1, "Stiffness E1", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -167,11 +167,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(1) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(1))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_g1, z1, c1)
+                feFunction.Get(mat_tval(1))
+                feFunction.GetFunctionList(num_g1, z1, c1)
                 num_rec = num_g1
                 a = z1
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_g1, "Stiffness E2", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_g1, "Stiffness E2", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -179,11 +179,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(2) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(2))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_h1, a1, d1)
+                feFunction.Get(mat_tval(2))
+                feFunction.GetFunctionList(num_h1, a1, d1)
                 num_rec = num_h1
                 a = a1
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_h1, "Stiffness E3", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_h1, "Stiffness E3", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -191,11 +191,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(3) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(3))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_a, c, e)
+                feFunction.Get(mat_tval(3))
+                feFunction.GetFunctionList(num_a, c, e)
                 num_rec = num_a
                 a = c
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_a, "Shear G12", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_a, "Shear G12", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -203,11 +203,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(4) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(4))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_g, f, h)
+                feFunction.Get(mat_tval(4))
+                feFunction.GetFunctionList(num_g, f, h)
                 num_rec = num_g
                 a = f
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_g, "Shear G23", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_g, "Shear G23", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -215,11 +215,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(5) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(5))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_h, d, g)
+                feFunction.Get(mat_tval(5))
+                feFunction.GetFunctionList(num_h, d, g)
                 num_rec = num_h
                 a = d
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_h, "Shear G13", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_h, "Shear G13", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -227,11 +227,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(6) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(6))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_o, h1, s)
+                feFunction.Get(mat_tval(6))
+                feFunction.GetFunctionList(num_o, h1, s)
                 num_rec = num_o
                 a = h1
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_o, "Poisson's Ratio nu12", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_o, "Poisson's Ratio nu12", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -239,11 +239,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(7) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(7))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_i, i1, k)
+                feFunction.Get(mat_tval(7))
+                feFunction.GetFunctionList(num_i, i1, k)
                 num_rec = num_i
                 a = i1
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_i, "Poisson's Ratio nu23", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_i, "Poisson's Ratio nu23", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -251,11 +251,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(8) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(8))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_b1, e1, b)
+                feFunction.Get(mat_tval(8))
+                feFunction.GetFunctionList(num_b1, e1, b)
                 num_rec = num_b1
                 a = e1
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_b1, "Poisson's Ratio nu13", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_b1, "Poisson's Ratio nu13", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -263,11 +263,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(36) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(36))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_j, f1, L)
+                feFunction.Get(mat_tval(36))
+                feFunction.GetFunctionList(num_j, f1, L)
                 num_rec = num_j
                 a = f1
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_j, "Thermal Expansion A1", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_j, "Thermal Expansion A1", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -275,11 +275,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(39) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(39))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_k, j1, m)
+                feFunction.Get(mat_tval(39))
+                feFunction.GetFunctionList(num_k, j1, m)
                 num_rec = num_k
                 a = j1
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_k, "Thermal Expansion A2", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_k, "Thermal Expansion A2", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
@@ -287,11 +287,11 @@ Partial Module MelvarelMaterials
 
 
             If mat_tval(41) <> 0 Then
-                FeFunctionMAterialIsoTropic.Get(mat_tval(41))
-                FeFunctionMAterialIsoTropic.GetFunctionList(num_c1, g1, n)
+                feFunction.Get(mat_tval(41))
+                feFunction.GetFunctionList(num_c1, g1, n)
                 num_rec = num_c1
                 a = g1
-                function_check1(mat.ID, FeFunctionMAterialIsoTropic.ID, FeFunctionMAterialIsoTropic.type, num_c1, "Thermal Expansion A3", func_error)
+                function_check1(mat.ID, feFunction.ID, feFunction.type, num_c1, "Thermal Expansion A3", func_error)
                 If func_error = True Then
                     Exit Sub
                 End If
