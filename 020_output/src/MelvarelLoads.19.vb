@@ -9,7 +9,7 @@ Partial Module MelvarelLoads
         Dim p As String = "CONSTANT"
         Dim t As String = "FAHRENHEIT"
         Dim DF, FX As Object
-        Dim fExists As Boolean
+        Dim func_error As Boolean
         Dim i As Integer
         Dim pval, tval, vf As Double
         Dim emissivityfunc, optrtempfunc, timefunc, abso_temp As Integer
@@ -17,7 +17,7 @@ Partial Module MelvarelLoads
         feFunctiontmp = App.feFunction()
         DF = Nothing
         FX = Nothing
-        fExists = False
+        func_error = False
 
         ' Exits before any text is written and before the face-set counter advances, so this load
         ' definition emits nothing.
@@ -74,10 +74,10 @@ Partial Module MelvarelLoads
             p = "TEMP-DEP"
             Call feFunctiontmp.Get(emissivityfunc)
             Call feFunctiontmp.GetFunctionList(i, DF, FX)
-            Call function_check1(load_def.ID, feFunctiontmp.ID, feFunctiontmp.type, i, "Radiation emissivity", fExists)
+            Call function_check1(load_def.ID, feFunctiontmp.ID, feFunctiontmp.type, i, "Radiation emissivity", func_error)
             ' Leaving here keeps the ELFACESET block already written and the load ID already
             ' recorded, but writes no R-PROP or LOAD RADIATION lines.
-            If fExists = True Then
+            If func_error = True Then
                 Exit Sub
             End If
             MelvarelOutput.w.WriteLine("R-PROP NAME=" & load_def.ID & " TYPE=" & p & " E=" & pval & " ISIGMA=" & t & ",")

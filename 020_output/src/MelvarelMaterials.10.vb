@@ -101,8 +101,8 @@ Partial Module MelvarelMaterials
 
         Dim n As Integer
 
-        Dim func_mult_found As Boolean
-        func_mult_found = False
+        Dim func_error As Boolean
+        func_error = False
 
         '
         ' need the material values to calculate the tensile and thermal values (may be functions!)
@@ -219,98 +219,98 @@ Partial Module MelvarelMaterials
             Call Mat_Func.GetFunctionList(G11_ival, G11_id, G11_nval)
             count = G11_ival
             func_ival = G11_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G11_ival, "Elastic Matrix G11", func_mult_found)
-            ' When function_check1 sets func_mult_found, the method returns before any line is
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G11_ival, "Elastic Matrix G11", func_error)
+            ' When function_check1 sets func_error, the method returns before any line is
             ' written, so this material is left out of the output entirely.
-            If func_mult_found = True Then Exit Sub
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(10) <> 0) Then
             Call Mat_Func.Get(mat_tval(10))
             Call Mat_Func.GetFunctionList(G12_ival, G12_id, G12_nval)
             count = G12_ival
             func_ival = G12_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G12_ival, "Elastic Matrix G12", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G12_ival, "Elastic Matrix G12", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(11) <> 0) Then
             Call Mat_Func.Get(mat_tval(11))
             Call Mat_Func.GetFunctionList(G13_ival, G13_id, G13_nval)
             count = G13_ival
             func_ival = G13_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G13_ival, "Elastic Matrix G13", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G13_ival, "Elastic Matrix G13", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(15) <> 0) Then
             Call Mat_Func.Get(mat_tval(15))
             Call Mat_Func.GetFunctionList(G22_ival, G22_id, G22_nval)
             count = G22_ival
             func_ival = G22_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G22_ival, "Elastic Matrix G22", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G22_ival, "Elastic Matrix G22", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(16) <> 0) Then
             Call Mat_Func.Get(mat_tval(16))
             Call Mat_Func.GetFunctionList(G23_ival, G23_id, G23_nval)
             count = G23_ival
             func_ival = G23_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G23_ival, "Elastic Matrix G23", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G23_ival, "Elastic Matrix G23", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(20) <> 0) Then
             Call Mat_Func.Get(mat_tval(20))
             Call Mat_Func.GetFunctionList(G33_ival, G33_id, G33_nval)
             count = G33_ival
             func_ival = G33_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G33_ival, "Elastic Matrix G33", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G33_ival, "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(24) <> 0) Then
             Call Mat_Func.Get(mat_tval(24))
             Call Mat_Func.GetFunctionList(G44_ival, G44_id, G44_nval)
             count = G44_ival
             func_ival = G44_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G44_ival, "Elastic Matrix G44", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G44_ival, "Elastic Matrix G44", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(27) <> 0) Then
             Call Mat_Func.Get(mat_tval(27))
             Call Mat_Func.GetFunctionList(G55_ival, G55_id, G55_nval)
             count = G55_ival
             func_ival = G55_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G55_ival, "Elastic Matrix G55", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G55_ival, "Elastic Matrix G55", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(29) <> 0) Then
             Call Mat_Func.Get(mat_tval(29))
             Call Mat_Func.GetFunctionList(G66_ival, G66_id, G66_nval)
             count = G66_ival
             func_ival = G66_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G66_ival, "Elastic Matrix G66", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, G66_ival, "Elastic Matrix G66", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(36) <> 0) Then
             Call Mat_Func.Get(mat_tval(36))
             Call Mat_Func.GetFunctionList(A1_ival, A1_id, A1_nval)
             count = A1_ival
             func_ival = A1_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, A1_ival, "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, A1_ival, "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(39) <> 0) Then
             Call Mat_Func.Get(mat_tval(39))
             Call Mat_Func.GetFunctionList(A2_ival, A2_id, A2_nval)
             count = A2_ival
             func_ival = A2_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, A2_ival, "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, A2_ival, "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(41) <> 0) Then
             Call Mat_Func.Get(mat_tval(41))
             Call Mat_Func.GetFunctionList(A3_ival, A3_id, A3_nval)
             count = A3_ival
             func_ival = A3_id
-            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, A3_ival, "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+            Call function_check1(mat.ID, Mat_Func.ID, Mat_Func.type, A3_ival, "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
 
         '
@@ -320,376 +320,376 @@ Partial Module MelvarelMaterials
             ' taken above index every entry's value array. A new temperature-dependent property
             ' would need a pair check against each of the others.
             Call function_check2(G11_id, G12_id, G11_ival, G12_ival, _
-                                "Elastic Matrix G11", "Elastic Matrix G12", func_mult_found)
+                                "Elastic Matrix G11", "Elastic Matrix G12", func_error)
             ' An early return here also happens before the header, so either the whole material is
             ' written or none of it is.
-            If func_mult_found = True Then Exit Sub
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(9) <> 0) And (mat_tval(11) <> 0) Then
             Call function_check2(G11_id, G13_id, G11_ival, G13_ival, _
-                                "Elastic Matrix G11", "Elastic Matrix G13", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Elastic Matrix G13", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(9) <> 0) And (mat_tval(15) <> 0) Then
             Call function_check2(G11_id, G22_id, G11_ival, G22_ival, _
-                                "Elastic Matrix G11", "Elastic Matrix G22", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Elastic Matrix G22", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(9) <> 0) And (mat_tval(16) <> 0) Then
             Call function_check2(G11_id, G23_id, G11_ival, G23_ival, _
-                                "Elastic Matrix G11", "Elastic Matrix G23", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Elastic Matrix G23", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(9) <> 0) And (mat_tval(20) <> 0) Then
             Call function_check2(G11_id, G33_id, G11_ival, G33_ival, _
-                                "Elastic Matrix G11", "Elastic Matrix G33", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(9) <> 0) And (mat_tval(24) <> 0) Then
             Call function_check2(G11_id, G44_id, G11_ival, G44_ival, _
-                                "Elastic Matrix G11", "Elastic Matrix G44", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Elastic Matrix G44", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(9) <> 0) And (mat_tval(27) <> 0) Then
             Call function_check2(G11_id, G55_id, G11_ival, G55_ival, _
-                                "Elastic Matrix G11", "Elastic Matrix G55", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Elastic Matrix G55", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(9) <> 0) And (mat_tval(29) <> 0) Then
             Call function_check2(G11_id, G66_id, G11_ival, G66_ival, _
-                                "Elastic Matrix G11", "Elastic Matrix G66", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Elastic Matrix G66", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(9) <> 0) And (mat_tval(36) <> 0) Then
             Call function_check2(G11_id, A1_id, G11_ival, A1_ival, _
-                                "Elastic Matrix G11", "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(9) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(G11_id, A2_id, G11_ival, A2_ival, _
-                                "Elastic Matrix G11", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(9) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(G11_id, A3_id, G11_ival, A3_ival, _
-                                "Elastic Matrix G11", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G11", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(10) <> 0) And (mat_tval(11) <> 0) Then
             Call function_check2(G12_id, G13_id, G12_ival, G13_ival, _
-                                "Elastic Matrix G12", "Elastic Matrix G13", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Elastic Matrix G13", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(10) <> 0) And (mat_tval(15) <> 0) Then
             Call function_check2(G12_id, G22_id, G12_ival, G22_ival, _
-                                "Elastic Matrix G12", "Elastic Matrix G22", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Elastic Matrix G22", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(10) <> 0) And (mat_tval(16) <> 0) Then
             Call function_check2(G12_id, G23_id, G12_ival, G23_ival, _
-                                "Elastic Matrix G12", "Elastic Matrix G23", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Elastic Matrix G23", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(10) <> 0) And (mat_tval(20) <> 0) Then
             Call function_check2(G12_id, G33_id, G12_ival, G33_ival, _
-                                "Elastic Matrix G12", "Elastic Matrix G33", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(10) <> 0) And (mat_tval(24) <> 0) Then
             Call function_check2(G12_id, G44_id, G12_ival, G44_ival, _
-                                "Elastic Matrix G12", "Elastic Matrix G44", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Elastic Matrix G44", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(10) <> 0) And (mat_tval(27) <> 0) Then
             Call function_check2(G12_id, G55_id, G12_ival, G55_ival, _
-                                "Elastic Matrix G12", "Elastic Matrix G55", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Elastic Matrix G55", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(10) <> 0) And (mat_tval(29) <> 0) Then
             Call function_check2(G12_id, G66_id, G12_ival, G66_ival, _
-                                "Elastic Matrix G12", "Elastic Matrix G66", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Elastic Matrix G66", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(10) <> 0) And (mat_tval(36) <> 0) Then
             Call function_check2(G12_id, A1_id, G12_ival, A1_ival, _
-                                "Elastic Matrix G12", "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(10) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(G12_id, A2_id, G12_ival, A2_ival, _
-                                "Elastic Matrix G12", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(10) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(G12_id, A3_id, G12_ival, A3_ival, _
-                                "Elastic Matrix G12", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G12", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(11) <> 0) And (mat_tval(15) <> 0) Then
             Call function_check2(G13_id, G22_id, G13_ival, G22_ival, _
-                                "Elastic Matrix G13", "Elastic Matrix G22", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G13", "Elastic Matrix G22", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(11) <> 0) And (mat_tval(16) <> 0) Then
             Call function_check2(G13_id, G23_id, G13_ival, G23_ival, _
-                                "Elastic Matrix G13", "Elastic Matrix G23", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G13", "Elastic Matrix G23", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(11) <> 0) And (mat_tval(20) <> 0) Then
             Call function_check2(G13_id, G33_id, G13_ival, G33_ival, _
-                                "Elastic Matrix G13", "Elastic Matrix G33", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G13", "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(11) <> 0) And (mat_tval(24) <> 0) Then
             Call function_check2(G13_id, G44_id, G13_ival, G44_ival, _
-                                "Elastic Matrix G13", "Elastic Matrix G44", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G13", "Elastic Matrix G44", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(11) <> 0) And (mat_tval(27) <> 0) Then
             Call function_check2(G13_id, G55_id, G13_ival, G55_ival, _
-                                "Elastic Matrix G13", "Elastic Matrix G55", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G13", "Elastic Matrix G55", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(11) <> 0) And (mat_tval(29) <> 0) Then
             Call function_check2(G13_id, G66_id, G13_ival, G66_ival, _
-                                "Elastic Matrix G13", "Elastic Matrix G66", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G13", "Elastic Matrix G66", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(11) <> 0) And (mat_tval(36) <> 0) Then
             Call function_check2(G13_id, A1_id, G13_ival, A1_ival, _
-                                "Elastic Matrix G13", "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G13", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(11) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(G13_id, A2_id, G13_ival, A2_ival, _
-                                "Elastic Matrix G13", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G13", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(11) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(G13_id, A3_id, G13_ival, A3_ival, _
-                                "Elastic Matrix G13", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G13", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(15) <> 0) And (mat_tval(16) <> 0) Then
             Call function_check2(G22_id, G23_id, G22_ival, G23_ival, _
-                                "Elastic Matrix G22", "Elastic Matrix G23", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G22", "Elastic Matrix G23", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(15) <> 0) And (mat_tval(20) <> 0) Then
             Call function_check2(G22_id, G33_id, G22_ival, G33_ival, _
-                                "Elastic Matrix G22", "Elastic Matrix G33", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G22", "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(15) <> 0) And (mat_tval(24) <> 0) Then
             Call function_check2(G22_id, G44_id, G22_ival, G44_ival, _
-                                "Elastic Matrix G22", "Elastic Matrix G44", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G22", "Elastic Matrix G44", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(15) <> 0) And (mat_tval(27) <> 0) Then
             Call function_check2(G22_id, G55_id, G22_ival, G55_ival, _
-                                "Elastic Matrix G22", "Elastic Matrix G55", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G22", "Elastic Matrix G55", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(15) <> 0) And (mat_tval(29) <> 0) Then
             Call function_check2(G22_id, G66_id, G22_ival, G66_ival, _
-                                "Elastic Matrix G22", "Elastic Matrix G66", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G22", "Elastic Matrix G66", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(15) <> 0) And (mat_tval(36) <> 0) Then
             Call function_check2(G22_id, A1_id, G22_ival, A1_ival, _
-                                "Elastic Matrix G22", "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G22", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(15) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(G22_id, A2_id, G22_ival, A2_ival, _
-                                "Elastic Matrix G22", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G22", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(15) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(G22_id, A3_id, G22_ival, A3_ival, _
-                                "Elastic Matrix G22", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G22", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(16) <> 0) And (mat_tval(20) <> 0) Then
             Call function_check2(G23_id, G33_id, G23_ival, G33_ival, _
-                                "Elastic Matrix G23", "Elastic Matrix G33", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G23", "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(16) <> 0) And (mat_tval(24) <> 0) Then
             Call function_check2(G23_id, G44_id, G23_ival, G44_ival, _
-                                "Elastic Matrix G23", "Elastic Matrix G44", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G23", "Elastic Matrix G44", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(16) <> 0) And (mat_tval(27) <> 0) Then
             Call function_check2(G23_id, G55_id, G23_ival, G55_ival, _
-                                "Elastic Matrix G23", "Elastic Matrix G55", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G23", "Elastic Matrix G55", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(16) <> 0) And (mat_tval(29) <> 0) Then
             Call function_check2(G23_id, G66_id, G23_ival, G66_ival, _
-                                "Elastic Matrix G23", "Elastic Matrix G66", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G23", "Elastic Matrix G66", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(16) <> 0) And (mat_tval(36) <> 0) Then
             Call function_check2(G23_id, A1_id, G23_ival, A1_ival, _
-                                "Elastic Matrix G23", "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G23", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(16) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(G23_id, A2_id, G23_ival, A2_ival, _
-                                "Elastic Matrix G23", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G23", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(16) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(G23_id, A3_id, G23_ival, A3_ival, _
-                                "Elastic Matrix G23", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G23", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(20) <> 0) And (mat_tval(24) <> 0) Then
             Call function_check2(G33_id, G44_id, G33_ival, G44_ival, _
-                                "Elastic Matrix G33", "Elastic Matrix G44", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G33", "Elastic Matrix G44", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(20) <> 0) And (mat_tval(27) <> 0) Then
             Call function_check2(G33_id, G55_id, G33_ival, G55_ival, _
-                                "Elastic Matrix G33", "Elastic Matrix G55", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G33", "Elastic Matrix G55", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(20) <> 0) And (mat_tval(29) <> 0) Then
             Call function_check2(G33_id, G66_id, G33_ival, G66_ival, _
-                                "Elastic Matrix G33", "Elastic Matrix G66", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G33", "Elastic Matrix G66", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(20) <> 0) And (mat_tval(36) <> 0) Then
             Call function_check2(G33_id, A1_id, G33_ival, A1_ival, _
-                                "Elastic Matrix G33", "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G33", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(20) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(G33_id, A2_id, G33_ival, A2_ival, _
-                                "Elastic Matrix G33", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G33", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(20) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(G33_id, A3_id, G33_ival, A3_ival, _
-                                "Elastic Matrix G33", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G33", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(24) <> 0) And (mat_tval(27) <> 0) Then
             Call function_check2(G44_id, G55_id, G44_ival, G55_ival, _
-                                "Elastic Matrix G44", "Elastic Matrix G55", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G44", "Elastic Matrix G55", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(24) <> 0) And (mat_tval(29) <> 0) Then
             Call function_check2(G44_id, G66_id, G44_ival, G66_ival, _
-                                "Elastic Matrix G44", "Elastic Matrix G66", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G44", "Elastic Matrix G66", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(24) <> 0) And (mat_tval(36) <> 0) Then
             Call function_check2(G44_id, A1_id, G44_ival, A1_ival, _
-                                "Elastic Matrix G44", "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G44", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(24) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(G44_id, A2_id, G44_ival, A2_ival, _
-                                "Elastic Matrix G44", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G44", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(24) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(G44_id, A3_id, G44_ival, A3_ival, _
-                                "Elastic Matrix G44", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Elastic Matrix G44", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(27) <> 0) And (mat_tval(29) <> 0) Then
             Call function_check2(G55_id, G66_id, G55_ival, G66_ival, _
-                                    "Elastic Matrix G55", "Elastic Matrix G66", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                    "Elastic Matrix G55", "Elastic Matrix G66", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(27) <> 0) And (mat_tval(36) <> 0) Then
             Call function_check2(G55_id, A1_id, G55_ival, A1_ival, _
-                                    "Elastic Matrix G55", "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                    "Elastic Matrix G55", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(27) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(G55_id, A2_id, G55_ival, A2_ival, _
-                                    "Elastic Matrix G55", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                    "Elastic Matrix G55", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(27) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(G55_id, A3_id, G55_ival, A3_ival, _
-                                    "Elastic Matrix G55", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                    "Elastic Matrix G55", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(29) <> 0) And (mat_tval(36) <> 0) Then
             Call function_check2(G66_id, A1_id, G66_ival, A1_ival, _
-                                    "Elastic Matrix G66", "Thermal Expansion A1", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                    "Elastic Matrix G66", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(29) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(G66_id, A2_id, G66_ival, A2_ival, _
-                                    "Elastic Matrix G66", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                    "Elastic Matrix G66", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(29) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(G66_id, A3_id, G66_ival, A3_ival, _
-                                    "Elastic Matrix G66", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                    "Elastic Matrix G66", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         '
         If (mat_tval(36) <> 0) And (mat_tval(39) <> 0) Then
             Call function_check2(A1_id, A2_id, A1_ival, A2_ival, _
-                                "Thermal Expansion A1", "Thermal Expansion A2", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Thermal Expansion A1", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(36) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(A1_id, A3_id, A1_ival, A3_ival, _
-                                "Thermal Expansion A1", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Thermal Expansion A1", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
         If (mat_tval(39) <> 0) And (mat_tval(41) <> 0) Then
             Call function_check2(A2_id, A3_id, A2_ival, A3_ival, _
-                                "Thermal Expansion A2", "Thermal Expansion A3", func_mult_found)
-            If func_mult_found = True Then Exit Sub
+                                "Thermal Expansion A2", "Thermal Expansion A3", func_error)
+            If func_error = True Then Exit Sub
         End If
 
         '

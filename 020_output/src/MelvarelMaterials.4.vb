@@ -13,7 +13,7 @@ Module MelvarelMaterials
         Dim p As Integer
         Dim num_line As Integer = 0
         Dim fi_x As Object = Nothing
-        Dim cycle As Boolean = False
+        Dim func_error As Boolean = False
 
         Dim mat_ival_shden(2) As String
         mat_ival_shden(0) = "ISOTROPIC"
@@ -66,10 +66,10 @@ Module MelvarelMaterials
                         ' checks further down are what keep the other functions in step with it.
                         num_line = kt_E
                         fi_x = fx_E
-                        function_check1(mat.ID, fFunction.ID, fFunction.type, kt_E, "Youngs Modulus", cycle)
-                        ' When the check sets cycle, Exit Select drops this material entirely, so
+                        function_check1(mat.ID, fFunction.ID, fFunction.type, kt_E, "Youngs Modulus", func_error)
+                        ' When the check sets func_error, Exit Select drops this material entirely, so
                         ' no header is written without its table.
-                        If cycle Then Exit Select
+                        If func_error Then Exit Select
                     End If
 
                     Dim fx_nu As Object = Nothing
@@ -80,8 +80,8 @@ Module MelvarelMaterials
                         fFunction.GetFunctionList(kt_nu, fx_nu, fy_nu)
                         num_line = kt_nu
                         fi_x = fx_nu
-                        function_check1(mat.ID, fFunction.ID, fFunction.type, kt_nu, "Poisson's Ratio", cycle)
-                        If cycle Then Exit Select
+                        function_check1(mat.ID, fFunction.ID, fFunction.type, kt_nu, "Poisson's Ratio", func_error)
+                        If func_error Then Exit Select
                     End If
 
                     Dim fx_a As Object = Nothing
@@ -92,23 +92,23 @@ Module MelvarelMaterials
                         fFunction.GetFunctionList(kt_a, fx_a, fy_a)
                         num_line = kt_a
                         fi_x = fx_a
-                        function_check1(mat.ID, fFunction.ID, fFunction.type, kt_a, "Thermal Expansion Coefficient", cycle)
-                        If cycle Then Exit Select
+                        function_check1(mat.ID, fFunction.ID, fFunction.type, kt_a, "Thermal Expansion Coefficient", func_error)
+                        If func_error Then Exit Select
                     End If
 
                     If mat_tval(0) <> 0 And mat_tval(6) <> 0 Then 'check consistency
-                        function_check2(fx_E, fx_nu, kt_E, kt_nu, "Youngs Modulus", "Poisson's Ratio", cycle)
-                        If cycle Then Exit Select
+                        function_check2(fx_E, fx_nu, kt_E, kt_nu, "Youngs Modulus", "Poisson's Ratio", func_error)
+                        If func_error Then Exit Select
                     End If
 
                     If mat_tval(0) <> 0 And mat_tval(36) <> 0 Then 'check consistency
-                        function_check2(fx_E, fx_a, kt_E, kt_a, "Youngs Modulus", "Thermal Expansion Coefficient", cycle)
-                        If cycle Then Exit Select
+                        function_check2(fx_E, fx_a, kt_E, kt_a, "Youngs Modulus", "Thermal Expansion Coefficient", func_error)
+                        If func_error Then Exit Select
                     End If
 
                     If mat_tval(6) <> 0 And mat_tval(36) <> 0 Then 'check consistency
-                        function_check2(fx_nu, fx_a, kt_nu, kt_a, "Poisson's Ratio", "Thermal Expansion Coefficient", cycle)
-                        If cycle Then Exit Select
+                        function_check2(fx_nu, fx_a, kt_nu, kt_a, "Poisson's Ratio", "Thermal Expansion Coefficient", func_error)
+                        If func_error Then Exit Select
                     End If
 
                     MelvarelOutput.w.WriteLine("* " & mat.title)

@@ -13,7 +13,7 @@ Partial Module MelvarelMaterials
         Dim i As Integer
         Dim num_freq As Integer = 0
         Dim x_temp As Object = Nothing
-        Dim ptype1 As Boolean = False
+        Dim func_error As Boolean = False
         Dim x0 As Object = Nothing, y0 As Object = Nothing
         Dim x1 As Object = Nothing, y1 As Object = Nothing
         Dim num_freq0, num_freq1 As Integer
@@ -90,11 +90,11 @@ Partial Module MelvarelMaterials
             x_temp = x1
 
             function_check1(mat.ID, f.ID, f.type, num_freq1, _
-            "Specific Heat", ptype1)
+            "Specific Heat", func_error)
 
             ' An early exit writes no TMC card. With tmc_type 4 the ELASTIC card above has already
             ' been written.
-            If (ptype1) Then Exit Sub
+            If (func_error) Then Exit Sub
 
         End If
         '    ! write out iso and tdep material
@@ -102,9 +102,9 @@ Partial Module MelvarelMaterials
         (mat_tval(48) <> 0)) Then
 
             function_check2(x0, x1, num_freq0, num_freq1, _
-            "Thermal Conductivity", "Specific Heat", ptype1)
+            "Thermal Conductivity", "Specific Heat", func_error)
 
-            If (ptype1) Then Exit Sub
+            If (func_error) Then Exit Sub
 
         End If
 

@@ -21,7 +21,7 @@ Partial Module MelvarelMaterials
         Dim rowsize As Integer = 0
         Dim xi As Integer
         Dim xtd As Object = Nothing
-        Dim lflag As Boolean = False
+        Dim func_error As Boolean = False
         Dim avals As Object = Nothing
         Dim tda As Object = Nothing
         Dim bvals As Object = Nothing
@@ -60,10 +60,10 @@ Partial Module MelvarelMaterials
             ' table written below. Tables load in the order k11, k22, k33, specific heat.
             rowsize = npta
             xtd = avals
-            ' When the check sets lflag, nothing more is written for this material.
+            ' When the check sets func_error, nothing more is written for this material.
             function_check1(mat.ID, func_a.ID, func_a.type, npta, _
-                         "Thermal Conductivity k11", lflag)
-            If (lflag) Then
+                         "Thermal Conductivity k11", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If
@@ -73,8 +73,8 @@ Partial Module MelvarelMaterials
             rowsize = nptb
             xtd = bvals
             function_check1(mat.ID, func_a.ID, func_a.type, nptb, _
-                         "Thermal Conductivity k22", lflag)
-            If (lflag) Then
+                         "Thermal Conductivity k22", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If
@@ -84,8 +84,8 @@ Partial Module MelvarelMaterials
             rowsize = nptc
             xtd = cvals
             function_check1(mat.ID, func_a.ID, func_a.type, nptc, _
-                         "Thermal Conductivity k33", lflag)
-            If (lflag) Then
+                         "Thermal Conductivity k33", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If
@@ -95,8 +95,8 @@ Partial Module MelvarelMaterials
             rowsize = nptd
             xtd = dvals
             function_check1(mat.ID, func_a.ID, func_a.type, nptd, _
-                         "Specific Heat", lflag)
-            If (lflag) Then
+                         "Specific Heat", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If
@@ -106,48 +106,48 @@ Partial Module MelvarelMaterials
         If (mat_tval(42) <> 0 And mat_tval(45) <> 0) Then
             'iafn <> 0 and ibfn <> 0
             function_check2(avals, bvals, npta, nptb, _
-                            "Thermal Conductivity k11", "Thermal Conductivity k22", lflag)
-            If (lflag) Then
+                            "Thermal Conductivity k11", "Thermal Conductivity k22", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If
         If (mat_tval(42) <> 0 And mat_tval(47) <> 0) Then
             'iafn <> 0 and icfn <> 0
             function_check2(avals, cvals, npta, nptc, _
-                            "Thermal Conductivity k11", "Thermal Conductivity k33", lflag)
-            If (lflag) Then
+                            "Thermal Conductivity k11", "Thermal Conductivity k33", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If
         If (mat_tval(45) <> 0 And mat_tval(47) <> 0) Then
             'ibfun <> 0 and icfn <> 0
             function_check2(bvals, cvals, nptb, nptc, _
-                            "Thermal Conductivity k22", "Thermal Conductivity k33", lflag)
-            If (lflag) Then
+                            "Thermal Conductivity k22", "Thermal Conductivity k33", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If
         If (mat_tval(42) <> 0 And mat_tval(48) <> 0) Then
             'iafn <> 0 and icpfn <> 0
             function_check2(avals, dvals, npta, nptd, _
-                            "Thermal Conductivity k11", "Specific Heat", lflag)
-            If (lflag) Then
+                            "Thermal Conductivity k11", "Specific Heat", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If
         If (mat_tval(45) <> 0 And mat_tval(48) <> 0) Then
             'ibfun <> 0 and icpfn <> 0
             function_check2(bvals, dvals, nptb, nptd, _
-                            "Thermal Conductivity k22", "Specific Heat", lflag)
-            If (lflag) Then
+                            "Thermal Conductivity k22", "Specific Heat", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If
         If (mat_tval(47) <> 0 And mat_tval(48) <> 0) Then
             'icfun <> 0 and icpfn <> 0
             function_check2(cvals, dvals, nptc, nptd, _
-                            "Thermal Conductivity k33", "Specific Heat", lflag)
-            If (lflag) Then
+                            "Thermal Conductivity k33", "Specific Heat", func_error)
+            If (func_error) Then
                 Exit Sub
             End If
         End If

@@ -15,7 +15,7 @@ Partial Module MelvarelMaterials
         Dim ya, yid, ymat, xid, xmat, Gxyid, Gxymat, Gxzid, Gxzmat As Object
         Dim ALP1id, ALP1mat, ALP2id, ALP2mat As Object
         Dim i, num1, iYoung, jYoung, iGxy, jGxy, iAlp1, iAlp2 As Integer
-        Dim mCont As Boolean
+        Dim func_error As Boolean
 
         Ex = 0.0
         Ey = 0.0
@@ -51,7 +51,7 @@ Partial Module MelvarelMaterials
         jGxy = 0
         iAlp1 = 0
         iAlp2 = 0
-        mCont = False
+        func_error = False
 
         ' G13 and G23 are read but do not feed any written value.
         G11 = mat_mval(30)
@@ -106,9 +106,9 @@ Partial Module MelvarelMaterials
             num1 = iYoung
             ya = yid
             function_check1(mat.ID, func_mod.ID, func_mod.type, iYoung, _
-            "Elastic Matrix G11", mCont)
-            ' function_check1 sets mCont to reject the material, and nothing is written for it.
-            If mCont = True Then Exit Sub
+            "Elastic Matrix G11", func_error)
+            ' function_check1 sets func_error to reject the material, and nothing is written for it.
+            If func_error = True Then Exit Sub
         End If
 
         If mat_tval(31) <> 0 Then     ' G12
@@ -118,8 +118,8 @@ Partial Module MelvarelMaterials
             num1 = jYoung
             ya = xid
             function_check1(mat.ID, func_mod.ID, func_mod.type, jYoung, _
-            "Elastic Matrix G12", mCont)
-            If mCont = True Then Exit Sub
+            "Elastic Matrix G12", func_error)
+            If func_error = True Then Exit Sub
         End If
 
         If mat_tval(33) <> 0 Then     ' G22
@@ -129,8 +129,8 @@ Partial Module MelvarelMaterials
             num1 = iGxy
             ya = Gxyid
             function_check1(mat.ID, func_mod.ID, func_mod.type, iGxy, _
-            "Elastic Matrix G22", mCont)
-            If mCont = True Then Exit Sub
+            "Elastic Matrix G22", func_error)
+            If func_error = True Then Exit Sub
         End If
         If mat_tval(35) <> 0 Then     ' G33
 
@@ -139,8 +139,8 @@ Partial Module MelvarelMaterials
             num1 = jGxy
             ya = Gxzid
             function_check1(mat.ID, func_mod.ID, func_mod.type, jGxy, _
-            "Elastic Matrix G33", mCont)
-            If mCont = True Then Exit Sub
+            "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         If mat_tval(36) <> 0 Then     'alpha1
 
@@ -149,8 +149,8 @@ Partial Module MelvarelMaterials
             num1 = iAlp1
             ya = ALP1id
             function_check1(mat.ID, func_mod.ID, func_mod.type, iAlp1, _
-            "Thermal Expansion A1", mCont)
-            If mCont = True Then Exit Sub
+            "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If mat_tval(39) <> 0 Then     'alpha2
 
@@ -159,107 +159,107 @@ Partial Module MelvarelMaterials
             num1 = iAlp2
             ya = ALP2id
             function_check1(mat.ID, func_mod.ID, func_mod.type, iAlp2, _
-            "Thermal Expansion A2", mCont)
-            If mCont = True Then Exit Sub
+            "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
 
         ' Every pair of present functions, 15 pairs for six entries, goes through function_check2.
-        ' This lets the loop read all tables with one row index i. A set mCont skips the material
+        ' This lets the loop read all tables with one row index i. A set func_error skips the material
         ' before any output.
         If ((mat_tval(30) <> 0) And _
             (mat_tval(31) <> 0)) Then   ' G11,G12
             function_check2(yid, xid, iYoung, jYoung, _
-            "Elastic Matrix G11", "Elastic Matrix G12", mCont)
-            If mCont = True Then Exit Sub
+            "Elastic Matrix G11", "Elastic Matrix G12", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(30) <> 0) And _
             (mat_tval(33) <> 0)) Then   ' G11,G22
             function_check2(yid, Gxyid, iYoung, iGxy, _
-             "Elastic Matrix G11", "Elastic Matrix G22", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G11", "Elastic Matrix G22", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(30) <> 0) And _
             (mat_tval(35) <> 0)) Then   ' G11,G33
             function_check2(yid, Gxzid, iYoung, jGxy, _
-             "Elastic Matrix G11", "Elastic Matrix G33", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G11", "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(30) <> 0) And _
             (mat_tval(36) <> 0)) Then   ' G11,al1
             function_check2(yid, ALP1id, iYoung, iAlp1, _
-             "Elastic Matrix G11", "Thermal Expansion A1", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G11", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(30) <> 0) And _
             (mat_tval(39) <> 0)) Then   ' G11,al2
             function_check2(yid, ALP2id, iYoung, iAlp2, _
-             "Elastic Matrix G11", "Thermal Expansion A2", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G11", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
 
 
         If ((mat_tval(31) <> 0) And _
             (mat_tval(33) <> 0)) Then   ' G12,G22
             function_check2(xid, Gxyid, jYoung, iGxy, _
-             "Elastic Matrix G12", "Elastic Matrix G22", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G12", "Elastic Matrix G22", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(31) <> 0) And _
             (mat_tval(35) <> 0)) Then   ' G12,G33
             function_check2(xid, Gxzid, jYoung, jGxy, _
-             "Elastic Matrix G12", "Elastic Matrix G33", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G12", "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(31) <> 0) And _
             (mat_tval(36) <> 0)) Then   ' G12,al1
             function_check2(xid, ALP1id, jYoung, iAlp1, _
-             "Elastic Matrix G12", "Thermal Expansion A1", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G12", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(31) <> 0) And _
             (mat_tval(39) <> 0)) Then   ' G12,al2
             function_check2(xid, ALP2id, jYoung, iAlp2, _
-             "Elastic Matrix G12", "Thermal Expansion A2", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G12", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
 
         If ((mat_tval(33) <> 0) And _
             (mat_tval(35) <> 0)) Then   ' G22,G33
             function_check2(Gxyid, Gxzid, iGxy, jGxy, _
-             "Elastic Matrix G22", "Elastic Matrix G33", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G22", "Elastic Matrix G33", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(33) <> 0) And _
             (mat_tval(36) <> 0)) Then   ' G22,al1
             function_check2(Gxyid, ALP1id, iGxy, iAlp1, _
-             "Elastic Matrix G22", "Thermal Expansion A1", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G22", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(33) <> 0) And _
             (mat_tval(39) <> 0)) Then   ' G22,al2
             function_check2(Gxyid, ALP2id, iGxy, iAlp2, _
-             "Elastic Matrix G22", "Thermal Expansion A2", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G22", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
 
         If ((mat_tval(35) <> 0) And _
             (mat_tval(36) <> 0)) Then   ' G33,al1
             function_check2(Gxzid, ALP1id, jGxy, iAlp1, _
-             "Elastic Matrix G33", "Thermal Expansion A1", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G33", "Thermal Expansion A1", func_error)
+            If func_error = True Then Exit Sub
         End If
         If ((mat_tval(35) <> 0) And _
             (mat_tval(39) <> 0)) Then   ' G33,al2
             function_check2(Gxzid, ALP2id, jGxy, iAlp2, _
-             "Elastic Matrix G33", "Thermal Expansion A2", mCont)
-            If mCont = True Then Exit Sub
+             "Elastic Matrix G33", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
 
         If ((mat_tval(36) <> 0) And _
             (mat_tval(39) <> 0)) Then   ' al1,al2
             function_check2(ALP1id, ALP2id, iAlp1, iAlp2, _
-             "Thermal Expansion A1", "Thermal Expansion A2", mCont)
-            If mCont = True Then Exit Sub
+             "Thermal Expansion A1", "Thermal Expansion A2", func_error)
+            If func_error = True Then Exit Sub
         End If
 
         ' The header is written only after all checks pass, so a rejected material leaves no
