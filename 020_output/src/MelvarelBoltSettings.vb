@@ -212,7 +212,7 @@ Module MelvarelBoltSettings
     Public Sub melvarel_bolt_planes()
 
         Dim femap As femap.model
-        Dim planetitle As Integer
+        Dim rc As Integer
         Dim i As Integer
         Dim node1 As Object = Nothing
         Dim node2 As Object = Nothing
@@ -222,14 +222,14 @@ Module MelvarelBoltSettings
         user = femap.feUserData
         ' One Point object serves every lookup; each Get replaces the point it holds.
         Dim pt As femap.Point = femap.fePoint
-        planetitle = user.GetTitle("bolt_plane")
+        rc = user.GetTitle("bolt_plane")
 
         Dim numplanes As Integer
         user.ReadLong(numplanes)
         user.Truncate(0)
 
         For i = 1 To numplanes
-            planetitle = user.GetTitle("bolt_plane_" & i)
+            rc = user.GetTitle("bolt_plane_" & i)
 
             Dim planename, ptid, nd1, ndpt, nd2 As Integer
             planename = 0
@@ -275,23 +275,23 @@ Module MelvarelBoltSettings
                     MelvarelOutput.w.WriteLine("           FACTOR=" & fact & " NX=" & nx & " NY=" & ny & _
                                             " NZ=" & nz)
                 Case "Two Points"
-                    planetitle = pt.Get(ptid)
-                    If (planetitle <> zReturnCode.FE_OK) Then
+                    rc = pt.Get(ptid)
+                    If (rc <> zReturnCode.FE_OK) Then
                         femap.feAppMessage(zMessageColor.FCM_ERROR, "The Specified Point " & ptid & " Does Not Exist.")
                     Else
 
                         ' node1 must be taken here, before pt is reloaded with the second point
                         ' below.
-                        planetitle = pt.Nodes(numelems, node1)
-                        If (planetitle <> zReturnCode.FE_OK) Then
+                        rc = pt.Nodes(numelems, node1)
+                        If (rc <> zReturnCode.FE_OK) Then
                             femap.feAppMessage(zMessageColor.FCM_ERROR, "No Nodes Were Attached To the Point " & ptid & ".")
                         Else
-                            planetitle = pt.Get(ndpt)
-                            If (planetitle <> zReturnCode.FE_OK) Then
+                            rc = pt.Get(ndpt)
+                            If (rc <> zReturnCode.FE_OK) Then
                                 femap.feAppMessage(zMessageColor.FCM_ERROR, "The Specified Point " & ndpt & " Does Not Exist.")
                             Else
-                                planetitle = pt.Nodes(numelems, node2)
-                                If (planetitle <> zReturnCode.FE_OK) Then
+                                rc = pt.Nodes(numelems, node2)
+                                If (rc <> zReturnCode.FE_OK) Then
                                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No Nodes Were Attached To the Point " & ndpt & ".")
                                 Else
                                     MelvarelOutput.w.WriteLine("BOLT-PLANE NAME=" & planename & " OPTION=TWONODE" & " NODE1=" & node1(0) & " NODE2=" & node2(0) & ",")
@@ -309,12 +309,12 @@ Module MelvarelBoltSettings
                     End If
 
                 Case "One Point, Auto Normal"
-                    planetitle = pt.Get(ptid)
-                    If (planetitle <> zReturnCode.FE_OK) Then
+                    rc = pt.Get(ptid)
+                    If (rc <> zReturnCode.FE_OK) Then
                         femap.feAppMessage(zMessageColor.FCM_ERROR, "The Specified Point " & ptid & " Does Not Exist.")
                     Else
-                        planetitle = pt.Nodes(numelems, node1)
-                        If (planetitle <> zReturnCode.FE_OK) Then
+                        rc = pt.Nodes(numelems, node1)
+                        If (rc <> zReturnCode.FE_OK) Then
                             femap.feAppMessage(zMessageColor.FCM_ERROR, "No Nodes Were Attached To the Point " & ptid & ".")
                         Else
                             MelvarelOutput.w.WriteLine("BOLT-PLANE NAME=" & planename & " OPTION=NODEAUTO" & " NODE1=" & node1(0) & ",")
@@ -324,12 +324,12 @@ Module MelvarelBoltSettings
                         End If
                     End If
                 Case "One Point, Normal"
-                    planetitle = pt.Get(ptid)
-                    If (planetitle <> zReturnCode.FE_OK) Then
+                    rc = pt.Get(ptid)
+                    If (rc <> zReturnCode.FE_OK) Then
                         femap.feAppMessage(zMessageColor.FCM_ERROR, "The Specified Point " & ptid & " Does Not Exist.")
                     Else
-                        planetitle = pt.Nodes(numelems, node1)
-                        If (planetitle <> zReturnCode.FE_OK) Then
+                        rc = pt.Nodes(numelems, node1)
+                        If (rc <> zReturnCode.FE_OK) Then
                             femap.feAppMessage(zMessageColor.FCM_ERROR, "No Nodes Were Attached To the Point " & ptid & ".")
                         Else
                             MelvarelOutput.w.WriteLine("BOLT-PLANE NAME=" & planename & " OPTION=NODENORMAL" & " NODE1=" & node1(0) & ",")

@@ -66,18 +66,18 @@ Module MelvarelBoundaryConditions
         Dim num_elem_per_face As Integer
 
         Dim u As Object = Nothing
-        Dim numSensor As Integer
+        Dim rc As Integer
 
         bc_type = 0
         ' -1 is the Femap success code. If the block is missing, or nBC is 0, nothing is written
         ' and no count is reported.
-        numSensor = user.GetTitle("fsi_data")
+        rc = user.GetTitle("fsi_data")
 
         ' The values must be read in the order they were stored, or every later read is shifted.
         user.ReadLong(nBC)
         user.ReadLong(bc_type)
 
-        If numSensor = -1 And nBC > 0 Then
+        If rc = -1 And nBC > 0 Then
 
             For k = 1 To nBC
 
@@ -90,7 +90,7 @@ Module MelvarelBoundaryConditions
                     Case 1
 
                         ' Each condition k has its own block named with k, counting from 1.
-                        numSensor = user1D.GetTitle("fsi_2d_" & k)
+                        rc = user1D.GetTitle("fsi_2d_" & k)
 
                         eids = Nothing
                         ess = Nothing
@@ -118,8 +118,8 @@ Module MelvarelBoundaryConditions
                             'Elements
                             For i = 0 To num_elem - 1
                                 ' eids holds curve ids, not element ids.
-                                numSensor = curve.Get(eids(i))
-                                If numSensor = -1 Then
+                                rc = curve.Get(eids(i))
+                                If rc = -1 Then
 
                                     'returns the finite elment faces
                                     retval = curve.ElementsWithFaces(num_elem_per_face, eDataTmp)
@@ -258,8 +258,8 @@ Module MelvarelBoundaryConditions
                             For i = 0 To nFaces - 1
                                 ' A return of 0 means the element is missing. It is reported and
                                 ' skipped, but the set is still written.
-                                numSensor = elem.Get(ess(i))
-                                If numSensor = 0 Then
+                                rc = elem.Get(ess(i))
+                                If rc = 0 Then
                                     App.feAppMessage(FCM_ERROR, "Element " & ess(i) & " does not exist in definition of FSI boundary condition " & id & ".")
                                 Else
 
@@ -372,7 +372,7 @@ Module MelvarelBoundaryConditions
                         '3d
                     Case 2
 
-                        numSensor = user3D.GetTitle("fsi_3d_" & k)
+                        rc = user3D.GetTitle("fsi_3d_" & k)
 
                         array_sur = Nothing
                         array_elems = Nothing
@@ -397,14 +397,14 @@ Module MelvarelBoundaryConditions
 
                             For i = 0 To num_surface - 1
 
-                                numSensor = surface.Get(array_sur(i))
-                                If numSensor = -1 Then
+                                rc = surface.Get(array_sur(i))
+                                If rc = -1 Then
 
                                     ' Returns the element ids in nData and the matching face
                                     ' numbers in eData3, both indexed by j.
-                                    numSensor = surface.ElementFaces(True, True, False, nFaces, nData, eData3)
+                                    rc = surface.ElementFaces(True, True, False, nFaces, nData, eData3)
 
-                                    If numSensor = -1 Then
+                                    If rc = -1 Then
 
                                         For j = 0 To nFaces - 1
 
@@ -464,9 +464,9 @@ Module MelvarelBoundaryConditions
 
                             For i = 0 To num_elem - 1
 
-                                numSensor = elem.Get(array_elems(i))
+                                rc = elem.Get(array_elems(i))
 
-                                If numSensor = 0 Then
+                                If rc = 0 Then
                                     App.feAppMessage(FCM_ERROR, "Element " & array_elems(i) & " does not exist in definition of FSI boundary condition " & id & ".")
                                 Else
 

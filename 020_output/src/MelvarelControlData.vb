@@ -6,7 +6,8 @@ Module MelvarelControlData
         Dim entry As femap.UserData
         Dim fsi_yn As String
         Dim restart_freq_string As String
-        Dim ete As Integer
+        Dim rc As Integer
+        Dim first_step As Integer
         Dim stab As String = "NO"
         Dim i As Integer
         ' This is used only when the selected analysis does not set its own stabilization factor.
@@ -14,9 +15,9 @@ Module MelvarelControlData
         Dim lcstep As String
         Dim fsi_integer As Integer
         Dim fsi_label As Integer
-        Dim dum2 As Integer
+        Dim node_count As Integer
         Dim point_ldc As femap.Point
-        Dim dum3 As Object
+        Dim node_ids As Object
 
         Dim OP2ERCS_flag As String
         Dim restart_entry As femap.UserData
@@ -170,22 +171,22 @@ Module MelvarelControlData
             '------------- loading-displacement curve -------------
             If (LDC_type = "Point") Then
                 point_ldc = main.App.fePoint
-                dum3 = Nothing
+                node_ids = Nothing
                 ' If the point or its nodes cannot be found, an error message is shown and the LDC
                 ' command is left out, but the rest of the file is still written.
-                ete = point_ldc.Get(LDC_label)
-                If ete <> femap.zReturnCode.FE_OK Then
+                rc = point_ldc.Get(LDC_label)
+                If rc <> femap.zReturnCode.FE_OK Then
                     main.App.feAppMessage(femap.zMessageColor.FCM_ERROR, "The Specified Point " & LDC_label & " in Collapse Analysis Settings Does Not Exist.")
                 Else
-                    ' dum3 receives the IDs of the nodes attached to the point. Only the first one
+                    ' node_ids receives the IDs of the nodes attached to the point. Only the first one
                     ' is written as the control node.
-                    ete = point_ldc.Nodes(dum2, dum3)
-                    If (ete <> femap.zReturnCode.FE_OK) Then
+                    rc = point_ldc.Nodes(node_count, node_ids)
+                    If (rc <> femap.zReturnCode.FE_OK) Then
                         main.App.feAppMessage(femap.zMessageColor.FCM_ERROR, "No Nodes Were Attached To the Point " & LDC_label & " in Collapse Analysis Settings.")
                     Else
                         w.WriteLine("AUTOMATIC LOAD-DISPLACEMENT DOF=" & LDC_DOF & " DISPLACEMENT=" & LDC_disp & " ALPHA=" & LDC_alpha & ",")
                         w.WriteLine("          DISPMAX=" & LDC_dismax & " CONTINUE=" & LDC_continue & " RPRINT=" & LDC_rprint & " TYPE=NODE,")
-                        w.WriteLine("          NODE=" & dum3(0) & " SUBDIVISIONS=" & LDC_subdivision & " TEMPERATURE=" & LDC_temp)
+                        w.WriteLine("          NODE=" & node_ids(0) & " SUBDIVISIONS=" & LDC_subdivision & " TEMPERATURE=" & LDC_temp)
                         w.WriteLine("*")
                     End If
                 End If
@@ -251,16 +252,16 @@ Module MelvarelControlData
         ' entry even when time_step_count is 1 and the loop below is skipped.
         w.WriteLine("1 " & output_interval(0) & " " & time_step(0) & " " & output_interval(0))
 
-        ete = 0
+        first_step = 0
         ' Each row is block number, first saved step, last step of the block and save interval,
         ' with steps counted cumulatively. For time_step = {10, 20} and output_interval = {2, 5},
-        ' row 1 is "1 2 10 2" and row 2 is "2 15 30 5". ete must be computed before step_time is
+        ' row 1 is "1 2 10 2" and row 2 is "2 15 30 5". first_step must be computed before step_time is
         ' advanced, because it is the previous block's end plus the new interval.
         step_time = time_step(0)
         For i = 1 To time_step_count - 1
-            ete = step_time + output_interval(i)
+            first_step = step_time + output_interval(i)
             step_time = step_time + time_step(i)
-            w.WriteLine(i + 1 & " " & ete & " " & step_time & " " & output_interval(i))
+            w.WriteLine(i + 1 & " " & first_step & " " & step_time & " " & output_interval(i))
         Next i
 
         w.WriteLine("*")
@@ -268,14 +269,14 @@ Module MelvarelControlData
         w.WriteLine("ELEMSAVE-STEPS")
         w.WriteLine("1 " & output_interval(0) & " " & time_step(0) & " " & output_interval(0))
 
-        ete = 0
+        first_step = 0
         ' Same cumulative step numbering as NODESAVE-STEPS, so node and element results are saved
         ' at the same steps.
         step_time = time_step(0)
         For i = 1 To time_step_count - 1
-            ete = step_time + output_interval(i)
+            first_step = step_time + output_interval(i)
             step_time = step_time + time_step(i)
-            w.WriteLine(i + 1 & " " & ete & " " & step_time & " " & output_interval(i))
+            w.WriteLine(i + 1 & " " & first_step & " " & step_time & " " & output_interval(i))
         Next i
 
         w.WriteLine("*")

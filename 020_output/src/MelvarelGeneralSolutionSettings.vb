@@ -26,14 +26,14 @@ Module MelvarelGeneralSolutionSettings
         Dim myModel As femap.model
         myModel = GetObject(, "femap.model")
 
-        Dim title As Integer
+        Dim rc As Integer
 
         'USERDATA READING
         'DECLARATION OF USERDATA VARIABLES------------------------------------
         Dim ud_gen_sol_set As femap.UserData
         'UserData read here
         ud_gen_sol_set = myModel.feUserData
-        title = ud_gen_sol_set.GetTitle("general_set")
+        rc = ud_gen_sol_set.GetTitle("general_set")
         ud_gen_sol_set.ReadDouble(start_time)
         ud_gen_sol_set.ReadString(iposit)
         ud_gen_sol_set.ReadString(solver)
@@ -53,16 +53,16 @@ Module MelvarelGeneralSolutionSettings
         ' time_step_count is read first because it gives the number of entries for the three array
         ' reads. time_step, time_increment and output_interval are declared without a type, so
         ' each holds Nothing until an array is read or set.
-        title = ud_gen_sol_set.ReadLongArray(time_step_count, time_step)
-        If title <> -1 Then
+        rc = ud_gen_sol_set.ReadLongArray(time_step_count, time_step)
+        If rc <> -1 Then
             time_step = {1}
         End If
-        title = ud_gen_sol_set.ReadDoubleArray(time_step_count, time_increment)
-        If title <> -1 Then
+        rc = ud_gen_sol_set.ReadDoubleArray(time_step_count, time_increment)
+        If rc <> -1 Then
             time_increment = {1.0}
         End If
-        title = ud_gen_sol_set.ReadLongArray(time_step_count, output_interval)
-        If title <> -1 Then
+        rc = ud_gen_sol_set.ReadLongArray(time_step_count, output_interval)
+        If rc <> -1 Then
             output_interval = {1}
         End If
         ud_gen_sol_set.ReadString(diagnostics_solution)

@@ -46,14 +46,14 @@ Module MelvarelModelSettings
     ''' </summary>
     Public Sub melvarel_model_settings()
         Dim femap As femap.model
-        Dim ttl As Integer
+        Dim rc As Integer
         femap = GetObject(, "femap.model")
         Dim uset As femap.UserData
         uset = femap.feUserData
-        ttl = uset.GetTitle("model_set")
-        ' idof receives six integers. If this read fails, idof is set to six zeros instead. ttl
+        rc = uset.GetTitle("model_set")
+        ' idof receives six integers. If this read fails, idof is set to six zeros instead. rc
         ' holds only this read's result; the later reads are not checked.
-        ttl = uset.ReadLongArray(6, idof)
+        rc = uset.ReadLongArray(6, idof)
 
         Dim id(5) As Integer
         id(0) = 0
@@ -63,7 +63,7 @@ Module MelvarelModelSettings
         id(4) = 0
         id(5) = 0
         Dim default_dof As Integer() = id
-        If (ttl <> zReturnCode.FE_OK) Then
+        If (rc <> zReturnCode.FE_OK) Then
             idof = default_dof
         End If
 
