@@ -228,8 +228,8 @@ Partial Module MelvarelConnections
 
             crgn.GetContactList(ncom, surf, ent, fcs, xyz_array)
 
-            Dim erids
-            erids = Nothing
+            Dim face_nodes
+            face_nodes = Nothing
             For i = 0 To ncom - 1
                 Select Case surf(i)
                     Case 5
@@ -241,7 +241,7 @@ Partial Module MelvarelConnections
                                     elem.Get(elfaces(j))
                                     ' Nodes are read for the face number that ElementFaces
                                     ' reported for this element.
-                                    elem.GetFaceNodes(efcid(j), erids)
+                                    elem.GetFaceNodes(efcid(j), face_nodes)
                                     Select Case elem.Prop.type
                                         Case 13, 14
                                             Select Case elem.topology
@@ -252,9 +252,9 @@ Partial Module MelvarelConnections
                                                     If (fcs(i) = 1) Then
                                                         ' A three-node face fills the fourth node column by
                                                         ' repeating the first node.
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
                                                     Else
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(2), erids(1), erids(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(2), face_nodes(1), face_nodes(0))
                                                     End If
                                                     ' The running number only grows for topologies that
                                                     ' write a line. Unlisted topologies write nothing
@@ -267,37 +267,37 @@ Partial Module MelvarelConnections
                                                         ' number, then the corner nodes, then the midside
                                                         ' nodes.
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(0))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(3), erids(4), erids(5), erids(3))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(3), face_nodes(4), face_nodes(5), face_nodes(3))
                                                     Else
                                                         w.WriteLine("{0,12:d},", elemcnt)
                                                         ' In reversed order, the midside nodes are reversed
                                                         ' to match the corners. A repeated node still closes
                                                         ' the triangle on both lines.
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(2), erids(1), erids(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(2), face_nodes(1), face_nodes(0))
                                                         ' For the second line, 3,4,5 becomes 5,4,3, and the
                                                         ' first of them is repeated at the end.
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(5), erids(4), erids(3), erids(5))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(5), face_nodes(4), face_nodes(3), face_nodes(5))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                                 Case 4
                                                     If (fcs(i) = 1) Then
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(3))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
                                                     Else
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(3), erids(2), erids(1))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(3), face_nodes(2), face_nodes(1))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                                 Case 5
                                                     If (fcs(i) = 1) Then
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(3))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(4), erids(5), erids(6), erids(7))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(4), face_nodes(5), face_nodes(6), face_nodes(7))
                                                     Else
                                                         w.WriteLine("{0,12:d},", elemcnt)
                                                         ' Reversing a quadrilateral keeps node 0 first.
                                                         ' Corners go 0,3,2,1 and midside nodes go 7,6,5,4.
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(3), erids(2), erids(1))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(7), erids(6), erids(5), erids(4))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(3), face_nodes(2), face_nodes(1))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(7), face_nodes(6), face_nodes(5), face_nodes(4))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                             End Select
@@ -305,38 +305,38 @@ Partial Module MelvarelConnections
                                             Select Case elem.topology
                                                 Case 2
                                                     If (fcs(i) = 1) Then
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
                                                     Else
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(2), erids(1), erids(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(2), face_nodes(1), face_nodes(0))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                                 Case 3
                                                     If (fcs(i) = 1) Then
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(0))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(3), erids(4), erids(5), erids(3))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(3), face_nodes(4), face_nodes(5), face_nodes(3))
                                                     Else
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(2), erids(1), erids(0))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(5), erids(4), erids(3), erids(5))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(2), face_nodes(1), face_nodes(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(5), face_nodes(4), face_nodes(3), face_nodes(5))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                                 Case 4
                                                     If (fcs(i) = 1) Then
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(3))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
                                                     Else
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(3), erids(2), erids(1))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(3), face_nodes(2), face_nodes(1))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                                 Case 5
                                                     If (fcs(i) = 1) Then
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(3))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(4), erids(5), erids(6), erids(7))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(4), face_nodes(5), face_nodes(6), face_nodes(7))
                                                     Else
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(3), erids(2), erids(1))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(7), erids(6), erids(5), erids(4))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(3), face_nodes(2), face_nodes(1))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(7), face_nodes(6), face_nodes(5), face_nodes(4))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                             End Select
@@ -344,37 +344,37 @@ Partial Module MelvarelConnections
                                             Select Case elem.topology
                                                 Case 6
                                                     If (fcs(i) = 1) Then
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
                                                     Else
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(2), erids(1), erids(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(2), face_nodes(1), face_nodes(0))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                                 Case 10
                                                     If (fcs(i) = 1) Then
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(0))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(3), erids(4), erids(5), erids(3))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(3), face_nodes(4), face_nodes(5), face_nodes(3))
                                                     Else
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(2), erids(1), erids(0))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(5), erids(4), erids(3), erids(5))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(2), face_nodes(1), face_nodes(0))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(5), face_nodes(4), face_nodes(3), face_nodes(5))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                                 Case 7
                                                     ' A zero fourth node is taken as a three-node face,
                                                     ' which is written with the first node repeated.
                                                     ' Otherwise all four nodes are written.
-                                                    If (erids(3) = 0) Then
+                                                    If (face_nodes(3) = 0) Then
                                                         If (fcs(i) = 1) Then
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(0))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
                                                         Else
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(2), erids(1), erids(0))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(2), face_nodes(1), face_nodes(0))
                                                         End If
                                                     Else
                                                         If (fcs(i) = 1) Then
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(3))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
                                                         Else
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(3), erids(2), erids(1))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(3), face_nodes(2), face_nodes(1))
                                                         End If
                                                     End If
                                                     elemcnt = elemcnt + 1
@@ -382,44 +382,44 @@ Partial Module MelvarelConnections
                                                     ' A zero seventh node is taken as a six-node face,
                                                     ' written as two triangle lines. Otherwise eight
                                                     ' nodes are written.
-                                                    If (erids(6) = 0) Then
+                                                    If (face_nodes(6) = 0) Then
                                                         If (fcs(i) = 1) Then
                                                             w.WriteLine("{0,12:d},", elemcnt)
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(0))
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(3), erids(4), erids(5), erids(3))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(3), face_nodes(4), face_nodes(5), face_nodes(3))
                                                         Else
                                                             w.WriteLine("{0,12:d},", elemcnt)
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(2), erids(1), erids(0))
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(5), erids(4), erids(3), erids(5))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(2), face_nodes(1), face_nodes(0))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(5), face_nodes(4), face_nodes(3), face_nodes(5))
                                                         End If
                                                     Else
                                                         If (fcs(i) = 1) Then
                                                             w.WriteLine("{0,12:d},", elemcnt)
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(3))
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(4), erids(5), erids(6), erids(7))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(4), face_nodes(5), face_nodes(6), face_nodes(7))
                                                         Else
                                                             w.WriteLine("{0,12:d},", elemcnt)
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(3), erids(2), erids(1))
-                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(7), erids(6), erids(5), erids(4))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(3), face_nodes(2), face_nodes(1))
+                                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(7), face_nodes(6), face_nodes(5), face_nodes(4))
                                                         End If
                                                     End If
                                                     elemcnt = elemcnt + 1
                                                 Case 8
                                                     If (fcs(i) = 1) Then
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(3))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
                                                     Else
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(3), erids(2), erids(1))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(3), face_nodes(2), face_nodes(1))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                                 Case 12
                                                     If (fcs(i) = 1) Then
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(3))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(4), erids(5), erids(6), erids(7))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(4), face_nodes(5), face_nodes(6), face_nodes(7))
                                                     Else
                                                         w.WriteLine("{0,12:d},", elemcnt)
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(3), erids(2), erids(1))
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(7), erids(6), erids(5), erids(4))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(3), face_nodes(2), face_nodes(1))
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(7), face_nodes(6), face_nodes(5), face_nodes(4))
                                                     End If
                                                     elemcnt = elemcnt + 1
                                             End Select
@@ -428,7 +428,7 @@ Partial Module MelvarelConnections
                                     End Select
                                     ' Cleared so the next GetFaceNodes call starts from an empty
                                     ' variable instead of the previous face's nodes.
-                                    erids = Nothing
+                                    face_nodes = Nothing
 
                                 Next j
                             End If
@@ -442,91 +442,91 @@ Partial Module MelvarelConnections
                             elem.Get(ent(i))
                             ' In the element branch, fcs(i) is the face number itself. Nodes are
                             ' written in the order returned, with no flip.
-                            elem.GetFaceNodes(fcs(i), erids)
+                            elem.GetFaceNodes(fcs(i), face_nodes)
                             Select Case elem.Prop.type
                                 Case 13, 14
                                     Select Case elem.topology
                                         Case 2
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(0))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
                                             elemcnt = elemcnt + 1
                                         Case 3
                                             w.WriteLine("{0,12:d},", elemcnt)
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(0))
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(3), erids(4), erids(5), erids(3))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(3), face_nodes(4), face_nodes(5), face_nodes(3))
                                             elemcnt = elemcnt + 1
                                         Case 4
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(3))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
                                             elemcnt = elemcnt + 1
                                         Case 5
                                             w.WriteLine("{0,12:d},", elemcnt)
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(3))
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(4), erids(5), erids(6), erids(7))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(4), face_nodes(5), face_nodes(6), face_nodes(7))
                                             elemcnt = elemcnt + 1
                                     End Select
                                 Case 17, 18
                                     Select Case elem.topology
                                         Case 2
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(0))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
                                             elemcnt = elemcnt + 1
                                         Case 3
                                             w.WriteLine("{0,12:d},", elemcnt)
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(0))
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(3), erids(4), erids(5), erids(3))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(3), face_nodes(4), face_nodes(5), face_nodes(3))
                                             elemcnt = elemcnt + 1
                                         Case 4
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(3))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
                                             elemcnt = elemcnt + 1
                                         Case 5
                                             w.WriteLine("{0,12:d},", elemcnt)
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(3))
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(4), erids(5), erids(6), erids(7))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(4), face_nodes(5), face_nodes(6), face_nodes(7))
                                             elemcnt = elemcnt + 1
                                     End Select
                                 Case 25, 26
                                     Select Case elem.topology
                                         Case 6
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(0))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
                                             elemcnt = elemcnt + 1
                                         Case 10
                                             w.WriteLine("{0,12:d},", elemcnt)
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(0))
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(3), erids(4), erids(5), erids(3))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(3), face_nodes(4), face_nodes(5), face_nodes(3))
                                             elemcnt = elemcnt + 1
                                         Case 7
                                             ' As in the surface branch, a zero fourth node means a
                                             ' three-node face, so the first node is repeated.
-                                            If (erids(3) = 0) Then
-                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(0))
+                                            If (face_nodes(3) = 0) Then
+                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
                                             Else
-                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(3))
+                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
                                             End If
                                             elemcnt = elemcnt + 1
                                         Case 11
                                             ' A zero seventh node means a six-node face. Otherwise
                                             ' eight nodes follow.
-                                            If (erids(6) = 0) Then
+                                            If (face_nodes(6) = 0) Then
                                                 w.WriteLine("{0,12:d},", elemcnt)
-                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(0))
-                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(3), erids(4), erids(5), erids(3))
+                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(0))
+                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(3), face_nodes(4), face_nodes(5), face_nodes(3))
                                             Else
                                                 w.WriteLine("{0,12:d},", elemcnt)
-                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(3))
-                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(4), erids(5), erids(6), erids(7))
+                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
+                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(4), face_nodes(5), face_nodes(6), face_nodes(7))
                                             End If
                                             elemcnt = elemcnt + 1
                                         Case 8
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, erids(0), erids(1), erids(2), erids(3))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}{4,12:d}", elemcnt, face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
                                             elemcnt = elemcnt + 1
                                         Case 12
                                             w.WriteLine("{0,12:d},", elemcnt)
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", erids(0), erids(1), erids(2), erids(3))
-                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", erids(4), erids(5), erids(6), erids(7))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d},", face_nodes(0), face_nodes(1), face_nodes(2), face_nodes(3))
+                                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}{3,12:d}", face_nodes(4), face_nodes(5), face_nodes(6), face_nodes(7))
                                             elemcnt = elemcnt + 1
                                     End Select
                                 Case Else
                                     App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Only 3-D contact with membrane, plate and 3-D solid elements is supported.")
                             End Select
-                            erids = Nothing
+                            face_nodes = Nothing
                         End If
                     Case Else
                         App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Only 3-D contact with membrane, plate and 3-D solid elements is supported.")

@@ -24,7 +24,7 @@ Partial Module MelvarelLoads
 
         ' Both flags start at NO; at most one is set to YES, depending on the function type.
         Dim tempvstime As String = "NO"
-        Dim heapvstime As String = "NO"
+        Dim heatvstime As String = "NO"
         Dim numpts As Integer
         Dim i As Integer
 
@@ -60,16 +60,16 @@ Partial Module MelvarelLoads
             If function_error Then Exit Sub
 
             If function_entity.type = femap.zFunctionType.FTB_TIME Then
-                heapvstime = "YES"
+                heatvstime = "YES"
                 load_func_array.Add(heatgen_func)
                 load_heat_generation_func.add(heatgen_func + 1) 'Melvarel case numbers are not zero indexed 
-                w.WriteLine("LOAD INTERNALHEAT NAME=" & load_def.ID & " MAGNITUDE=" & heatgen_value & " TEMPDEP=" & tempvstime & " TIMEDEP=" & heapvstime)
+                w.WriteLine("LOAD INTERNALHEAT NAME=" & load_def.ID & " MAGNITUDE=" & heatgen_value & " TEMPDEP=" & tempvstime & " TIMEDEP=" & heatvstime)
             Else
                 tempvstime = "YES"
                 ' A non-time function records case 1, as if there were no function; its table is
                 ' written inline below instead.
                 load_heat_generation_func.add(1) 'Melvarel case numbers are not zero indexed
-                w.WriteLine("LOAD INTERNALHEAT NAME=" & load_def.ID & " MAGNITUDE=" & heatgen_value & " TEMPDEP=" & tempvstime & " TIMEDEP=" & heapvstime)
+                w.WriteLine("LOAD INTERNALHEAT NAME=" & load_def.ID & " MAGNITUDE=" & heatgen_value & " TEMPDEP=" & tempvstime & " TIMEDEP=" & heatvstime)
                 w.WriteLine("CLEAR")
                 For i = 0 To numpts - 1
                     ' Each value is right-aligned in 21 characters with 12 decimals, e.g. 1.5
@@ -79,7 +79,7 @@ Partial Module MelvarelLoads
             End If
         Else
             load_heat_generation_func.add(1) 'Melvarel case numbers are not zero indexed      
-            w.WriteLine("LOAD INTERNALHEAT NAME=" & load_def.ID & " MAGNITUDE=" & heatgen_value & " TEMPDEP=" & tempvstime & " TIMEDEP=" & heapvstime)
+            w.WriteLine("LOAD INTERNALHEAT NAME=" & load_def.ID & " MAGNITUDE=" & heatgen_value & " TEMPDEP=" & tempvstime & " TIMEDEP=" & heatvstime)
         End If
 
         w.WriteLine("*")

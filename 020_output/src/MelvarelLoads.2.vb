@@ -53,7 +53,7 @@ Partial Module MelvarelLoads
         '*QUADRILATERALEDGE8NODE107
         '=====================face 1 2 3 4 (1 2) (2 3) (3 4) (4 1)
         Dim feCurve As femap.curve = App.feCurve
-        Dim topoual As Integer
+        Dim group_id As Integer
         Dim elems As Object = Nothing
         Dim nodeo As Object = Nothing
         Dim i As Integer
@@ -86,7 +86,7 @@ Partial Module MelvarelLoads
                     feElem.Get(elems(i))
                     ' The element's property ID must appear in prop_id. Otherwise IndexOf returns
                     ' -1 and the lookup into prop_topo fails.
-                    topoual = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
+                    group_id = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
                     feElem.GetFaceNormal(1, nface)
                     sortface = feElem.Prop().type
                     new_edgeset_to_nodeset_triangle(0) = 2
@@ -119,26 +119,26 @@ Partial Module MelvarelLoads
                                 ' Each field is a right-aligned integer 12 characters wide. For
                                 ' example, edge 2, element 15 and group 3 give "           2
                                 ' 15           3".
-                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_triangle(0), elems(i), topoual)
+                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_triangle(0), elems(i), group_id)
                             End If
                             If (Array.IndexOf(nodeo, feElem(1)) >= 0) And (Array.IndexOf(nodeo, feElem(2)) >= 0) Then
-                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_triangle(1), elems(i), topoual)
+                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_triangle(1), elems(i), group_id)
                             End If
                             If (Array.IndexOf(nodeo, feElem(2)) >= 0) And (Array.IndexOf(nodeo, feElem(0)) >= 0) Then
-                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_triangle(2), elems(i), topoual)
+                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_triangle(2), elems(i), group_id)
                             End If
                         Case femap.zTopologyType.FTO_QUAD4, femap.zTopologyType.FTO_QUAD8
                             If (Array.IndexOf(nodeo, feElem(0)) >= 0) And (Array.IndexOf(nodeo, feElem(1)) >= 0) Then
-                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_quad(0), elems(i), topoual)
+                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_quad(0), elems(i), group_id)
                             End If
                             If (Array.IndexOf(nodeo, feElem(1)) >= 0) And (Array.IndexOf(nodeo, feElem(2)) >= 0) Then
-                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_quad(1), elems(i), topoual)
+                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_quad(1), elems(i), group_id)
                             End If
                             If (Array.IndexOf(nodeo, feElem(2)) >= 0) And (Array.IndexOf(nodeo, feElem(3)) >= 0) Then
-                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_quad(2), elems(i), topoual)
+                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_quad(2), elems(i), group_id)
                             End If
                             If (Array.IndexOf(nodeo, feElem(3)) >= 0) And (Array.IndexOf(nodeo, feElem(0)) >= 0) Then
-                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_quad(3), elems(i), topoual)
+                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_edgeset_to_nodeset_quad(3), elems(i), group_id)
                             End If
                     End Select
                 Next i
@@ -157,7 +157,7 @@ Partial Module MelvarelLoads
         '5Jwedgeadinanodeset.jpg
         Dim feSurface As femap.Surface = App.feSurface
         Dim feElem As femap.Elem = App.feElem
-        Dim topoual As Integer
+        Dim group_id As Integer
         Dim i As Integer
         Dim eflag As Integer
         Dim nnodes As Integer
@@ -204,22 +204,22 @@ Partial Module MelvarelLoads
                 For i = 0 To nnodes - 1
                     feElem.Get(elems(i))
 
-                    topoual = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
+                    group_id = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
                     Select Case feElem.topology
                         Case femap.zTopologyType.FTO_TRIA3, femap.zTopologyType.FTO_TRIA6
                             ' Face numbers from ElementFaces start at 1, so 1 is subtracted to
                             ' index the table. For example, a tetra on face 1 writes
                             ' new_faceset_to_nodeset_volume(0), which is 4. A face number beyond
                             ' the table's length fails.
-                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_surface(nodes(i) - 1), elems(i), topoual)
+                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_surface(nodes(i) - 1), elems(i), group_id)
                         Case femap.zTopologyType.FTO_QUAD4, femap.zTopologyType.FTO_QUAD8
-                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_quad(nodes(i) - 1), elems(i), topoual)
+                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_quad(nodes(i) - 1), elems(i), group_id)
                         Case femap.zTopologyType.FTO_TETRA4, femap.zTopologyType.FTO_TETRA10
-                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_volume(nodes(i) - 1), elems(i), topoual)
+                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_volume(nodes(i) - 1), elems(i), group_id)
                         Case femap.zTopologyType.FTO_WEDGE6, femap.zTopologyType.FTO_WEDGE15
-                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_5face(nodes(i) - 1), elems(i), topoual)
+                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_5face(nodes(i) - 1), elems(i), group_id)
                         Case femap.zTopologyType.FTO_BRICK8, femap.zTopologyType.FTO_BRICK20
-                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_6face(nodes(i) - 1), elems(i), topoual)
+                            w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", new_faceset_to_nodeset_6face(nodes(i) - 1), elems(i), group_id)
                         ' Topologies other than tria, quad, tetra, wedge and brick write no line.
                         Case Else
 

@@ -7,14 +7,14 @@ Partial Module MelvarelMaterials
         ' curves.
         Dim tabid As Integer = 0
         Dim tableid As Integer
-        Dim tralr As String
+        Dim temp_dependence As String
 
         Select Case mat.subtype
 
             Case 501 'Mooney-Rivlin 
                 'Table Temperature Dependence
                 tableid = 0
-                tralr = "NO"
+                temp_dependence = "NO"
                 ' A nonzero mat_mval(36) becomes a two-point table with the same value at -100000
                 ' and 100000, so the value is constant over that whole temperature range.
                 If (mat_mval(36) <> 0) Then
@@ -26,7 +26,7 @@ Partial Module MelvarelMaterials
                     ' The table is named by the material ID, so RUBBER-TABLE below refers to it by
                     ' that number. A value of 0 means no table.
                     tableid = mat.ID
-                    tralr = "TRS"
+                    temp_dependence = "TRS"
                 End If
                 'Table RUBBER-MULLINS=
                 Dim mullins As Integer = 0
@@ -53,14 +53,14 @@ Partial Module MelvarelMaterials
                     w.WriteLine("         C4=" & mat_mval(65) & " C5=" & mat_mval(60) & " C6=" & mat_mval(73) & ",")
                     ' D1 and D2 are always written as zero, whatever the material holds.
                     w.WriteLine("         C7=" & mat_mval(70) & " C8=" & mat_mval(66) & " C9=" & mat_mval(61) & " D1=0.0 D2=0.0" & ",")
-                    w.WriteLine("         KAPPA=" & mat_mval(101) & " DENSITY=" & mat_mval(49) & " TEMPERATURE-DEPENDENCE=" & tralr & ",")
+                    w.WriteLine("         KAPPA=" & mat_mval(101) & " DENSITY=" & mat_mval(49) & " TEMPERATURE-DEPENDENCE=" & temp_dependence & ",")
                     w.WriteLine("         TREF=" & mat_mval(108) & " RUBBER-TABLE=" & tableid & " RUBBER-VISCOELASTIC=" & viscoelastic & " RUBBER-MULLINS=" & mullins)
                     w.WriteLine("*")
                 End If
             Case 502 'Hyperfoam
                 'Table Temperature Dependence
                 tableid = 0
-                tralr = "NO"
+                temp_dependence = "NO"
                 If (mat_mval(36) <> 0) Then
                     w.WriteLine("RUBBER-TABLE TRS NAME=" & mat.ID)
                     w.WriteLine("-100000.0   " & mat_mval(36))
@@ -68,7 +68,7 @@ Partial Module MelvarelMaterials
                     w.WriteLine("*")
 
                     tableid = mat.ID
-                    tralr = "TRS"
+                    temp_dependence = "TRS"
                 End If
                 'Table RUBBER-MULLINS=
                 Dim mullins As Integer = 0
@@ -94,14 +94,14 @@ Partial Module MelvarelMaterials
                     w.WriteLine("         BETA1=" & mat_mval(170) & " BETA2=" & mat_mval(171) & " BETA3=" & mat_mval(172) & ",")
                     w.WriteLine("         BETA4=" & mat_mval(173) & " BETA5=" & mat_mval(174) & " BETA6=" & mat_mval(175) & ",")
                     w.WriteLine("         BETA7=" & mat_mval(176) & " BETA8=" & mat_mval(177) & " BETA9=" & mat_mval(178) & ",")
-                    w.WriteLine("         DENSITY=" & mat_mval(49) & " TEMPERATURE-DEPENDENCE=" & tralr & " TREF=" & mat_mval(108) & ",")
+                    w.WriteLine("         DENSITY=" & mat_mval(49) & " TEMPERATURE-DEPENDENCE=" & temp_dependence & " TREF=" & mat_mval(108) & ",")
                     w.WriteLine("         RUBBER-TABLE=" & tableid & " RUBBER-VISCOELASTIC=" & viscoelastic & " RUBBER-MULLINS=" & mullins)
                     w.WriteLine("*")
                 End If
             Case 503 'Ogden
                 'Table Temperature Dependence
                 tableid = 0
-                tralr = "NO"
+                temp_dependence = "NO"
                 If (mat_mval(36) <> 0) Then
                     w.WriteLine("RUBBER-TABLE TRS NAME=" & mat.ID)
                     w.WriteLine("-100000.0   " & mat_mval(36))
@@ -109,7 +109,7 @@ Partial Module MelvarelMaterials
                     w.WriteLine("*")
 
                     tableid = mat.ID
-                    tralr = "TRS"
+                    temp_dependence = "TRS"
                 End If
                 'Table RUBBER-MULLINS=
                 Dim mullins As Integer = 0
@@ -129,14 +129,14 @@ Partial Module MelvarelMaterials
                     w.WriteLine("         MU5=" & mat_mval(134) & " ALPHA5=" & mat_mval(144) & " MU6=" & mat_mval(135) & " ALPHA6=" & mat_mval(145) & ",")
                     w.WriteLine("         MU7=" & mat_mval(136) & " ALPHA7=" & mat_mval(146) & " MU8=" & mat_mval(137) & " ALPHA8=" & mat_mval(147) & ",")
                     w.WriteLine("         MU9=" & mat_mval(138) & " ALPHA9=" & mat_mval(148) & ",")
-                    w.WriteLine("         KAPPA=" & mat_mval(101) & " DENSITY=" & mat_mval(49) & " TEMPERATURE-DEPENDENCE=" & tralr & " TREF=" & mat_mval(108) & ",")
+                    w.WriteLine("         KAPPA=" & mat_mval(101) & " DENSITY=" & mat_mval(49) & " TEMPERATURE-DEPENDENCE=" & temp_dependence & " TREF=" & mat_mval(108) & ",")
                     w.WriteLine("         RUBBER-TABLE=" & tableid & " RUBBER-VISCOELASTIC=" & viscoelastic & " RUBBER-MULLINS=" & mullins)
                     w.WriteLine("*")
                 End If
             Case 504 'Arruda-Boyce
                 'Table Temperature Dependence
                 tableid = 0
-                tralr = "NO"
+                temp_dependence = "NO"
                 If (mat_mval(36) <> 0) Then
                     w.WriteLine("RUBBER-TABLE TRS NAME=" & mat.ID)
                     w.WriteLine("-100000.0   " & mat_mval(36))
@@ -144,7 +144,7 @@ Partial Module MelvarelMaterials
                     w.WriteLine("*")
 
                     tableid = mat.ID
-                    tralr = "TRS"
+                    temp_dependence = "TRS"
                 End If
                 'Table RUBBER-MULLINS=
                 Dim mullins As Integer = 0
@@ -162,7 +162,7 @@ Partial Module MelvarelMaterials
                     ' LAMDA is written as the square root of mat_mval(99), so a stored 49 is
                     ' written as 7.
                     w.WriteLine("         MU=" & mat_mval(98) & " LAMDA=" & Math.Sqrt(mat_mval(99)) & " KAPPA=" & mat_mval(101) & " DENSITY=" & mat_mval(49) & ",")
-                    w.WriteLine("         TEMPERATURE-DEPENDENCE=" & tralr & " TREF=" & mat_mval(108) & ",")
+                    w.WriteLine("         TEMPERATURE-DEPENDENCE=" & temp_dependence & " TREF=" & mat_mval(108) & ",")
                     w.WriteLine("         RUBBER-TABLE=" & tableid & " RUBBER-VISCOELASTIC=" & viscoelastic & " RUBBER-MULLINS=" & mullins)
                     w.WriteLine("*")
                 End If
