@@ -3,7 +3,7 @@ Partial Module MelvarelLoads
     ''' Appends exactly one entry to every list, keeping the lists index-aligned per node; both
     ''' branches must add in the same order.
     ''' </summary>
-    Public Sub LoadGemo_Case05(load_mesh, nVelocity_id, nVelocity_xOn, nVelocity_yOn, nVelocity_zOn, nVelocity_x, nVelocity_y, nVelocity_z, nVelocity_func, load_func_array)
+    Public Sub LoadMesh_Case05(load_mesh, nVelocity_id, nVelocity_xOn, nVelocity_yOn, nVelocity_zOn, nVelocity_x, nVelocity_y, nVelocity_z, nVelocity_func, load_func_array)
         Dim nd As femap.Node = main.App.feNode
         Dim cs As femap.CSys = main.App.feCSys
         nd.Get(load_mesh.meshID)

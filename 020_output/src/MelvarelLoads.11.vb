@@ -4,7 +4,7 @@ Partial Module MelvarelLoads
     ''' Each call appends exactly one entry to each of the nine lists in both branches; the lists
     ''' stay aligned by index, so a skipped or extra Add misaligns every later node.
     ''' </summary>
-    Sub LoadGemo_Case06(ByVal load_mesh As Object, ByVal nRotVelocity_id As Object, ByVal nRotVelocity_xOn As Object, ByVal nRotVelocity_yOn As Object, ByVal nRotVelocity_zOn As Object, ByVal nRotVelocity_x As Object, ByVal nRotVelocity_y As Object, ByVal nRotVelocity_z As Object, ByVal nRotVelocity_func As Object, ByVal load_func_array As Object)
+    Sub LoadMesh_Case06(ByVal load_mesh As Object, ByVal nRotVelocity_id As Object, ByVal nRotVelocity_xOn As Object, ByVal nRotVelocity_yOn As Object, ByVal nRotVelocity_zOn As Object, ByVal nRotVelocity_x As Object, ByVal nRotVelocity_y As Object, ByVal nRotVelocity_z As Object, ByVal nRotVelocity_func As Object, ByVal load_func_array As Object)
         Dim feNode As femap.Node = App.feNode
         Dim feCSys As femap.CSys = App.feCSys
         ' outCSys below is read from this node, so the node must be loaded first.

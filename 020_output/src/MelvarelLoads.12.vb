@@ -4,7 +4,7 @@ Partial Module MelvarelLoads
     ''' <summary>
     ''' Each call adds exactly one entry to every list, so all lists stay index-aligned per load.
     ''' </summary>
-    Public Sub LoadGemo_Case07(ByVal load_mesh, ByVal nAcceleration_id, ByVal nAcceleration_xOn, ByVal nAcceleration_yOn, ByVal nAcceleration_zOn, _
+    Public Sub LoadMesh_Case07(ByVal load_mesh, ByVal nAcceleration_id, ByVal nAcceleration_xOn, ByVal nAcceleration_yOn, ByVal nAcceleration_zOn, _
                                ByVal nAcceleration_x, ByVal nAcceleration_y, ByVal nAcceleration_z, ByVal nAcceleration_func, ByVal load_func_array)
         Dim feNode As femap.Node = App.feNode
         Dim Coordinate As femap.CSys = App.feCSys ''坐标系

@@ -4,7 +4,7 @@ Partial Module MelvarelLoads
     ''' Each call adds exactly one entry to every list, so one index names one load across all
     ''' lists; both branches must keep the same adds.
     ''' </summary>
-    Public Sub LoadGemo_Case08(ByVal load_mesh, ByVal nRotAcceleration_id, ByVal nRotAcceleration_xOn, ByVal nRotAcceleration_yOn, ByVal nRotAcceleration_zOn, ByVal nRotAcceleration_x, ByVal nRotAcceleration_y, ByVal nRotAcceleration_z, ByVal nRotAcceleration_func, ByVal load_func_array)
+    Public Sub LoadMesh_Case08(ByVal load_mesh, ByVal nRotAcceleration_id, ByVal nRotAcceleration_xOn, ByVal nRotAcceleration_yOn, ByVal nRotAcceleration_zOn, ByVal nRotAcceleration_x, ByVal nRotAcceleration_y, ByVal nRotAcceleration_z, ByVal nRotAcceleration_func, ByVal load_func_array)
         Dim feCSys As femap.CSys
         Dim x, y, z As Double
         Dim feNode As femap.Node = App.feNode

@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices.Marshal
 Partial Module MelvarelLoads
 
 
-    Public Sub LoadGemo_Case41(load_mesh, load_func_array, prop_topo, prop_id, eLineLoad_id, eLineLoad_group, eLineLoad_face, eLineLoad_direc, eLineLoad_p1, eLineLoad_p2, eLineLoad_func)
+    Public Sub LoadMesh_Case41(load_mesh, load_func_array, prop_topo, prop_id, eLineLoad_id, eLineLoad_group, eLineLoad_face, eLineLoad_direc, eLineLoad_p1, eLineLoad_p2, eLineLoad_func)
         Dim elem As Elem
         elem = App.feElem
         elem.Get(load_mesh.meshID)

@@ -4,7 +4,7 @@ Partial Module MelvarelLoads
     ''' The parameters are untyped, so every Add and member access is late-bound and resolved at run
     ''' time. The collections must expose Add, and load_mesh must expose the members read here.
     ''' </summary>
-    Public Sub LoadGemo_Case42(ByVal load_mesh, ByVal load_func_array, ByVal prop_topo, ByVal prop_id, ByVal ePressure_id, ByVal ePressure_group, ByVal ePressure_face, ByVal ePressure_load_type, ByVal ePressure_p1, ByVal ePressure_p2, ByVal ePressure_p3, ByVal ePressure_p4, ByVal ePressure_func)
+    Public Sub LoadMesh_Case42(ByVal load_mesh, ByVal load_func_array, ByVal prop_topo, ByVal prop_id, ByVal ePressure_id, ByVal ePressure_group, ByVal ePressure_face, ByVal ePressure_load_type, ByVal ePressure_p1, ByVal ePressure_p2, ByVal ePressure_p3, ByVal ePressure_p4, ByVal ePressure_func)
 
         Dim app_elem As femap.Elem
 

@@ -7,7 +7,7 @@ Partial Module MelvarelLoads
     ''' <summary>
     ''' Writes one node set and one temperature load for a definition applied on points.
     ''' </summary>
-    Sub LoadGemo_Case89(ByVal load_def As Object, _
+    Sub LoadGeom_Case89(ByVal load_def As Object, _
                         ByVal load_func_array As Object, _
                         ByVal load_nodetemp As Object, _
                         ByRef nodeset As Object, _
@@ -52,7 +52,7 @@ Partial Module MelvarelLoads
     ''' Same steps as the point temperature case, but uses heat flow and LoadFunction in place of
     ''' temperature and TempVsTime.
     ''' </summary>
-    Sub LoadGemo_Case90(ByVal load_def As Object, _
+    Sub LoadGeom_Case90(ByVal load_def As Object, _
                         ByVal load_func_array As Object, _
                         ByVal load_heatflux_concentrated As Object, _
                         ByRef nodeset As Object, _
@@ -85,7 +85,7 @@ Partial Module MelvarelLoads
     ''' <summary>
     ''' Same steps as the point temperature case, but the node set is built from curves.
     ''' </summary>
-    Sub LoadGemo_Case133(ByVal load_def As Object, _
+    Sub LoadGeom_Case133(ByVal load_def As Object, _
                          ByVal load_func_array As Object, _
                          ByVal load_nodetemp As Object, _
                          ByRef nodeset As Object, _
@@ -117,7 +117,7 @@ Partial Module MelvarelLoads
     ''' <summary>
     ''' Curve counterpart of the point heat-flow case.
     ''' </summary>
-    Sub LoadGemo_Case134(ByVal load_def As Object, _
+    Sub LoadGeom_Case134(ByVal load_def As Object, _
                         ByVal load_func_array As Object, _
                         ByVal load_heatflux_concentrated As Object, _
                         ByRef nodeset As Object, _
@@ -147,7 +147,7 @@ Partial Module MelvarelLoads
         load_heatflux_concentrated_func.add(funcID + 1)
     End Sub
 
-    Sub LoadGemo_Case140(ByVal load_def As Object, _
+    Sub LoadGeom_Case140(ByVal load_def As Object, _
                          ByRef load_func_array As Object, _
                          ByVal model_type As Object, _
                          ByVal prop_topo As Object, _

@@ -4,7 +4,7 @@ Partial Module MelvarelLoads
     ''' Writes one element edge set, then a C-PROP and a LOAD CONVECTION record for this load
     ''' definition, all named by load_def.ID.
     ''' </summary>
-    Public Sub LoadGemo_Case141(ByVal load_def As Object, ByRef load_func_array As Object, ByVal model_type As Object, _
+    Public Sub LoadGeom_Case141(ByVal load_def As Object, ByRef load_func_array As Object, ByVal model_type As Object, _
                                 ByVal prop_topo As Object, ByVal prop_id As Object, ByVal load_convection As Object, _
                                 ByRef eledgeset As Object, ByRef load_convection_eledgeset As Object, _
                                 ByVal load_convection_temp_func As Object)
@@ -94,7 +94,7 @@ Partial Module MelvarelLoads
     ''' <summary>
     ''' Radiation counterpart of the convection routine. The R-PROP record spans two lines.
     ''' </summary>
-    Public Sub LoadGemo_Case142(ByVal loadset As Object, ByVal load_def As Object, ByRef load_func_array As Object, ByVal model_type As Object, _
+    Public Sub LoadGeom_Case142(ByVal loadset As Object, ByVal load_def As Object, ByRef load_func_array As Object, ByVal model_type As Object, _
                                 ByVal prop_topo As Object, ByVal prop_id As Object, ByVal load_radiation As Object, _
                                 ByRef eledgeset As Object, ByRef load_radiation_eledgeset As Object, _
                                 ByVal load_radiation_temp_func As Object)

@@ -11,7 +11,7 @@ Partial Module MelvarelLoads
     ''' Writes one element set and one internal heat load for a load definition, and records its id
     ''' and function case number in the caller's lists.
     ''' </summary>
-    Public Sub LoadGemo_Case143(ByVal load_def As Object, ByRef load_func_array As Object, ByVal prop_topo As Object, ByVal prop_id As Object, ByVal load_heat_generation As Object, ByRef elementset As Object, ByVal load_heat_generation_elemset As Object, ByVal load_heat_generation_func As Object)
+    Public Sub LoadGeom_Case143(ByVal load_def As Object, ByRef load_func_array As Object, ByVal prop_topo As Object, ByVal prop_id As Object, ByVal load_heat_generation As Object, ByRef elementset As Object, ByVal load_heat_generation_elemset As Object, ByVal load_heat_generation_func As Object)
         'Case of Internal Heat (Heat generation)
 
         Dim heatgen_value As Double
@@ -86,7 +86,7 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    Public Sub LoadGemo_Case173(ByVal load_def As Object, ByVal load_func_array As Object, ByVal load_nodetemp As Object, ByRef nodeset As Object, ByVal load_nodetemp_nodeset As Object, ByVal load_nodetemp_func As Object)
+    Public Sub LoadGeom_Case173(ByVal load_def As Object, ByVal load_func_array As Object, ByVal load_nodetemp As Object, ByRef nodeset As Object, ByVal load_nodetemp_nodeset As Object, ByVal load_nodetemp_func As Object)
         Dim tempOnSurface_nodeset As Double
         Dim tempVsTime_nodeset_func As Integer
         Dim surface As femap.LoadGeom
@@ -120,7 +120,7 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    Public Sub LoadGemo_Case180(ByVal load_def As Object, ByRef load_func_array As Object, ByVal model_type As Object, ByVal prop_topo As Object, ByVal prop_id As Object, ByVal load_heatflux_distributed As Object, ByRef elfaceset As Object, ByRef load_heatflux_distributed_elfaceset As Object, ByVal load_heatflux_distributed_func As Object)
+    Public Sub LoadGeom_Case180(ByVal load_def As Object, ByRef load_func_array As Object, ByVal model_type As Object, ByVal prop_topo As Object, ByVal prop_id As Object, ByVal load_heatflux_distributed As Object, ByRef elfaceset As Object, ByRef load_heatflux_distributed_elfaceset As Object, ByVal load_heatflux_distributed_func As Object)
         Dim heatFlux_ElfaceSet As Double
         Dim heatFlux_Vs_Time_ElfaceSet_func As Integer
         Dim elface As femap.LoadGeom
@@ -158,7 +158,7 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    Public Sub LoadGemo_Case181(ByVal load_def As Object, ByRef load_func_array As Object, ByVal model_type As Object, ByVal prop_topo As Object, ByVal prop_id As Object, ByVal load_convection As Object, ByRef elfaceset As Object, ByRef load_convection_elfaceset As Object, ByVal load_convection_temp_func As Object)
+    Public Sub LoadGeom_Case181(ByVal load_def As Object, ByRef load_func_array As Object, ByVal model_type As Object, ByVal prop_topo As Object, ByVal prop_id As Object, ByVal load_convection As Object, ByRef elfaceset As Object, ByRef load_convection_elfaceset As Object, ByVal load_convection_temp_func As Object)
         Dim surfaceConvection_elFaceSet As Double
         Dim fluidTemp_elfaceset_func As Integer
         Dim fluidTemp_elfaceset As Double

@@ -1,7 +1,7 @@
 Imports femap
 Partial Module MelvarelLoads
 
-    Public Sub LoadGemo_Case182(ByVal loadset, ByVal load_def, ByRef load_func_array, ByVal model_type, _
+    Public Sub LoadGeom_Case182(ByVal loadset, ByVal load_def, ByRef load_func_array, ByVal model_type, _
     ByVal prop_topo, ByVal prop_id, ByVal load_radiation, ByRef elfaceset, ByRef load_radiation_elfaceset, ByVal load_radiation_temp_func)
 
         Dim vGeom As femap.LoadGeom = App.feLoadGeom
@@ -109,7 +109,7 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    Public Sub LoadGemo_Case183(ByVal load_def, ByVal load_func_array, ByVal prop_topo, ByVal prop_id, _
+    Public Sub LoadGeom_Case183(ByVal load_def, ByVal load_func_array, ByVal prop_topo, ByVal prop_id, _
                             ByVal load_heat_generation, ByRef elementset, ByVal load_heat_generation_elemset, ByVal load_heat_generation_func)
 
         Dim vGeom As femap.LoadGeom = App.feLoadGeom

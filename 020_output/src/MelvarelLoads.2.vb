@@ -1,5 +1,5 @@
 Partial Module MelvarelLoads
-    Public Sub curve_edgeset(load_gemo As Object, prop_topo As Object, prop_id As Object)
+    Public Sub curve_edgeset(load_geom As Object, prop_topo As Object, prop_id As Object)
         'http://www.melvarel.com/aus_help_files/INPUTGUL80/H1-6-stjMAJOR-MODELDATA-QUASI-STATIC-json-M_p_set_j9.html
         '*TETRA4EDGE4NODE
         '*TETRA10EDGE6NODE
@@ -77,7 +77,7 @@ Partial Module MelvarelLoads
         new_edgeset_to_nodeset_quad(2) = -2
         new_edgeset_to_nodeset_quad(3) = 1
         ' A return value of -1 means the curve was found. Any other result writes nothing.
-        If feCurve.Get(load_gemo.geomID) = -1 Then
+        If feCurve.Get(load_geom.geomID) = -1 Then
             eflag = feCurve.ElementsWithFaces(nnodes, elems)
             nflag = feCurve.Nodes(True, True, jface, nodeo)
             ' Both the element list and the node list must succeed before any line is written.
@@ -148,7 +148,7 @@ Partial Module MelvarelLoads
     End Sub
 
 
-    Public Sub surface_faceset(load_gemo As Object, prop_topo As Object, prop_id As Object)
+    Public Sub surface_faceset(load_geom As Object, prop_topo As Object, prop_id As Object)
         'Considering the MELVAREL element formulation, we use triangular or tetrahedral surface elements at surface and quadrilateral element faces for the 3D analysis
         '1Jtrianguladinanodeset.jpg
         '2Jquadradinanodeset.jpg
@@ -196,7 +196,7 @@ Partial Module MelvarelLoads
         new_faceset_to_nodeset_5face(2) = 2
         new_faceset_to_nodeset_5face(3) = -1
         new_faceset_to_nodeset_5face(4) = -2
-        If feSurface.Get(load_gemo.geomID) = -1 Then
+        If feSurface.Get(load_geom.geomID) = -1 Then
             ' For each i, nodes(i) holds the face number of element elems(i) that lies on the
             ' surface.
             eflag = feSurface.ElementFaces(True, True, False, nnodes, elems, nodes)

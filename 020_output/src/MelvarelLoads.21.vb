@@ -6,7 +6,7 @@ Partial Module MelvarelLoads
 
     ''' <summary>
     ''' Writes the active load set: the sets and LOAD lines of its definitions (through the
-    ''' LoadDef_/LoadGemo_ routines), then the APPLY-LOAD table and the nodal and element load
+    ''' LoadDef_/LoadGeom_/LoadMesh_ routines), then the APPLY-LOAD table and the nodal and element load
     ''' tables. The set counters come back advanced, load_func_array holds the FEMAP IDs of the
     ''' functions used and load_set_id the ID of the set written (0 when no set is active).
     ''' </summary>
@@ -69,31 +69,31 @@ Partial Module MelvarelLoads
                 Case 47
                     LoadDef_Case47(load_def, fa, prop_topo, prop_id, HG_id, elementset, HG_set, HG_func)
                 Case 89
-                    LoadGemo_Case89(load_def, fa, NT_id, nodeset, NT_set, NT_func)
+                    LoadGeom_Case89(load_def, fa, NT_id, nodeset, NT_set, NT_func)
                 Case 133
-                    LoadGemo_Case133(load_def, fa, NT_id, nodeset, NT_set, NT_func)
+                    LoadGeom_Case133(load_def, fa, NT_id, nodeset, NT_set, NT_func)
                 Case 173
-                    LoadGemo_Case173(load_def, fa, NT_id, nodeset, NT_set, NT_func)
+                    LoadGeom_Case173(load_def, fa, NT_id, nodeset, NT_set, NT_func)
                 Case 90
-                    LoadGemo_Case90(load_def, fa, HC_id, nodeset, HC_set, HC_func)
+                    LoadGeom_Case90(load_def, fa, HC_id, nodeset, HC_set, HC_func)
                 Case 134
-                    LoadGemo_Case134(load_def, fa, HC_id, nodeset, HC_set, HC_func)
+                    LoadGeom_Case134(load_def, fa, HC_id, nodeset, HC_set, HC_func)
                 Case 140
-                    LoadGemo_Case140(load_def, fa, model_type, prop_topo, prop_id, HD_id, eledgeset, HD_edge, HD_func)
+                    LoadGeom_Case140(load_def, fa, model_type, prop_topo, prop_id, HD_id, eledgeset, HD_edge, HD_func)
                 Case 141
-                    LoadGemo_Case141(load_def, fa, model_type, prop_topo, prop_id, CV_id, eledgeset, CV_edge, CV_func)
+                    LoadGeom_Case141(load_def, fa, model_type, prop_topo, prop_id, CV_id, eledgeset, CV_edge, CV_func)
                 Case 142
-                    LoadGemo_Case142(loadset, load_def, fa, model_type, prop_topo, prop_id, RD_id, eledgeset, RD_edge, RD_func)
+                    LoadGeom_Case142(loadset, load_def, fa, model_type, prop_topo, prop_id, RD_id, eledgeset, RD_edge, RD_func)
                 Case 180
-                    LoadGemo_Case180(load_def, fa, model_type, prop_topo, prop_id, HD_id, elfaceset, HD_face, HD_func)
+                    LoadGeom_Case180(load_def, fa, model_type, prop_topo, prop_id, HD_id, elfaceset, HD_face, HD_func)
                 Case 181
-                    LoadGemo_Case181(load_def, fa, model_type, prop_topo, prop_id, CV_id, elfaceset, CV_face, CV_func)
+                    LoadGeom_Case181(load_def, fa, model_type, prop_topo, prop_id, CV_id, elfaceset, CV_face, CV_func)
                 Case 182
-                    LoadGemo_Case182(loadset, load_def, fa, model_type, prop_topo, prop_id, RD_id, elfaceset, RD_face, RD_func)
+                    LoadGeom_Case182(loadset, load_def, fa, model_type, prop_topo, prop_id, RD_id, elfaceset, RD_face, RD_func)
                 Case 143
-                    LoadGemo_Case143(load_def, fa, prop_topo, prop_id, HG_id, elementset, HG_set, HG_func)
+                    LoadGeom_Case143(load_def, fa, prop_topo, prop_id, HG_id, elementset, HG_set, HG_func)
                 Case 183
-                    LoadGemo_Case183(load_def, fa, prop_topo, prop_id, HG_id, elementset, HG_set, HG_func)
+                    LoadGeom_Case183(load_def, fa, prop_topo, prop_id, HG_id, elementset, HG_set, HG_func)
                 Case 11
                     App.feAppMessage(zMessageColor.FCM_ERROR, "Heat generation is not supported in Load Set " & loadset.ID)
                 Case 12
@@ -115,9 +115,9 @@ Partial Module MelvarelLoads
                     Case 1 To 8
                         nodal_load(lm.type, lm, n_id, n_xOn, n_yOn, n_zOn, n_x, n_y, n_z, n_func, fa)
                     Case 41
-                        LoadGemo_Case41(lm, fa, prop_topo, prop_id, eLineLoad_id, eLineLoad_group, eLineLoad_face, eLineLoad_direc, eLineLoad_p1, eLineLoad_p2, eLineLoad_func)
+                        LoadMesh_Case41(lm, fa, prop_topo, prop_id, eLineLoad_id, eLineLoad_group, eLineLoad_face, eLineLoad_direc, eLineLoad_p1, eLineLoad_p2, eLineLoad_func)
                     Case 42
-                        LoadGemo_Case42(lm, fa, prop_topo, prop_id, ePressure_id, ePressure_group, ePressure_face, ePressure_load_type, ePressure_p1, ePressure_p2, ePressure_p3, ePressure_p4, ePressure_func)
+                        LoadMesh_Case42(lm, fa, prop_topo, prop_id, ePressure_id, ePressure_group, ePressure_face, ePressure_load_type, ePressure_p1, ePressure_p2, ePressure_p3, ePressure_p4, ePressure_func)
                 End Select
             End If
         Loop
@@ -175,21 +175,21 @@ Partial Module MelvarelLoads
     Private Sub nodal_load(ByVal k As Integer, ByVal lm As Object, ByVal n_id() As ArrayList, ByVal n_xOn() As ArrayList, ByVal n_yOn() As ArrayList, ByVal n_zOn() As ArrayList, ByVal n_x() As ArrayList, ByVal n_y() As ArrayList, ByVal n_z() As ArrayList, ByVal n_func() As ArrayList, ByVal fa As ArrayList)
         Select Case k
             Case 1
-                LoadGemo_Case01(lm, n_id(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
+                LoadMesh_Case01(lm, n_id(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
             Case 2
-                LoadGemo_Case02(lm, n_id(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
+                LoadMesh_Case02(lm, n_id(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
             Case 3
-                LoadGemo_Case03(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
+                LoadMesh_Case03(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
             Case 4
-                LoadGemo_Case04(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
+                LoadMesh_Case04(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
             Case 5
-                LoadGemo_Case05(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
+                LoadMesh_Case05(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
             Case 6
-                LoadGemo_Case06(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
+                LoadMesh_Case06(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
             Case 7
-                LoadGemo_Case07(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
+                LoadMesh_Case07(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
             Case 8
-                LoadGemo_Case08(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
+                LoadMesh_Case08(lm, n_id(k), n_xOn(k), n_yOn(k), n_zOn(k), n_x(k), n_y(k), n_z(k), n_func(k), fa)
         End Select
     End Sub
 

@@ -7,7 +7,7 @@ Partial Module MelvarelLoads
     ''' The exported curve number is Function(0) + 1 (0 becomes 1), while load_func_array keeps the
     ''' raw value.
     ''' </summary>
-    Public Sub LoadGemo_Case01(load_mesh, nForce_id, nForce_x, nForce_y, nForce_z, nForce_func, load_func_array)
+    Public Sub LoadMesh_Case01(load_mesh, nForce_id, nForce_x, nForce_y, nForce_z, nForce_func, load_func_array)
         Dim feNode As femap.Node = main.App.feNode
         Dim feCSys As femap.CSys = main.App.feCSys
 
@@ -46,9 +46,9 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    '************************************LOAD GEMO */
-    Public Sub LoadGemo_Case02(load_mesh, nMoment_id, nMoment_x, nMoment_y, nMoment_z, nMoment_func, load_func_array)
-        ' This follows the same rules as LoadGemo_Case01, but fills the moment lists.
+    '************************************LOAD MESH */
+    Public Sub LoadMesh_Case02(load_mesh, nMoment_id, nMoment_x, nMoment_y, nMoment_z, nMoment_func, load_func_array)
+        ' This follows the same rules as LoadMesh_Case01, but fills the moment lists.
         Dim feNode As femap.Node = main.App.feNode
         Dim feCSys As femap.CSys = main.App.feCSys
 

@@ -4,7 +4,7 @@ Partial Module MelvarelLoads
     ''' Each call appends exactly one entry to every list, so all lists stay parallel and must be
     ''' indexed together.
     ''' </summary>
-    Sub LoadGemo_Case03(ByVal load_mesh, _
+    Sub LoadMesh_Case03(ByVal load_mesh, _
                         ByVal nDisplacement_id, _
                        ByVal nDisplacement_xOn, _
                        ByVal nDisplacement_yOn, _

@@ -4,7 +4,7 @@ Partial Module MelvarelLoads
     ''' Every call adds exactly one entry to each list, so one index across all the lists describes
     ''' one rotation.
     ''' </summary>
-    Sub LoadGemo_Case04(ByVal load_mesh, ByVal nRotDisplacement_id, ByVal nRotDisplacement_xOn, ByVal nRotDisplacement_yOn, ByVal nRotDisplacement_zOn, ByVal nRotDisplacement_x, ByVal nRotDisplacement_y, ByVal nRotDisplacement_z,
+    Sub LoadMesh_Case04(ByVal load_mesh, ByVal nRotDisplacement_id, ByVal nRotDisplacement_xOn, ByVal nRotDisplacement_yOn, ByVal nRotDisplacement_zOn, ByVal nRotDisplacement_x, ByVal nRotDisplacement_y, ByVal nRotDisplacement_z,
                         ByVal nRotDisplacement_func, ByVal load_func_array)
 
         Dim nRotDisplacement_node As femap.Node = App.feNode

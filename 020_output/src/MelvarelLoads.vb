@@ -167,7 +167,7 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    Public Sub point_nodeset(ByVal load_gemo)
+    Public Sub point_nodeset(ByVal load_geom)
         With App.fePoint
             Dim v_ret As Integer
             Dim nodeID = Nothing
@@ -176,7 +176,7 @@ Partial Module MelvarelLoads
 
             ' Nothing is written if the point cannot be read or has no nodes. Otherwise one node
             ' ID is written per line.
-            v_ret = .Get(load_gemo.geomID)
+            v_ret = .Get(load_geom.geomID)
 
             If v_ret = zReturnCode.FE_OK Then
 
@@ -197,14 +197,14 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    Public Sub curve_nodeset(ByVal load_gemo)
+    Public Sub curve_nodeset(ByVal load_geom)
         With App.feCurve
             Dim v_ret As Integer
             Dim nodeID = Nothing
             Dim nodecount As Integer
             Dim i As Integer
 
-            v_ret = .Get(load_gemo.geomID)
+            v_ret = .Get(load_geom.geomID)
 
             If v_ret = zReturnCode.FE_OK Then
 
@@ -223,14 +223,14 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    Public Sub surface_nodeset(ByVal load_gemo)
+    Public Sub surface_nodeset(ByVal load_geom)
         With App.feSurface
             Dim v_ret As Integer
             Dim nodeID = Nothing
             Dim nodecount As Integer
             Dim i As Integer
 
-            v_ret = .Get(load_gemo.geomID)
+            v_ret = .Get(load_geom.geomID)
 
             If v_ret = zReturnCode.FE_OK Then
 
@@ -250,7 +250,7 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    Public Sub curve_elemset(ByVal load_gemo, ByVal prop_topo, ByVal prop_id)
+    Public Sub curve_elemset(ByVal load_geom, ByVal prop_topo, ByVal prop_id)
         Dim elem As femap.Elem = App.feElem
         Dim curve As femap.Curve = App.feCurve
         Dim v_ret As Integer
@@ -260,7 +260,7 @@ Partial Module MelvarelLoads
         Dim nodecount As Integer
         Dim i As Integer
         Dim ftopo As Integer
-        v_ret = curve.Get(load_gemo.geomID)
+        v_ret = curve.Get(load_geom.geomID)
         If v_ret = zReturnCode.FE_OK Then
 
             Dim v_ret2 = curve.ElementsWithFaces(elemcount, elemID)
@@ -289,7 +289,7 @@ Partial Module MelvarelLoads
 
     End Sub
 
-    Public Sub surface_elemset(ByVal load_gemo, ByVal prop_topo, ByVal prop_id)
+    Public Sub surface_elemset(ByVal load_geom, ByVal prop_topo, ByVal prop_id)
         Dim elem As femap.Elem = App.feElem
         Dim surface As femap.Surface = App.feSurface
         Dim v_ret As Integer
@@ -299,7 +299,7 @@ Partial Module MelvarelLoads
         Dim i As Integer
         Dim ftopo As Integer
 
-        v_ret = surface.Get(load_gemo.geomID)
+        v_ret = surface.Get(load_geom.geomID)
         If v_ret = zReturnCode.FE_OK Then
 
             v_ret = surface.ElementFaces(True, True, False, elemcount, elemID, edge)
