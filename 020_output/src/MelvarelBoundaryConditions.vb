@@ -69,7 +69,7 @@ Module MelvarelBoundaryConditions
         Dim rc As Integer
 
         bc_type = 0
-        ' -1 is the Femap success code. If the block is missing, or nBC is 0, nothing is written
+        ' If the block is missing, or nBC is 0, nothing is written
         ' and no count is reported.
         rc = user.GetTitle("fsi_data")
 
@@ -77,7 +77,7 @@ Module MelvarelBoundaryConditions
         user.ReadLong(nBC)
         user.ReadLong(bc_type)
 
-        If rc = -1 And nBC > 0 Then
+        If rc = femap.zReturnCode.FE_OK And nBC > 0 Then
 
             For k = 1 To nBC
 
@@ -119,7 +119,7 @@ Module MelvarelBoundaryConditions
                             For i = 0 To num_elem - 1
                                 ' eids holds curve ids, not element ids.
                                 rc = curve.Get(eids(i))
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
 
                                     'returns the finite elment faces
                                     retval = curve.ElementsWithFaces(num_elem_per_face, eDataTmp)
@@ -128,7 +128,7 @@ Module MelvarelBoundaryConditions
 
                                     ' If either query fails, this curve adds no lines and no
                                     ' message is shown.
-                                    If retval = -1 And retval2 = -1 Then
+                                    If retval = femap.zReturnCode.FE_OK And retval2 = femap.zReturnCode.FE_OK Then
                                         For j = 0 To num_elem_per_face - 1
                                             elem.Get(eDataTmp(j))
 
@@ -259,7 +259,7 @@ Module MelvarelBoundaryConditions
                                 ' A return of 0 means the element is missing. It is reported and
                                 ' skipped, but the set is still written.
                                 rc = elem.Get(ess(i))
-                                If rc = 0 Then
+                                If rc = femap.zReturnCode.FE_FAIL Then
                                     App.feAppMessage(FCM_ERROR, "Element " & ess(i) & " does not exist in definition of FSI boundary condition " & id & ".")
                                 Else
 
@@ -398,13 +398,13 @@ Module MelvarelBoundaryConditions
                             For i = 0 To num_surface - 1
 
                                 rc = surface.Get(array_sur(i))
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
 
                                     ' Returns the element ids in nData and the matching face
                                     ' numbers in eData3, both indexed by j.
                                     rc = surface.ElementFaces(True, True, False, nFaces, nData, eData3)
 
-                                    If rc = -1 Then
+                                    If rc = femap.zReturnCode.FE_OK Then
 
                                         For j = 0 To nFaces - 1
 
@@ -466,7 +466,7 @@ Module MelvarelBoundaryConditions
 
                                 rc = elem.Get(array_elems(i))
 
-                                If rc = 0 Then
+                                If rc = femap.zReturnCode.FE_FAIL Then
                                     App.feAppMessage(FCM_ERROR, "Element " & array_elems(i) & " does not exist in definition of FSI boundary condition " & id & ".")
                                 Else
 

@@ -54,15 +54,15 @@ Module MelvarelGeneralSolutionSettings
         ' reads. time_step, time_increment and output_interval are declared without a type, so
         ' each holds Nothing until an array is read or set.
         rc = ud_gen_sol_set.ReadLongArray(time_step_count, time_step)
-        If rc <> -1 Then
+        If rc <> femap.zReturnCode.FE_OK Then
             time_step = {1}
         End If
         rc = ud_gen_sol_set.ReadDoubleArray(time_step_count, time_increment)
-        If rc <> -1 Then
+        If rc <> femap.zReturnCode.FE_OK Then
             time_increment = {1.0}
         End If
         rc = ud_gen_sol_set.ReadLongArray(time_step_count, output_interval)
-        If rc <> -1 Then
+        If rc <> femap.zReturnCode.FE_OK Then
             output_interval = {1}
         End If
         ud_gen_sol_set.ReadString(diagnostics_solution)

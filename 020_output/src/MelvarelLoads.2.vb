@@ -76,12 +76,12 @@ Partial Module MelvarelLoads
         new_edgeset_to_nodeset_quad(1) = -1
         new_edgeset_to_nodeset_quad(2) = -2
         new_edgeset_to_nodeset_quad(3) = 1
-        ' A return value of -1 means the curve was found. Any other result writes nothing.
-        If feCurve.Get(load_geom.geomID) = -1 Then
+        ' FE_OK means the curve was found. Any other result writes nothing.
+        If feCurve.Get(load_geom.geomID) = femap.zReturnCode.FE_OK Then
             eflag = feCurve.ElementsWithFaces(nnodes, elems)
             nflag = feCurve.Nodes(True, True, jface, nodeo)
             ' Both the element list and the node list must succeed before any line is written.
-            If (eflag = -1) And (nflag = -1) Then
+            If (eflag = femap.zReturnCode.FE_OK) And (nflag = femap.zReturnCode.FE_OK) Then
                 For i = 0 To nnodes - 1
                     feElem.Get(elems(i))
                     ' The element's property ID must appear in prop_id. Otherwise IndexOf returns
@@ -196,11 +196,11 @@ Partial Module MelvarelLoads
         new_faceset_to_nodeset_5face(2) = 2
         new_faceset_to_nodeset_5face(3) = -1
         new_faceset_to_nodeset_5face(4) = -2
-        If feSurface.Get(load_geom.geomID) = -1 Then
+        If feSurface.Get(load_geom.geomID) = femap.zReturnCode.FE_OK Then
             ' For each i, nodes(i) holds the face number of element elems(i) that lies on the
             ' surface.
             eflag = feSurface.ElementFaces(True, True, False, nnodes, elems, nodes)
-            If (eflag = -1) Then
+            If (eflag = femap.zReturnCode.FE_OK) Then
                 For i = 0 To nnodes - 1
                     feElem.Get(elems(i))
 

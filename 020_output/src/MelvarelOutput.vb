@@ -193,7 +193,7 @@ Module MelvarelOutput
         Loop
         'Processing Node
         return_value = Node.GetAllArray(0, np, p_node_array, p_node_disp_array, node_layer, node_color, node_type, node_defcsys, node_outcsys, node_permbc)
-        If return_value = 0 Then
+        If return_value = zReturnCode.FE_FAIL Then
             App.feAppMessage(zMessageColor.FCM_ERROR, "Unable to retrieve nodal data from the model.")
         End If
         ' The 2D check looks only at the first element's property and the normal of face 1. A
@@ -1130,9 +1130,9 @@ Module MelvarelOutput
         notes_str = ""
         return_value = App.feNotesGet(1, notes_str)
 
-        ' -1 is FE_OK. Each note line becomes a "* " comment line, so note text stays inert in the
+        ' Each note line becomes a "* " comment line, so note text stays inert in the
         ' input file.
-        If return_value = -1 Then
+        If return_value = zReturnCode.FE_OK Then
             w.WriteLine("* FEMAP MODEL NOTES: ")
             Dim note_lines() As String
             note_lines = Split(notes_str, vbCrLf)

@@ -21,9 +21,9 @@ Module MelvarelPropertySettings
         nFemapTitleValue = feUserData.GetTitle("prop")
         Call feUserData.ReadLong(prop_count)
         Call feUserData.Truncate(0)
-        ' The loop runs only when the "prop" header was found (-1 is Femap's success code) and
+        ' The loop runs only when the "prop" header was found and
         ' holds a positive count.
-        If nFemapTitleValue = -1 And prop_count > 0 Then
+        If nFemapTitleValue = femap.zReturnCode.FE_OK And prop_count > 0 Then
             For loop_var = 1 To prop_count
                 ' Property records are numbered from 1, as "prop_1" to "prop_N".
                 nFemapTitleValue = feUserData.GetTitle("prop_" & loop_var)
