@@ -111,7 +111,7 @@ Partial Module MelvarelElement
                 w.WriteLine("* " & prop.title)
                 'Use EGROUP card as read directly by Melvarel-IN
                 'Modify egroup card to include DEGEN=UNUSED
-                'This resolves the issue in ELEM25 where the thickness of a degenerate element is computed as zero.
+                'This handles degenerate elements, whose thickness ELEM25 would otherwise compute as zero.
                 w.WriteLine("EGROUP THREEDSOLID NAME=" & EG & " MATERIAL=" & prop.matlID & " DEGEN=UNUSED" & " FORMULATION=" & formulation & ",") 'Use this EG with all element definitions
                 ' Each line ending in a comma continues the EGROUP card. The DESCRIPTION line,
                 ' which has no trailing comma, ends it.
@@ -127,7 +127,7 @@ Partial Module MelvarelElement
                 w.WriteLine("* " & prop.title)
                 'Melvarel supports real element titles added to graphics file.
                 'Modify egroup card to include DEGEN=UNUSED
-                'This resolves the issue in ELEM25 where the thickness of a degenerate element is computed as zero.
+                'This handles degenerate elements, whose thickness ELEM25 would otherwise compute as zero.
                 w.WriteLine("EGROUP THREEDSOLID NAME=" & EG & " MATERIAL=" & prop.matlID & " DEGEN=UNUSED" & " FORMULATION=" & formulation & ",") 'Use this EG with all element definitions
                 ' Without a bolt the card ends here. DESCRIPTION is quoted so titles with spaces
                 ' stay one value.
