@@ -9,7 +9,7 @@ Partial Module MelvarelConnections
     ''' </summary>
     Public Sub glue_region_output(ByVal connection_region_id, ByVal elem, ByVal prop_topo, ByVal prop_id, ByRef elfaceset, ByRef elfaceset_output)
 
-        Dim modelc As femap.ConnectionRegion = App.feConnectionRegion
+        Dim crgn As femap.ConnectionRegion = App.feConnectionRegion
         Dim Ret As Integer
         Dim i, j, conn_max As Integer
         Dim list As Object = Nothing
@@ -32,17 +32,17 @@ Partial Module MelvarelConnections
 
         Ret = 1
 
-        modelc.Get(connection_region_id)
+        crgn.Get(connection_region_id)
 
-        If modelc.IsRigidType = femap.zReturnCode.FE_FAIL Then
+        If crgn.IsRigidType = femap.zReturnCode.FE_FAIL Then
 
             MelvarelOutput.w.WriteLine("ELFACESET NAME=" & elfaceset & " OPTION=ELFACE" _
-                          & " DESCRIPTION=" & "'" & modelc.title & "'")
+                          & " DESCRIPTION=" & "'" & crgn.title & "'")
             MelvarelOutput.w.WriteLine("*")
             elfaceset_output = elfaceset
 
             ' Get connection set values
-            modelc.GetContactList(list, ID_data, Badj_data, Tadj_data, face_type)
+            crgn.GetContactList(list, ID_data, Badj_data, Tadj_data, face_type)
 
             ' Loop through all sets
             For i = 0 To list - 1
