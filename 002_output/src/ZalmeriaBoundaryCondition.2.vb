@@ -280,7 +280,7 @@ end_of_elemlist_cnt_wall3D:
 
                 Case 2
                     'Warning for fluid-structure interaction
-                    If CalneVotings.fsi_interaction = "NO" Then
+                    If ZalmeriaAnalysisSettings.fsi_interaction = "NO" Then
                         MsgBox("FSI analysis is not currently active, please turn it on in Analysis Settings", vbInformation, "Warning")
                         App.feAppMessage(femap.zMessageColor.FCM_ERROR, "FSI analysis is not currently active, please turn it on in Analysis Settings")
                     End If
@@ -801,7 +801,7 @@ end_of_elemlist_cnt:
 
                 Case 6
                     'Warning for turbulence model
-                    If CalneVotings.turbulent = "NO" Then
+                    If ZalmeriaAnalysisSettings.turbulent = "NO" Then
                         MsgBox("Turbulent flow model is not currently active, please turn it on in Analysis Settings", vbInformation, "Warning")
                         App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Turbulent flow model is not currently active, please turn it on in Analysis Settings")
                     End If

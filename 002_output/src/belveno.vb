@@ -145,7 +145,7 @@ Partial Module BelveNo
         ' Subroutine call for Melvarel_f write analysis settings 
         '==========================================================================
 
-        CalneVotings.CalneVotings()
+        ZalmeriaAnalysisSettings.Zalmeria_Analysis_Settings()
         ' Both settings modules must be loaded before the MASTER line reads them.
         ZalmeriaGeneralSettings.Zalmeria_General_Settings()
 
@@ -154,127 +154,127 @@ Partial Module BelveNo
         ' MASTER reads what the three calls above loaded. A line ending in a comma continues on
         ' the next line. The five idof values are joined with no separator, so 1, 1, 0, 1, 0 gives
         ' IDOF=11010.
-        w.WriteLine("MASTER ANALYSIS=" + CalneVotings.analysis_type _
+        w.WriteLine("MASTER ANALYSIS=" + ZalmeriaAnalysisSettings.analysis_type _
                     + " MODEX=" + ZalmeriaGeneralSettings.execution_mode _
                     + " TSTART=" + CStr(ZalmeriaGeneralSettings.tstart) _
-                    + " IDOF=" & CalneVotings.idof(0) _
-                    & CalneVotings.idof(1) _
-                    & CalneVotings.idof(2) _
-                    & CalneVotings.idof(3) _
-                    & CalneVotings.idof(4) _
-                    & " TURBULENT=" & CalneVotings.turbulent & ",")
-        w.WriteLine("       HYDRO=" + CalneVotings.hydrostatic_pressure _
+                    + " IDOF=" & ZalmeriaAnalysisSettings.idof(0) _
+                    & ZalmeriaAnalysisSettings.idof(1) _
+                    & ZalmeriaAnalysisSettings.idof(2) _
+                    & ZalmeriaAnalysisSettings.idof(3) _
+                    & ZalmeriaAnalysisSettings.idof(4) _
+                    & " TURBULENT=" & ZalmeriaAnalysisSettings.turbulent & ",")
+        w.WriteLine("       HYDRO=" + ZalmeriaAnalysisSettings.hydrostatic_pressure _
                     + " IRINT=" + CStr(ZalmeriaGeneralSettings.irint) _
-                    + " AUTOMATIC=" + CalneVotings.automatic _
-                    + " SOLVER=" + CalneVotings.solver _
-                    + " COMPRESSIBLE=" + CalneVotings.compressible + ",")
-        w.WriteLine("       FSINTERACTION=" + CalneVotings.fsi_interaction _
-            + " NMASS=" + CStr(CalneVotings.mass_species) _
-            + " MASSCOUPLED=" + CalneVotings.mass_equation _
+                    + " AUTOMATIC=" + ZalmeriaAnalysisSettings.automatic _
+                    + " SOLVER=" + ZalmeriaAnalysisSettings.solver _
+                    + " COMPRESSIBLE=" + ZalmeriaAnalysisSettings.compressible + ",")
+        w.WriteLine("       FSINTERACTION=" + ZalmeriaAnalysisSettings.fsi_interaction _
+            + " NMASS=" + CStr(ZalmeriaAnalysisSettings.mass_species) _
+            + " MASSCOUPLED=" + ZalmeriaAnalysisSettings.mass_equation _
             + " NONDIMENSIONAL=" + ZalmeriaGeneralSettings.nondimensional + ",")
-        w.WriteLine("       ALE=ELEMENT THERMAL-FSI=" + CalneVotings.fsi_thermal _
-            + " MESHUPDATE=" + CalneVotings.meshupdate _
-            + " COUPLING=" + CalneVotings.fsi_coupling + ",")
-        w.WriteLine("       POROUS-COUPLING=" + CalneVotings.fsi_porous_coupling _
-            + " EM-MODEL=" + CalneVotings.joule_heat _
-            + " VOF=" + CalneVotings.VOF _
-            + " FCBI=" + CalneVotings.element_formulaion + ",")
-        w.WriteLine("       LS-TEMP-EQN=" + CalneVotings.temperature_equation _
+        w.WriteLine("       ALE=ELEMENT THERMAL-FSI=" + ZalmeriaAnalysisSettings.fsi_thermal _
+            + " MESHUPDATE=" + ZalmeriaAnalysisSettings.meshupdate _
+            + " COUPLING=" + ZalmeriaAnalysisSettings.fsi_coupling + ",")
+        w.WriteLine("       POROUS-COUPLING=" + ZalmeriaAnalysisSettings.fsi_porous_coupling _
+            + " EM-MODEL=" + ZalmeriaAnalysisSettings.joule_heat _
+            + " VOF=" + ZalmeriaAnalysisSettings.VOF _
+            + " FCBI=" + ZalmeriaAnalysisSettings.element_formulaion + ",")
+        w.WriteLine("       LS-TEMP-EQN=" + ZalmeriaAnalysisSettings.temperature_equation _
                     + " RESULTS=" + BelveNoRequests.output_results)
 
         w.WriteLine("*")
 
-        If CalneVotings.automatic = "YES" Then
-            w.WriteLine("AUTOMATIC TIME-STEPPING ICOUR=CFL COURANT=" + CStr(CalneVotings.courant))
+        If ZalmeriaAnalysisSettings.automatic = "YES" Then
+            w.WriteLine("AUTOMATIC TIME-STEPPING ICOUR=CFL COURANT=" + CStr(ZalmeriaAnalysisSettings.courant))
             w.WriteLine("*")
         End If
 
-        If CalneVotings.analysis_type = "TRANSIENT" Then
-            w.WriteLine("ANALYSIS TRANSIENT ALPHA=" + CStr(CalneVotings.transient_alpha) _
-                        + " METHOD=" + CalneVotings.transient_method)
+        If ZalmeriaAnalysisSettings.analysis_type = "TRANSIENT" Then
+            w.WriteLine("ANALYSIS TRANSIENT ALPHA=" + CStr(ZalmeriaAnalysisSettings.transient_alpha) _
+                        + " METHOD=" + ZalmeriaAnalysisSettings.transient_method)
             w.WriteLine("*")
         End If
 
-        If CalneVotings.fsi_interaction = "YES" Then
-            w.WriteLine("TOLERANCES FLUID-STRUCTURE CONVERGENCE=" + CStr(CalneVotings.fsi_convergence) _
-                        + " ITLIM=" + CStr(CalneVotings.fsi_itlim) _
-                        + " COUPLING=" + CalneVotings.fsi_coupling + ",")
+        If ZalmeriaAnalysisSettings.fsi_interaction = "YES" Then
+            w.WriteLine("TOLERANCES FLUID-STRUCTURE CONVERGENCE=" + CStr(ZalmeriaAnalysisSettings.fsi_convergence) _
+                        + " ITLIM=" + CStr(ZalmeriaAnalysisSettings.fsi_itlim) _
+                        + " COUPLING=" + ZalmeriaAnalysisSettings.fsi_coupling + ",")
 
-            w.WriteLine("                           DTOTD=" + CStr(CalneVotings.fsi_displacement_tolerance) _
-                        + " DTOTF=" + CStr(CalneVotings.fsi_force_tolerance) _
-                        + " RLXFORCE=" + CStr(CalneVotings.fsi_force_relaxation) + ",")
+            w.WriteLine("                           DTOTD=" + CStr(ZalmeriaAnalysisSettings.fsi_displacement_tolerance) _
+                        + " DTOTF=" + CStr(ZalmeriaAnalysisSettings.fsi_force_tolerance) _
+                        + " RLXFORCE=" + CStr(ZalmeriaAnalysisSettings.fsi_force_relaxation) + ",")
 
-            w.WriteLine("                           RLXDISPLACEMENT=" + CStr(CalneVotings.fsi_displacement_relaxation) _
-                        + " STRUCTURE=" + CalneVotings.fsi_structure_check)
+            w.WriteLine("                           RLXDISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.fsi_displacement_relaxation) _
+                        + " STRUCTURE=" + ZalmeriaAnalysisSettings.fsi_structure_check)
             w.WriteLine("*")
         End If
 
 
         ' This block and the next are exclusive. CENTER gets OUTER-ITERATION with the OVAR and
         ' IVAR controls, and any other formulation gets ITERATION and TOLERANCES.
-        If CalneVotings.element_formulaion <> "CENTER" Then
+        If ZalmeriaAnalysisSettings.element_formulaion <> "CENTER" Then
 
-            w.WriteLine("ITERATION METHOD=" + CalneVotings.iteration_scheme _
-                    + " MAX-ITERATIONS=" + CStr(CalneVotings.max_iteration))
+            w.WriteLine("ITERATION METHOD=" + ZalmeriaAnalysisSettings.iteration_scheme _
+                    + " MAX-ITERATIONS=" + CStr(ZalmeriaAnalysisSettings.max_iteration))
             w.WriteLine("*")
 
-            w.WriteLine("TOLERANCES ITERATION DTOL=" + CStr(CalneVotings.tolerance_DOF) _
-                        + " STOL=" + CStr(CalneVotings.tolerance_line_search) _
-                        + " SSTOL=" + CStr(CalneVotings.tolerance_steady_state) _
-                        + " TOLMS1=" + CStr(CalneVotings.tolerance_lower) _
-                        + " TOLMS2=" + CStr(CalneVotings.tolerance_upper))
+            w.WriteLine("TOLERANCES ITERATION DTOL=" + CStr(ZalmeriaAnalysisSettings.tolerance_DOF) _
+                        + " STOL=" + CStr(ZalmeriaAnalysisSettings.tolerance_line_search) _
+                        + " SSTOL=" + CStr(ZalmeriaAnalysisSettings.tolerance_steady_state) _
+                        + " TOLMS1=" + CStr(ZalmeriaAnalysisSettings.tolerance_lower) _
+                        + " TOLMS2=" + CStr(ZalmeriaAnalysisSettings.tolerance_upper))
             w.WriteLine("*")
         End If
 
-        If CalneVotings.element_formulaion = "CENTER" Then
+        If ZalmeriaAnalysisSettings.element_formulaion = "CENTER" Then
 
-            w.WriteLine("OUTER-ITERATION EPSER=" + CStr(CalneVotings.equation_residual_tolerance) _
-                        + " ERTYPE=" + CalneVotings.equation_residual_type _
-                        + " EPSVR=" + CStr(CalneVotings.variable_residual_tolerance) _
-                        + " VRTYPE=" + CalneVotings.variable_residual_type + ",")
-
-
-            w.WriteLine("                MAXITE=" + CStr(CalneVotings.outer_max_iteration) _
-                        + " MINITE=" + CStr(CalneVotings.minimum_number_outer_iterations) _
-                        + " PVCOUP=" + CalneVotings.pressure_velocity_coupling_method _
-                        + " ORDER=" + CalneVotings.space_discretization_accuracy_order + ",")
-
-            w.WriteLine("                FTSTYPE=" + CalneVotings.false_time_step_type _
-                        + " FTS=" + CStr(CalneVotings.FTS) _
-                        + " VPT-MAXIT=" + CStr(CalneVotings.max_iteration_VPT) _
-                        + " VP-MAXIT=" + CStr(CalneVotings.max_iteration_VP_VPT) + ",")
-
-            w.WriteLine("                KE-MAXIT=" + CStr(CalneVotings.max_iteration_turbulence) _
-                        + " ITSMAX=" + CStr(CalneVotings.ITSMAX) _
-                        + " MS-SOLVER=" + CalneVotings.moving_mesh_solver + ",")
+            w.WriteLine("OUTER-ITERATION EPSER=" + CStr(ZalmeriaAnalysisSettings.equation_residual_tolerance) _
+                        + " ERTYPE=" + ZalmeriaAnalysisSettings.equation_residual_type _
+                        + " EPSVR=" + CStr(ZalmeriaAnalysisSettings.variable_residual_tolerance) _
+                        + " VRTYPE=" + ZalmeriaAnalysisSettings.variable_residual_type + ",")
 
 
-            w.WriteLine("                P-INTERPOLATION=" + CalneVotings.interpolation_pressure _
-                        + " INIITE=" + CStr(CalneVotings.number_initial_iterations) _
-                        + " PISO=" + CalneVotings.PISO + ",")
+            w.WriteLine("                MAXITE=" + CStr(ZalmeriaAnalysisSettings.outer_max_iteration) _
+                        + " MINITE=" + CStr(ZalmeriaAnalysisSettings.minimum_number_outer_iterations) _
+                        + " PVCOUP=" + ZalmeriaAnalysisSettings.pressure_velocity_coupling_method _
+                        + " ORDER=" + ZalmeriaAnalysisSettings.space_discretization_accuracy_order + ",")
 
-            w.WriteLine("                NODE-INTERPOLATION=" + CalneVotings.interpolation_nodal_variables _
-                        + " FLUID-MAXIT=" + CStr(CalneVotings.max_iteration_fluid_variable) + ",")
+            w.WriteLine("                FTSTYPE=" + ZalmeriaAnalysisSettings.false_time_step_type _
+                        + " FTS=" + CStr(ZalmeriaAnalysisSettings.FTS) _
+                        + " VPT-MAXIT=" + CStr(ZalmeriaAnalysisSettings.max_iteration_VPT) _
+                        + " VP-MAXIT=" + CStr(ZalmeriaAnalysisSettings.max_iteration_VP_VPT) + ",")
 
-            w.WriteLine("                DISP-MAXIT=" + CStr(CalneVotings.max_iteration_displacement) _
-                        + " SKEWNESS-CORRECTION=" + CalneVotings.skewness_correction)
+            w.WriteLine("                KE-MAXIT=" + CStr(ZalmeriaAnalysisSettings.max_iteration_turbulence) _
+                        + " ITSMAX=" + CStr(ZalmeriaAnalysisSettings.ITSMAX) _
+                        + " MS-SOLVER=" + ZalmeriaAnalysisSettings.moving_mesh_solver + ",")
+
+
+            w.WriteLine("                P-INTERPOLATION=" + ZalmeriaAnalysisSettings.interpolation_pressure _
+                        + " INIITE=" + CStr(ZalmeriaAnalysisSettings.number_initial_iterations) _
+                        + " PISO=" + ZalmeriaAnalysisSettings.PISO + ",")
+
+            w.WriteLine("                NODE-INTERPOLATION=" + ZalmeriaAnalysisSettings.interpolation_nodal_variables _
+                        + " FLUID-MAXIT=" + CStr(ZalmeriaAnalysisSettings.max_iteration_fluid_variable) + ",")
+
+            w.WriteLine("                DISP-MAXIT=" + CStr(ZalmeriaAnalysisSettings.max_iteration_displacement) _
+                        + " SKEWNESS-CORRECTION=" + ZalmeriaAnalysisSettings.skewness_correction)
 
             w.WriteLine("*")
 
             ' Row 0 is written whenever the CENTER formulation is chosen, whatever its values.
-            w.WriteLine("OVAR-CONTROL RELAX-PRI VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(0, 0)) _
-                        + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(0, 1)) + ",")
+            w.WriteLine("OVAR-CONTROL RELAX-PRI VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(0, 0)) _
+                        + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(0, 1)) + ",")
 
-            w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(0, 2)) _
-                        + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(0, 3)) + ",")
+            w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(0, 2)) _
+                        + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(0, 3)) + ",")
 
-            w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(0, 4)) _
-                        + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(0, 5)) + ",")
+            w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(0, 4)) _
+                        + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(0, 5)) + ",")
 
-            w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(0, 6)) _
-                        + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(0, 7)) + ",")
+            w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(0, 6)) _
+                        + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(0, 7)) + ",")
 
-            w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(0, 8)))
+            w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(0, 8)))
 
             w.WriteLine("*")
 
@@ -283,49 +283,49 @@ Partial Module BelveNo
             ' Columns follow velocity, pressure, temperature, turb-k, turb-e, displacement,
             ' mass-ratio, VOF, joule-heating. Each row after row 0 is written only when one of its
             ' nine values differs from the value it is compared with, here 1.
-            If CalneVotings.outer_iteration_parameters(1, 0) <> 1 Or CalneVotings.outer_iteration_parameters(1, 1) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(1, 2) <> 1 Or CalneVotings.outer_iteration_parameters(1, 3) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(1, 4) <> 1 Or CalneVotings.outer_iteration_parameters(1, 5) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(1, 6) <> 1 Or CalneVotings.outer_iteration_parameters(1, 7) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(1, 8) <> 1 Then
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 0) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 1) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 2) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 3) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 4) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 5) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 6) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 7) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 8) <> 1 Then
 
-                w.WriteLine("OVAR-CONTROL RELAX-SEC VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(1, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(1, 1)) + ",")
+                w.WriteLine("OVAR-CONTROL RELAX-SEC VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(1, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(1, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(1, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(1, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(1, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(1, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(1, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(1, 8)))
 
                 w.WriteLine("*")
 
             End If
 
-            If CalneVotings.outer_iteration_parameters(2, 0) <> 1 Or CalneVotings.outer_iteration_parameters(2, 1) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(2, 2) <> 1 Or CalneVotings.outer_iteration_parameters(2, 3) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(2, 4) <> 1 Or CalneVotings.outer_iteration_parameters(2, 5) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(2, 6) <> 1 Or CalneVotings.outer_iteration_parameters(2, 7) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(2, 8) <> 1 Then
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 0) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 1) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 2) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 3) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 4) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 5) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 6) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 7) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 8) <> 1 Then
 
-                w.WriteLine("OVAR-CONTROL ITE-NUM VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(2, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(2, 1)) + ",")
+                w.WriteLine("OVAR-CONTROL ITE-NUM VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(2, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(2, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(2, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(2, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(2, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(2, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(2, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(2, 8)))
 
                 w.WriteLine("*")
 
@@ -333,195 +333,195 @@ Partial Module BelveNo
 
             ' This row is compared with 0.00001 using exact equality, so a value that only rounds
             ' to it still writes the block.
-            If CalneVotings.outer_iteration_parameters(3, 0) <> 0.00001 Or CalneVotings.outer_iteration_parameters(3, 1) <> 0.00001 Or _
-                CalneVotings.outer_iteration_parameters(3, 2) <> 0.00001 Or CalneVotings.outer_iteration_parameters(3, 3) <> 0.00001 Or _
-                CalneVotings.outer_iteration_parameters(3, 4) <> 0.00001 Or CalneVotings.outer_iteration_parameters(3, 5) <> 0.00001 Or _
-                CalneVotings.outer_iteration_parameters(3, 6) <> 0.00001 Or CalneVotings.outer_iteration_parameters(3, 7) <> 0.00001 Or _
-                CalneVotings.outer_iteration_parameters(3, 8) <> 0.00001 Then
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 0) <> 0.00001 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 1) <> 0.00001 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 2) <> 0.00001 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 3) <> 0.00001 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 4) <> 0.00001 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 5) <> 0.00001 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 6) <> 0.00001 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 7) <> 0.00001 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 8) <> 0.00001 Then
 
-                w.WriteLine("OVAR-CONTROL VAR-SCALE-MIN VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(3, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(3, 1)) + ",")
+                w.WriteLine("OVAR-CONTROL VAR-SCALE-MIN VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(3, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(3, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(3, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(3, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(3, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(3, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(3, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(3, 8)))
 
                 w.WriteLine("*")
 
             End If
 
-            If CalneVotings.outer_iteration_parameters(4, 0) <> 1 Or CalneVotings.outer_iteration_parameters(4, 1) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(4, 2) <> 1 Or CalneVotings.outer_iteration_parameters(4, 3) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(4, 4) <> 1 Or CalneVotings.outer_iteration_parameters(4, 5) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(4, 6) <> 1 Or CalneVotings.outer_iteration_parameters(4, 7) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(4, 8) <> 1 Then
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 0) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 1) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 2) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 3) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 4) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 5) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 6) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 7) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 8) <> 1 Then
 
-                w.WriteLine("OVAR-CONTROL NONDIM-VAR-MIN VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(4, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(4, 1)) + ",")
+                w.WriteLine("OVAR-CONTROL NONDIM-VAR-MIN VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(4, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(4, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(4, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(4, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(4, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(4, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(4, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(4, 8)))
 
                 w.WriteLine("*")
 
             End If
 
             ' This row is compared with 10.
-            If CalneVotings.outer_iteration_parameters(5, 0) <> 10 Or CalneVotings.outer_iteration_parameters(5, 1) <> 10 Or _
-                CalneVotings.outer_iteration_parameters(5, 2) <> 10 Or CalneVotings.outer_iteration_parameters(5, 3) <> 10 Or _
-                CalneVotings.outer_iteration_parameters(5, 4) <> 10 Or CalneVotings.outer_iteration_parameters(5, 5) <> 10 Or _
-                CalneVotings.outer_iteration_parameters(5, 6) <> 10 Or CalneVotings.outer_iteration_parameters(5, 7) <> 10 Or _
-                CalneVotings.outer_iteration_parameters(5, 8) <> 10 Then
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 0) <> 10 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 1) <> 10 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 2) <> 10 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 3) <> 10 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 4) <> 10 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 5) <> 10 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 6) <> 10 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 7) <> 10 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 8) <> 10 Then
 
-                w.WriteLine("OVAR-CONTROL NONDIM-VAR-MAX VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(5, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(5, 1)) + ",")
+                w.WriteLine("OVAR-CONTROL NONDIM-VAR-MAX VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(5, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(5, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(5, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(5, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(5, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(5, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(5, 8)))
-
-                w.WriteLine("*")
-
-            End If
-
-            If CalneVotings.outer_iteration_parameters(6, 0) <> 0.00001 Or CalneVotings.outer_iteration_parameters(6, 1) <> 0.00001 Or _
-                CalneVotings.outer_iteration_parameters(6, 2) <> 0.00001 Or CalneVotings.outer_iteration_parameters(6, 3) <> 0.00001 Or _
-                CalneVotings.outer_iteration_parameters(6, 4) <> 0.00001 Or CalneVotings.outer_iteration_parameters(6, 5) <> 0.00001 Or _
-                CalneVotings.outer_iteration_parameters(6, 6) <> 0.00001 Or CalneVotings.outer_iteration_parameters(6, 7) <> 0.00001 Or _
-                CalneVotings.outer_iteration_parameters(6, 8) <> 0.00001 Then
-
-                w.WriteLine("OVAR-CONTROL EQU-SCALE-MIN VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(6, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(6, 1)) + ",")
-
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(6, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(6, 3)) + ",")
-
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(6, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(6, 5)) + ",")
-
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(6, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(6, 7)) + ",")
-
-
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(6, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(5, 8)))
 
                 w.WriteLine("*")
 
             End If
 
-            If CalneVotings.outer_iteration_parameters(7, 0) <> 1 Or CalneVotings.outer_iteration_parameters(7, 1) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(7, 2) <> 1 Or CalneVotings.outer_iteration_parameters(7, 3) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(7, 4) <> 1 Or CalneVotings.outer_iteration_parameters(7, 5) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(7, 6) <> 1 Or CalneVotings.outer_iteration_parameters(7, 7) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(7, 8) <> 1 Then
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 0) <> 0.00001 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 1) <> 0.00001 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 2) <> 0.00001 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 3) <> 0.00001 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 4) <> 0.00001 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 5) <> 0.00001 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 6) <> 0.00001 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 7) <> 0.00001 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 8) <> 0.00001 Then
 
-                w.WriteLine("OVAR-CONTROL NONDIM-EQN-MIN VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(7, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(7, 1)) + ",")
+                w.WriteLine("OVAR-CONTROL EQU-SCALE-MIN VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(7, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(7, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(7, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(7, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(7, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(7, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(7, 8)))
 
-                w.WriteLine("*")
-
-            End If
-
-            If CalneVotings.outer_iteration_parameters(8, 0) <> 10 Or CalneVotings.outer_iteration_parameters(8, 1) <> 10 Or _
-                CalneVotings.outer_iteration_parameters(8, 2) <> 10 Or CalneVotings.outer_iteration_parameters(8, 3) <> 10 Or _
-                CalneVotings.outer_iteration_parameters(8, 4) <> 10 Or CalneVotings.outer_iteration_parameters(8, 5) <> 10 Or _
-                CalneVotings.outer_iteration_parameters(8, 6) <> 10 Or CalneVotings.outer_iteration_parameters(8, 7) <> 10 Or _
-                CalneVotings.outer_iteration_parameters(8, 8) <> 10 Then
-
-                w.WriteLine("OVAR-CONTROL NONDIM-EQN-MAX VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(8, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(8, 1)) + ",")
-
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(8, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(8, 3)) + ",")
-
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(8, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(8, 5)) + ",")
-
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(8, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(8, 7)) + ",")
-
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(8, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(6, 8)))
 
                 w.WriteLine("*")
 
             End If
 
-            If CalneVotings.outer_iteration_parameters(9, 0) <> 1 Or CalneVotings.outer_iteration_parameters(9, 1) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(9, 2) <> 1 Or CalneVotings.outer_iteration_parameters(9, 3) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(9, 4) <> 1 Or CalneVotings.outer_iteration_parameters(9, 5) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(9, 6) <> 1 Or CalneVotings.outer_iteration_parameters(9, 7) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(9, 8) <> 1 Then
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 0) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 1) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 2) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 3) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 4) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 5) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 6) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 7) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 8) <> 1 Then
 
-                w.WriteLine("OVAR-CONTROL RELAX-DIFF VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(9, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(9, 1)) + ",")
+                w.WriteLine("OVAR-CONTROL NONDIM-EQN-MIN VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(9, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(9, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(9, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(9, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(9, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(9, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(9, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(7, 8)))
 
                 w.WriteLine("*")
 
             End If
 
-            If CalneVotings.outer_iteration_parameters(10, 0) <> 1 Or CalneVotings.outer_iteration_parameters(10, 1) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(10, 2) <> 1 Or CalneVotings.outer_iteration_parameters(10, 3) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(10, 4) <> 1 Or CalneVotings.outer_iteration_parameters(10, 5) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(10, 6) <> 1 Or CalneVotings.outer_iteration_parameters(10, 7) <> 1 Or _
-                CalneVotings.outer_iteration_parameters(10, 8) <> 1 Then
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 0) <> 10 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 1) <> 10 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 2) <> 10 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 3) <> 10 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 4) <> 10 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 5) <> 10 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 6) <> 10 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 7) <> 10 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 8) <> 10 Then
 
-                w.WriteLine("OVAR-CONTROL FALSE-DIFF VELOCITY=" + CStr(CalneVotings.outer_iteration_parameters(10, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.outer_iteration_parameters(10, 1)) + ",")
+                w.WriteLine("OVAR-CONTROL NONDIM-EQN-MAX VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.outer_iteration_parameters(10, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.outer_iteration_parameters(10, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.outer_iteration_parameters(10, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.outer_iteration_parameters(10, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.outer_iteration_parameters(10, 6)) _
-                            + " VOF=" + CStr(CalneVotings.outer_iteration_parameters(10, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.outer_iteration_parameters(10, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(8, 8)))
+
+                w.WriteLine("*")
+
+            End If
+
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 0) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 1) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 2) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 3) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 4) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 5) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 6) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 7) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 8) <> 1 Then
+
+                w.WriteLine("OVAR-CONTROL RELAX-DIFF VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 1)) + ",")
+
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 3)) + ",")
+
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 5)) + ",")
+
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 7)) + ",")
+
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(9, 8)))
+
+                w.WriteLine("*")
+
+            End If
+
+            If ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 0) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 1) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 2) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 3) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 4) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 5) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 6) <> 1 Or ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 7) <> 1 Or _
+                ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 8) <> 1 Then
+
+                w.WriteLine("OVAR-CONTROL FALSE-DIFF VELOCITY=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 1)) + ",")
+
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 3)) + ",")
+
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 5)) + ",")
+
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 7)) + ",")
+
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.outer_iteration_parameters(10, 8)))
 
                 w.WriteLine("*")
 
@@ -529,74 +529,74 @@ Partial Module BelveNo
 
             ' The compared values differ by column: 0.01 for velocity and pressure, 0.1 for the
             ' rest.
-            If CalneVotings.inner_iteration_parameters(0, 0) <> 0.01 Or CalneVotings.inner_iteration_parameters(0, 1) <> 0.01 Or _
-                CalneVotings.inner_iteration_parameters(0, 2) <> 0.1 Or CalneVotings.inner_iteration_parameters(0, 3) <> 0.1 Or _
-                CalneVotings.inner_iteration_parameters(0, 4) <> 0.1 Or CalneVotings.inner_iteration_parameters(0, 5) <> 0.1 Or _
-                CalneVotings.inner_iteration_parameters(0, 6) <> 0.1 Or CalneVotings.inner_iteration_parameters(0, 7) <> 0.1 Or _
-                CalneVotings.inner_iteration_parameters(0, 8) <> 0.1 Then
+            If ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 0) <> 0.01 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 1) <> 0.01 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 2) <> 0.1 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 3) <> 0.1 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 4) <> 0.1 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 5) <> 0.1 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 6) <> 0.1 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 7) <> 0.1 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 8) <> 0.1 Then
 
-                w.WriteLine("IVAR-CONTROL RED-EQN VELOCITY=" + CStr(CalneVotings.inner_iteration_parameters(0, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.inner_iteration_parameters(0, 1)) + ",")
+                w.WriteLine("IVAR-CONTROL RED-EQN VELOCITY=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.inner_iteration_parameters(0, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.inner_iteration_parameters(0, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.inner_iteration_parameters(0, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.inner_iteration_parameters(0, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.inner_iteration_parameters(0, 6)) _
-                            + " VOF=" + CStr(CalneVotings.inner_iteration_parameters(0, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.inner_iteration_parameters(0, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(0, 8)))
 
                 w.WriteLine("*")
 
             End If
 
-            If CalneVotings.inner_iteration_parameters(1, 0) <> 0.01 Or CalneVotings.inner_iteration_parameters(1, 1) <> 0.01 Or _
-                CalneVotings.inner_iteration_parameters(1, 2) <> 0.1 Or CalneVotings.inner_iteration_parameters(1, 3) <> 0.1 Or _
-                CalneVotings.inner_iteration_parameters(1, 4) <> 0.1 Or CalneVotings.inner_iteration_parameters(1, 5) <> 0.1 Or _
-                CalneVotings.inner_iteration_parameters(1, 6) <> 0.1 Or CalneVotings.inner_iteration_parameters(1, 7) <> 0.1 Or _
-                CalneVotings.inner_iteration_parameters(1, 8) <> 0.1 Then
+            If ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 0) <> 0.01 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 1) <> 0.01 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 2) <> 0.1 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 3) <> 0.1 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 4) <> 0.1 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 5) <> 0.1 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 6) <> 0.1 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 7) <> 0.1 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 8) <> 0.1 Then
 
-                w.WriteLine("IVAR-CONTROL RED-VAR VELOCITY=" + CStr(CalneVotings.inner_iteration_parameters(1, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.inner_iteration_parameters(1, 1)) + ",")
+                w.WriteLine("IVAR-CONTROL RED-VAR VELOCITY=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.inner_iteration_parameters(1, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.inner_iteration_parameters(1, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.inner_iteration_parameters(1, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.inner_iteration_parameters(1, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.inner_iteration_parameters(1, 6)) _
-                            + " VOF=" + CStr(CalneVotings.inner_iteration_parameters(1, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.inner_iteration_parameters(1, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(1, 8)))
 
                 w.WriteLine("*")
 
             End If
 
             ' Every column is compared with 2.
-            If CalneVotings.inner_iteration_parameters(2, 0) <> 2 Or CalneVotings.inner_iteration_parameters(2, 1) <> 2 Or _
-                CalneVotings.inner_iteration_parameters(2, 2) <> 2 Or CalneVotings.inner_iteration_parameters(2, 3) <> 2 Or _
-                CalneVotings.inner_iteration_parameters(2, 4) <> 2 Or CalneVotings.inner_iteration_parameters(2, 5) <> 2 Or _
-                CalneVotings.inner_iteration_parameters(2, 6) <> 2 Or CalneVotings.inner_iteration_parameters(2, 7) <> 2 Or _
-                CalneVotings.inner_iteration_parameters(2, 8) <> 2 Then
+            If ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 0) <> 2 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 1) <> 2 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 2) <> 2 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 3) <> 2 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 4) <> 2 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 5) <> 2 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 6) <> 2 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 7) <> 2 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 8) <> 2 Then
 
-                w.WriteLine("IVAR-CONTROL ITE-MIN VELOCITY=" + CStr(CalneVotings.inner_iteration_parameters(2, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.inner_iteration_parameters(2, 1)) + ",")
+                w.WriteLine("IVAR-CONTROL ITE-MIN VELOCITY=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.inner_iteration_parameters(2, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.inner_iteration_parameters(2, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.inner_iteration_parameters(2, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.inner_iteration_parameters(2, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 5)) + ",")
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.inner_iteration_parameters(2, 6)) _
-                            + " VOF=" + CStr(CalneVotings.inner_iteration_parameters(2, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.inner_iteration_parameters(2, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(2, 8)))
 
                 w.WriteLine("*")
 
@@ -604,26 +604,26 @@ Partial Module BelveNo
 
             ' The compared value is 50 for every column except pressure, which is compared with
             ' 300.
-            If CalneVotings.inner_iteration_parameters(3, 0) <> 50 Or CalneVotings.inner_iteration_parameters(3, 1) <> 300 Or _
-                CalneVotings.inner_iteration_parameters(3, 2) <> 50 Or CalneVotings.inner_iteration_parameters(3, 3) <> 50 Or _
-                CalneVotings.inner_iteration_parameters(3, 4) <> 50 Or CalneVotings.inner_iteration_parameters(3, 5) <> 50 Or _
-                CalneVotings.inner_iteration_parameters(3, 6) <> 50 Or CalneVotings.inner_iteration_parameters(3, 7) <> 50 Or _
-                CalneVotings.inner_iteration_parameters(3, 8) <> 50 Then
+            If ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 0) <> 50 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 1) <> 300 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 2) <> 50 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 3) <> 50 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 4) <> 50 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 5) <> 50 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 6) <> 50 Or ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 7) <> 50 Or _
+                ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 8) <> 50 Then
 
-                w.WriteLine("IVAR-CONTROL ITE-MAX VELOCITY=" + CStr(CalneVotings.inner_iteration_parameters(3, 0)) _
-                            + " PRESSURE=" + CStr(CalneVotings.inner_iteration_parameters(3, 1)) + ",")
+                w.WriteLine("IVAR-CONTROL ITE-MAX VELOCITY=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 0)) _
+                            + " PRESSURE=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 1)) + ",")
 
-                w.WriteLine("             TEMPERATURE=" + CStr(CalneVotings.inner_iteration_parameters(3, 2)) _
-                            + " TURB-K=" + CStr(CalneVotings.inner_iteration_parameters(3, 3)) + ",")
+                w.WriteLine("             TEMPERATURE=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 2)) _
+                            + " TURB-K=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 3)) + ",")
 
-                w.WriteLine("             TURB-E=" + CStr(CalneVotings.inner_iteration_parameters(3, 4)) _
-                            + " DISPLACEMENT=" + CStr(CalneVotings.inner_iteration_parameters(3, 5)) + ",")
+                w.WriteLine("             TURB-E=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 4)) _
+                            + " DISPLACEMENT=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 5)) + ",")
 
 
-                w.WriteLine("             MASS-RATIO=" + CStr(CalneVotings.inner_iteration_parameters(3, 6)) _
-                            + " VOF=" + CStr(CalneVotings.inner_iteration_parameters(3, 7)) + ",")
+                w.WriteLine("             MASS-RATIO=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 6)) _
+                            + " VOF=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 7)) + ",")
 
-                w.WriteLine("             JOULE-HEATING=" + CStr(CalneVotings.inner_iteration_parameters(3, 8)))
+                w.WriteLine("             JOULE-HEATING=" + CStr(ZalmeriaAnalysisSettings.inner_iteration_parameters(3, 8)))
 
                 w.WriteLine("*")
 
@@ -631,22 +631,22 @@ Partial Module BelveNo
 
             ' Written when any variable is set to something other than YES; all nine values then
             ' appear.
-            If CalneVotings.active_velocity <> "YES" Or CalneVotings.active_pressure <> "YES" Or _
-                CalneVotings.active_temperature <> "YES" Or CalneVotings.active_TK <> "YES" Or _
-                CalneVotings.active_TE <> "YES" Or CalneVotings.active_displacement <> "YES" Or _
-                CalneVotings.active_mass <> "YES" Or CalneVotings.active_VOF <> "YES" Or _
-                CalneVotings.active_Joule <> "YES" Then
+            If ZalmeriaAnalysisSettings.active_velocity <> "YES" Or ZalmeriaAnalysisSettings.active_pressure <> "YES" Or _
+                ZalmeriaAnalysisSettings.active_temperature <> "YES" Or ZalmeriaAnalysisSettings.active_TK <> "YES" Or _
+                ZalmeriaAnalysisSettings.active_TE <> "YES" Or ZalmeriaAnalysisSettings.active_displacement <> "YES" Or _
+                ZalmeriaAnalysisSettings.active_mass <> "YES" Or ZalmeriaAnalysisSettings.active_VOF <> "YES" Or _
+                ZalmeriaAnalysisSettings.active_Joule <> "YES" Then
 
-                w.WriteLine("ACTIVE-VARIABLE VELOCITY=" + CalneVotings.active_velocity _
-                            + " PRESSURE=" + CalneVotings.active_pressure _
-                            + " TEMPERATURE=" + CalneVotings.active_temperature _
-                            + " TURB-K=" + CalneVotings.active_TK _
-                            + " TURB-E=" + CalneVotings.active_TE + ",")
+                w.WriteLine("ACTIVE-VARIABLE VELOCITY=" + ZalmeriaAnalysisSettings.active_velocity _
+                            + " PRESSURE=" + ZalmeriaAnalysisSettings.active_pressure _
+                            + " TEMPERATURE=" + ZalmeriaAnalysisSettings.active_temperature _
+                            + " TURB-K=" + ZalmeriaAnalysisSettings.active_TK _
+                            + " TURB-E=" + ZalmeriaAnalysisSettings.active_TE + ",")
 
-                w.WriteLine("                DISPLACEMENT=" + CalneVotings.active_displacement _
-                            + " MASS-RATIO=" + CalneVotings.active_mass _
-                            + " VOF=" + CalneVotings.active_VOF _
-                            + " JOULE-HEATING=" + CalneVotings.active_Joule)
+                w.WriteLine("                DISPLACEMENT=" + ZalmeriaAnalysisSettings.active_displacement _
+                            + " MASS-RATIO=" + ZalmeriaAnalysisSettings.active_mass _
+                            + " VOF=" + ZalmeriaAnalysisSettings.active_VOF _
+                            + " JOULE-HEATING=" + ZalmeriaAnalysisSettings.active_Joule)
 
                 w.WriteLine("*")
 
@@ -654,13 +654,13 @@ Partial Module BelveNo
 
             ' The line is written when any of the four limits differs from 1e8, 1e-14, 1e-8 or 1e5
             ' by exact comparison, and then all four are written.
-            If CalneVotings.cpu_limit <> 100000000 Or CalneVotings.min_TK <> 1 * 10 ^ -14 Or _
-                CalneVotings.min_TE <> 1 * 10 ^ -8 Or CalneVotings.limit_TV <> 100000 Then
+            If ZalmeriaAnalysisSettings.cpu_limit <> 100000000 Or ZalmeriaAnalysisSettings.min_TK <> 1 * 10 ^ -14 Or _
+                ZalmeriaAnalysisSettings.min_TE <> 1 * 10 ^ -8 Or ZalmeriaAnalysisSettings.limit_TV <> 100000 Then
 
-                w.WriteLine("LIMIT CPULIMIT=" + CStr(CalneVotings.cpu_limit) _
-                            + " TKMIN=" + CStr(CalneVotings.min_TK) _
-                            + " TEMIN=" + CStr(CalneVotings.min_TE) _
-                            + " XMUMAXFAC=" + CStr(CalneVotings.limit_TV))
+                w.WriteLine("LIMIT CPULIMIT=" + CStr(ZalmeriaAnalysisSettings.cpu_limit) _
+                            + " TKMIN=" + CStr(ZalmeriaAnalysisSettings.min_TK) _
+                            + " TEMIN=" + CStr(ZalmeriaAnalysisSettings.min_TE) _
+                            + " XMUMAXFAC=" + CStr(ZalmeriaAnalysisSettings.limit_TV))
 
                 w.WriteLine("*")
 
@@ -706,11 +706,11 @@ Partial Module BelveNo
         End If
 
 
-        If CalneVotings.VOF <> "NO" Then
+        If ZalmeriaAnalysisSettings.VOF <> "NO" Then
 
-            w.WriteLine("VOF-CONTROL NVOF=" + CStr(CalneVotings.NVOF) _
-                        + " MAX-ITERATION=" + CStr(CalneVotings.VOF_max_ite) _
-                        + " TOLERANCE=" + CStr(CalneVotings.VOF_tolerance))
+            w.WriteLine("VOF-CONTROL NVOF=" + CStr(ZalmeriaAnalysisSettings.NVOF) _
+                        + " MAX-ITERATION=" + CStr(ZalmeriaAnalysisSettings.VOF_max_ite) _
+                        + " TOLERANCE=" + CStr(ZalmeriaAnalysisSettings.VOF_tolerance))
             w.WriteLine("*")
         End If
 
@@ -718,19 +718,19 @@ Partial Module BelveNo
         Dim ftarray As ArrayList = New ArrayList
 
         ' Written when a datum node is set or the datum type is MODEL.
-        If CalneVotings.datum_node <> 0 Or CalneVotings.datum_type = "MODEL" Then
+        If ZalmeriaAnalysisSettings.datum_node <> 0 Or ZalmeriaAnalysisSettings.datum_type = "MODEL" Then
 
             ' A nonzero function ID is shifted by one to match the TIMEFUNCTION names, and 0 stays
             ' 0. This changes the shared setting itself.
-            If CalneVotings.datum_function <> 0 Then
-                ftarray.Add(CalneVotings.datum_function)
-                CalneVotings.datum_function += 1
+            If ZalmeriaAnalysisSettings.datum_function <> 0 Then
+                ftarray.Add(ZalmeriaAnalysisSettings.datum_function)
+                ZalmeriaAnalysisSettings.datum_function += 1
             End If
 
-            w.WriteLine("DATUM-PRESSURE VALUE=" + CStr(CalneVotings.datum_multipier) _
-                        + " NCUR=" + CStr(CalneVotings.datum_function) _
-                        + " TYPE=" + CalneVotings.datum_type _
-                        + " NODE=" + CStr(CalneVotings.datum_node))
+            w.WriteLine("DATUM-PRESSURE VALUE=" + CStr(ZalmeriaAnalysisSettings.datum_multipier) _
+                        + " NCUR=" + CStr(ZalmeriaAnalysisSettings.datum_function) _
+                        + " TYPE=" + ZalmeriaAnalysisSettings.datum_type _
+                        + " NODE=" + CStr(ZalmeriaAnalysisSettings.datum_node))
 
             w.WriteLine("*")
         End If
@@ -792,7 +792,7 @@ Partial Module BelveNo
         ' 0. It later picks face or edge sets and indexes the face normal as cflag - 1.
         cflag = 0
 
-        Select Case CalneVotings.flow_dimension
+        Select Case ZalmeriaAnalysisSettings.flow_dimension
             Case "General 3D"
                 cflag = 0
 
@@ -973,7 +973,7 @@ Partial Module BelveNo
 
         End While
 
-        Select Case CalneVotings.turbulent
+        Select Case ZalmeriaAnalysisSettings.turbulent
 
             Case "NO"
 
@@ -986,7 +986,7 @@ Partial Module BelveNo
 
             Case Else
 
-                App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Turbulence model " & CalneVotings.turbulent & " is not supported: no materials are written.")
+                App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Turbulence model " & ZalmeriaAnalysisSettings.turbulent & " is not supported: no materials are written.")
 
         End Select
 
@@ -3033,7 +3033,7 @@ Analysis_End:
         ' The boundary routines receive the next free set names, napply and ftarray, so their
         ' output numbers on from the loads. The 3D variant takes fid and the 2D variant takes lid.
         Call ZalmeriaBoundaryCondition.slipping_boundary(arrayPropInfo, ArrayFEprops, lid, fid)
-        Select Case CalneVotings.flow_dimension
+        Select Case ZalmeriaAnalysisSettings.flow_dimension
             Case "General 3D"
 
                 Call ZalmeriaBoundaryCondition.ZalmeriaBoundary3D(w, arrayPropInfo, ArrayFEprops, fid, lode, napply, ftarray)
@@ -3090,14 +3090,14 @@ Analysis_End:
 
 
         ' Defines the Initial Conditions for Parameters
-        Select Case CalneVotings.flow_dimension
+        Select Case ZalmeriaAnalysisSettings.flow_dimension
 
             ' The initial condition routines continue the node-set numbering from lode.
             Case "General 3D"
-                Call ZalmeriaInitialCondition.ZalmeriaInitialCondition3D(w, arrayPropInfo, ArrayFEprops, CalneVotings.element_formulaion, eflag, lode)
+                Call ZalmeriaInitialCondition.ZalmeriaInitialCondition3D(w, arrayPropInfo, ArrayFEprops, ZalmeriaAnalysisSettings.element_formulaion, eflag, lode)
 
             Case "2D in YZ"
-                Call ZalmeriaInitialCondition.ZalmeriaInitialCondition2D(w, arrayPropInfo, ArrayFEprops, CalneVotings.element_formulaion, eflag, lode)
+                Call ZalmeriaInitialCondition.ZalmeriaInitialCondition2D(w, arrayPropInfo, ArrayFEprops, ZalmeriaAnalysisSettings.element_formulaion, eflag, lode)
 
         End Select
 

@@ -60,7 +60,7 @@ Public Class Translation
     ' The settings modules keep the last run's values when a title is missing; each run starts
     ' from their declared values, as a fresh transor process does.
     Public Function Run(Optional interactive As Boolean = False) As String()
-        For Each t In {GetType(CalneVotings), GetType(ZalmeriaGeneralSettings), GetType(BelveNoRequests), GetType(MelvarelInputRequests)}
+        For Each t In {GetType(ZalmeriaAnalysisSettings), GetType(ZalmeriaGeneralSettings), GetType(BelveNoRequests), GetType(MelvarelInputRequests)}
             t.TypeInitializer.Invoke(Nothing, Nothing)
         Next
         Dim out As New IO.StringWriter()

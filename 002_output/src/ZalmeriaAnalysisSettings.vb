@@ -3,7 +3,7 @@ Imports femap
 ''' Holds the fluid analysis settings as module-level values. The declared initial values apply
 ''' until a stored title is read.
 ''' </summary>
-Module CalneVotings
+Module ZalmeriaAnalysisSettings
 
     Dim App As femap.model = GetObject(, "femap.model")
 
@@ -35,7 +35,7 @@ Module CalneVotings
     Public VOF As String = "NO", NVOF As Integer = 1, VOF_max_ite As Integer = 15, VOF_tolerance As Double = 1.0e-6, meshupdate As String = "ORIGINAL"
     Public datum_type As String = "NODE", datum_multipier As Double = 0.0, datum_function As Integer = 0, datum_node As Integer = 0, hydrostatic_pressure As String = "YES"
 
-    Public Sub CalneVotings()
+    Public Sub Zalmeria_Analysis_Settings()
         Dim usr As femap.UserData
         usr = App.feUserData
         Dim l_idof As Integer
