@@ -38,18 +38,18 @@ Module ZalmeriaAnalysisSettings
     Public Sub Zalmeria_Analysis_Settings()
         Dim usr As femap.UserData
         usr = App.feUserData
-        Dim l_idof As Integer
+        Dim rc As Integer
         Dim return_code As Integer
-        l_idof = usr.GetTitle("zalmeria_idof")
+        rc = usr.GetTitle("zalmeria_idof")
         ' The 5-entry idof array is read first. If the title is not found, all five entries are
         ' set to 0 instead.
         usr.ReadLongArray(5, idof)
-        If l_idof <> zReturnCode.FE_OK Then idof = {0, 0, 0, 0, 0}
+        If rc <> zReturnCode.FE_OK Then idof = {0, 0, 0, 0, 0}
 
         ' Every settings group is stored under its own title, so each group starts from a new
         ' UserData object.
         usr = App.feUserData
-        l_idof = usr.GetTitle("zalmeria_analysis_type")
+        rc = usr.GetTitle("zalmeria_analysis_type")
         usr.ReadString(analysis_type)
         usr.ReadString(transient_method)
         usr.ReadDouble(transient_alpha)
@@ -58,7 +58,7 @@ Module ZalmeriaAnalysisSettings
 
         'Flow assumption
         usr = App.feUserData
-        l_idof = usr.GetTitle("zalmeria_flow_assumption")
+        rc = usr.GetTitle("zalmeria_flow_assumption")
         usr.ReadString(flow_dimension)
         usr.ReadString(compressible)
         usr.ReadString(turbulent)
@@ -70,7 +70,7 @@ Module ZalmeriaAnalysisSettings
 
         'FSI control
         usr = App.feUserData
-        l_idof = usr.GetTitle("zalmeria_fsi")
+        rc = usr.GetTitle("zalmeria_fsi")
         usr.ReadString(fsi_interaction)
         usr.ReadString(fsi_coupling)
         usr.ReadString(fsi_convergence)
@@ -85,7 +85,7 @@ Module ZalmeriaAnalysisSettings
 
         'Solver Options
         usr = App.feUserData
-        l_idof = usr.GetTitle("zalmeria_solver")
+        rc = usr.GetTitle("zalmeria_solver")
         usr.ReadString(element_formulaion)
         usr.ReadString(solver)
         usr.ReadLong(max_iteration)
@@ -99,7 +99,7 @@ Module ZalmeriaAnalysisSettings
         'Segregated solver options
         Dim ii As Integer, jj As Integer
         usr = App.feUserData
-        l_idof = usr.GetTitle("zalmeria_segregated_solver")
+        rc = usr.GetTitle("zalmeria_segregated_solver")
         Dim td_array As Double() = Nothing
         usr.ReadLong(outer_max_iteration)
         ' The flat array is in column-major order: element (ii, jj) is at jj*11 + ii. For example,
@@ -107,8 +107,8 @@ Module ZalmeriaAnalysisSettings
         return_code = usr.ReadDoubleArray(99, td_array)
         ' The if-test below depends on this return code. If the read fails,
         ' outer_iteration_parameters keeps its earlier contents.
-        l_idof = return_code
-        If l_idof = zReturnCode.FE_OK Then
+        rc = return_code
+        If rc = zReturnCode.FE_OK Then
             For ii = 0 To 10
                 For jj = 0 To 8
                     outer_iteration_parameters(ii, jj) = td_array(jj * 11 + ii)
@@ -121,8 +121,8 @@ Module ZalmeriaAnalysisSettings
         usr.ReadLong(inner_iteration_print)
         td_array = Nothing
         ' 36 = 4 x 9. Element (ii, jj) is at jj*4 + ii, so (3, 2) comes from index 11.
-        l_idof = usr.ReadDoubleArray(36, td_array)
-        If l_idof = zReturnCode.FE_OK Then
+        rc = usr.ReadDoubleArray(36, td_array)
+        If rc = zReturnCode.FE_OK Then
             For ii = 0 To 3
                 For jj = 0 To 8
                     inner_iteration_parameters(ii, jj) = td_array(jj * 4 + ii)
@@ -148,7 +148,7 @@ Module ZalmeriaAnalysisSettings
         usr = App.feUserData
         ' The title string is spelled exactly as written here. Changing its spelling would stop it
         ' matching the stored record.
-        l_idof = usr.GetTitle("outer_iteration_advanced_setings")
+        rc = usr.GetTitle("outer_iteration_advanced_setings")
         usr.ReadString(equation_residual_type)
         usr.ReadDouble(equation_residual_tolerance)
         usr.ReadString(variable_residual_type)
@@ -173,7 +173,7 @@ Module ZalmeriaAnalysisSettings
 
         'Miscellaneous
         usr = App.feUserData
-        l_idof = usr.GetTitle("zalmeria_miscellaneous")
+        rc = usr.GetTitle("zalmeria_miscellaneous")
         usr.ReadString(VOF)
         usr.ReadLong(NVOF)
         usr.ReadLong(VOF_max_ite)

@@ -5,7 +5,7 @@ Partial Module ZalmeriaBoundaryCondition
         Dim ufo, pc, e, fc, np As femap.UserData
         Dim pt As femap.Point
         Dim end1, end2 As Object
-        Dim title_version, pe, leader_rc, follower_rc, next_item As Integer
+        Dim rc, pe, leader_rc, follower_rc, next_item As Integer
 
         ufo = App.feUserData
         pc = App.feUserData
@@ -21,7 +21,7 @@ Partial Module ZalmeriaBoundaryCondition
 
 
         'LEADER-FOLLOWER CONDITIONS
-        title_version = ufo.GetTitle("leader_follower_data")
+        rc = ufo.GetTitle("leader_follower_data")
         ' Fields must be read in stored order: the definition count, then the next free id.
         ufo.ReadLong(pe)
         ufo.ReadLong(next_item)
@@ -29,14 +29,14 @@ Partial Module ZalmeriaBoundaryCondition
 
         ' GetTitle returns -1 only when the named block is stored; any other value means there are
         ' no definitions, so nothing is written.
-        If title_version <> -1 Then Exit Sub
+        If rc <> -1 Then Exit Sub
         If pe <= 0 Then Exit Sub
 
         For i = 1 To pe
             Dim nf, nl, id, bs As Integer
             Dim angle, Factor As Double
             Dim Type As String
-            title_version = ufo.GetTitle("leader_follower_data_" + CStr(i))
+            rc = ufo.GetTitle("leader_follower_data_" + CStr(i))
             ' Per-definition fields come in this fixed order: name, type code, id, angle, factor,
             ' slip bound.
             ufo.ReadLong(nl)
@@ -64,7 +64,7 @@ Partial Module ZalmeriaBoundaryCondition
                     Dim ls, fs As Integer
                     Dim nlines, flines As Object
                     'read nodes
-                    title_version = np.GetTitle("leader_follower_node_" + CStr(i))
+                    rc = np.GetTitle("leader_follower_node_" + CStr(i))
                     nlines = Nothing
                     flines = Nothing
                     np.ReadLong(ls)
@@ -95,7 +95,7 @@ Partial Module ZalmeriaBoundaryCondition
                     Dim ls, fs As Integer
                     Dim nlines, flines As Object
                     'read points
-                    title_version = pc.GetTitle("leader_follower_point_" + CStr(i))
+                    rc = pc.GetTitle("leader_follower_point_" + CStr(i))
                     nlines = Nothing
                     flines = Nothing
                     pc.ReadLong(ls)

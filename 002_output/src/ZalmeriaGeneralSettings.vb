@@ -18,10 +18,10 @@ Module ZalmeriaGeneralSettings
 
     Public Sub Zalmeria_General_Settings()
 
-        Dim l_fcbi As Integer
+        Dim rc As Integer
         Dim usr As femap.UserData
         usr = App.feUserData
-        l_fcbi = usr.GetTitle("zalmeria_general_set")
+        rc = usr.GetTitle("zalmeria_general_set")
         usr.ReadString(fcbi)
         usr.ReadDouble(tstart)
         usr.ReadString(nondimensional)
@@ -44,14 +44,14 @@ Module ZalmeriaGeneralSettings
         ' time_step_count sets the length of all three arrays that follow. The three arrays are
         ' read in the order step, increment, output interval.
         usr.ReadLong(time_step_count)
-        l_fcbi = usr.ReadLongArray(time_step_count, time_step)
+        rc = usr.ReadLongArray(time_step_count, time_step)
         ' If a read fails, that array becomes a single default entry. The three arrays can then
         ' end up with different lengths.
-        If l_fcbi <> zReturnCode.FE_OK Then time_step = {1}
-        l_fcbi = usr.ReadDoubleArray(time_step_count, time_increment)
-        If l_fcbi <> zReturnCode.FE_OK Then time_increment = {1.0}
-        l_fcbi = usr.ReadLongArray(time_step_count, output_interval)
-        If l_fcbi <> zReturnCode.FE_OK Then output_interval = {1}
+        If rc <> zReturnCode.FE_OK Then time_step = {1}
+        rc = usr.ReadDoubleArray(time_step_count, time_increment)
+        If rc <> zReturnCode.FE_OK Then time_increment = {1.0}
+        rc = usr.ReadLongArray(time_step_count, output_interval)
+        If rc <> zReturnCode.FE_OK Then output_interval = {1}
 
     End Sub
 

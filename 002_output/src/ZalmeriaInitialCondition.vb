@@ -18,7 +18,7 @@ Module ZalmeriaInitialCondition
     Public Sub ZalmeriaInitialCondition2D(w, prop_topo, prop_id, fcbi, ByRef elementset, ByRef nodeset)
 
         Dim initial_cond_data As femap.UserData = App.feUserData
-        Dim initial_cond_data_title As Integer
+        Dim rc As Integer
         Dim title As Integer = 0
         Dim i As Integer
         Dim initial_cond_no As Integer
@@ -47,7 +47,7 @@ Module ZalmeriaInitialCondition
         ' The index record holds the condition count and a title value, then a number and a type
         ' code for each condition. Reads are positional, so they must stay in the order the record
         ' was stored.
-        initial_cond_data_title = initial_cond_data.GetTitle("initial_data_2D")
+        rc = initial_cond_data.GetTitle("initial_data_2D")
         initial_cond_data.ReadLong(initial_cond_no) ' total number of initial conditions
         ' Read only to move past the title value before the per-condition pairs.
         initial_cond_data.ReadLong(title)
@@ -59,7 +59,7 @@ Module ZalmeriaInitialCondition
             If fdtype = 1 Then ' initial velocity
                 ' The detail record is keyed by the loop position i, not by cond_no. The i-th
                 ' index entry pairs with the i-th detail record.
-                initial_cond_data_title = velocity.GetTitle("initial_velocity_2D_" & i)
+                rc = velocity.GetTitle("initial_velocity_2D_" & i)
                 Dim rolonsdata, ndata, velocity_no As Integer
                 Dim rol = Nothing
                 Dim n = Nothing
@@ -115,7 +115,7 @@ Module ZalmeriaInitialCondition
                 ' back to empty before the next GetTitle loads another record into it.
                 velocity.Truncate(0)
             ElseIf fdtype = 2 Then ' initial pressure
-                initial_cond_data_title = initial_data.GetTitle("initial_pressure_2D_" & i)
+                rc = initial_data.GetTitle("initial_pressure_2D_" & i)
                 Dim pressureflood_set_no, pressurefloodno, pressureflood_eset_no As Integer
                 Dim pressureflood = Nothing
                 Dim pressureflood_eset = Nothing
@@ -154,7 +154,7 @@ Module ZalmeriaInitialCondition
             ElseIf fdtype = 3 Then ' initial temperature
                 ' Temperature uses the same layout as pressure, with the temperature value in
                 ' place of the pressure.
-                initial_cond_data_title = temperature.GetTitle("initial_temperature_2D_" & i)
+                rc = temperature.GetTitle("initial_temperature_2D_" & i)
                 Dim temp_flood_set_no, temp_floodno, temp_flood_eset_no As Integer
                 Dim temp_flood = Nothing
                 Dim temp_flood_eset = Nothing
@@ -190,7 +190,7 @@ Module ZalmeriaInitialCondition
                 End If
                 temperature.Truncate(0)
             ElseIf fdtype = 4 Then ' initial turbulence
-                initial_cond_data_title = initial_flood_data.GetTitle("initial_turbulence_2D_" & i)
+                rc = initial_flood_data.GetTitle("initial_turbulence_2D_" & i)
                 Dim initial_flood_data_set, iniel_no, turbulence_lo As Integer
                 Dim initial_flood_data_no = Nothing
                 Dim iniel_data = Nothing
@@ -379,7 +379,7 @@ Module ZalmeriaInitialCondition
     Public Sub ZalmeriaInitialCondition3D(w, prop_topo, prop_id, fcbi, ByRef elementset, ByRef nodeset)
 
         Dim initial_cond_data As femap.UserData = App.feUserData
-        Dim initial_cond_data_title As Integer
+        Dim rc As Integer
         Dim title As Integer = 0
         Dim i As Integer
         Dim initial_cond_no As Integer
@@ -406,7 +406,7 @@ Module ZalmeriaInitialCondition
         Dim fdtype As Integer
 
 
-        initial_cond_data_title = initial_cond_data.GetTitle("initial_data_3D")
+        rc = initial_cond_data.GetTitle("initial_data_3D")
         initial_cond_data.ReadLong(initial_cond_no) ' total number of initial conditions
         initial_cond_data.ReadLong(title)
         For i = 1 To initial_cond_no
@@ -414,7 +414,7 @@ Module ZalmeriaInitialCondition
             initial_cond_data.ReadLong(fdtype) ' initial condition type
             If fdtype = 1 Then ' initial velocity
                 ' As in 2D, the detail record is keyed by the loop position i, not by cond_no.
-                initial_cond_data_title = velocity.GetTitle("initial_velocity_3D_" & i)
+                rc = velocity.GetTitle("initial_velocity_3D_" & i)
                 Dim eli_no, elvo_no, volume_no, velocity_no As Integer
                 Dim eli = Nothing
                 Dim elvo = Nothing
@@ -464,7 +464,7 @@ Module ZalmeriaInitialCondition
                 End If
                 velocity.Truncate(0)
             ElseIf fdtype = 2 Then ' initial pressure
-                initial_cond_data_title = initial_data.GetTitle("initial_pressure_3D_" & i)
+                rc = initial_data.GetTitle("initial_pressure_3D_" & i)
                 Dim pressureflood_set_no, pressurefloodno As Integer
                 Dim pressureflood_eset_no, pressureflood_eset_elno As Integer
                 Dim pressureflood = Nothing
@@ -505,7 +505,7 @@ Module ZalmeriaInitialCondition
                 End If
                 initial_data.Truncate(0)
             ElseIf fdtype = 3 Then ' initial temperature
-                initial_cond_data_title = temperature.GetTitle("initial_temperature_3D_" & i)
+                rc = temperature.GetTitle("initial_temperature_3D_" & i)
                 Dim temp_flood_set_no, temp_floodno As Integer
                 Dim temp_flood_eset_no, temp_flood_eset_elno As Integer
                 Dim temp_flood = Nothing
@@ -544,7 +544,7 @@ Module ZalmeriaInitialCondition
                 End If
                 temperature.Truncate(0)
             ElseIf fdtype = 4 Then ' initial turbulence
-                initial_cond_data_title = initial_flood_data.GetTitle("initial_turbulence_3D_" & i)
+                rc = initial_flood_data.GetTitle("initial_turbulence_3D_" & i)
                 Dim initial_flood_data_set, iniel_no, iniel_elno, turbulence_lo As Integer
                 Dim initial_flood_data_no = Nothing
                 Dim iniel_data = Nothing
