@@ -37,8 +37,8 @@ Module ZalmeriaInitialCondition
         Dim initial_turbulence_nodeset_list As New ArrayList
         Dim initial_turbulence_elementset_list As New ArrayList
 
-        Dim initial_data As femap.UserData = App.feUserData
-        Dim initial_flood_data As femap.UserData = App.feUserData
+        Dim pressure As femap.UserData = App.feUserData
+        Dim turbulence As femap.UserData = App.feUserData
         Dim temperature As femap.UserData = App.feUserData
         Dim velocity As femap.UserData = App.feUserData
         Dim fdtype As Integer
@@ -60,31 +60,31 @@ Module ZalmeriaInitialCondition
                 ' The detail record is keyed by the loop position i, not by cond_no. The i-th
                 ' index entry pairs with the i-th detail record.
                 rc = velocity.GetTitle("initial_velocity_2D_" & i)
-                Dim rolonsdata, ndata, velocity_no As Integer
-                Dim rol = Nothing
-                Dim n = Nothing
+                Dim surface_no, element_no, apply_to As Integer
+                Dim surface = Nothing
+                Dim element = Nothing
                 Dim u, v, w_vel As Double
 
                 ' Velocity record layout is the surface count and IDs, the element count and IDs,
                 ' then u, v, w and a trailing long. Every field must be read, in this order, or
                 ' the later values shift.
-                velocity.ReadLong(rolonsdata)
-                velocity.ReadLongArray(rolonsdata, rol)
-                velocity.ReadLong(ndata)
-                velocity.ReadLongArray(ndata, n)
+                velocity.ReadLong(surface_no)
+                velocity.ReadLongArray(surface_no, surface)
+                velocity.ReadLong(element_no)
+                velocity.ReadLongArray(element_no, element)
                 velocity.ReadDouble(u)
                 velocity.ReadDouble(v)
                 velocity.ReadDouble(w_vel)
                 ' Read to finish the record. The value is not written out.
-                velocity.ReadLong(velocity_no)
+                velocity.ReadLong(apply_to)
 
                 ' A condition with no surfaces and no elements gets no set and no values block. It
                 ' is left out of the final table and reported as an error.
-                If (rolonsdata <> 0) Or (ndata <> 0) Then
-                    ' Node sets are built from the surfaces only. The element IDs in n are used
+                If (surface_no <> 0) Or (element_no <> 0) Then
+                    ' Node sets are built from the surfaces only. The element IDs are used
                     ' only in "CENTER" mode.
                     If fcbi = "YES" Then
-                        Call output_2D_nodeset(w, nodeset, rolonsdata, rol)
+                        Call output_2D_nodeset(w, nodeset, surface_no, surface)
                         initial_velocity_list.Add(cond_no)
                         ' The condition number and set number are appended together, so index i in
                         ' both lists refers to the same assignment. The set number is recorded
@@ -92,7 +92,7 @@ Module ZalmeriaInitialCondition
                         initial_velocity_nodeset_list.Add(nodeset)
                         nodeset = nodeset + 1
                     ElseIf fcbi = "CENTER" Then
-                        Call output_2D_elementset(w, prop_topo, prop_id, elementset, rolonsdata, rol, ndata, n)
+                        Call output_2D_elementset(w, prop_topo, prop_id, elementset, surface_no, surface, element_no, element)
                         initial_velocity_list.Add(cond_no)
                         initial_velocity_elementset_list.Add(elementset)
                         elementset = elementset + 1
@@ -115,29 +115,29 @@ Module ZalmeriaInitialCondition
                 ' back to empty before the next GetTitle loads another record into it.
                 velocity.Truncate(0)
             ElseIf fdtype = 2 Then ' initial pressure
-                rc = initial_data.GetTitle("initial_pressure_2D_" & i)
-                Dim pressureflood_set_no, pressurefloodno, pressureflood_eset_no As Integer
-                Dim pressureflood = Nothing
-                Dim pressureflood_eset = Nothing
+                rc = pressure.GetTitle("initial_pressure_2D_" & i)
+                Dim surface_no, apply_to, element_no As Integer
+                Dim surface = Nothing
+                Dim element = Nothing
                 Dim pre As Double
 
                 ' Pressure record layout is the surface count and IDs, the element count and IDs,
                 ' the pressure, then a trailing long that is read but not written.
-                initial_data.ReadLong(pressureflood_set_no)
-                initial_data.ReadLongArray(pressureflood_set_no, pressureflood)
-                initial_data.ReadLong(pressureflood_eset_no)
-                initial_data.ReadLongArray(pressureflood_eset_no, pressureflood_eset)
-                initial_data.ReadDouble(pre)
-                initial_data.ReadLong(pressurefloodno)
+                pressure.ReadLong(surface_no)
+                pressure.ReadLongArray(surface_no, surface)
+                pressure.ReadLong(element_no)
+                pressure.ReadLongArray(element_no, element)
+                pressure.ReadDouble(pre)
+                pressure.ReadLong(apply_to)
 
-                If (pressureflood_set_no <> 0) Or (pressureflood_eset_no <> 0) Then
+                If (surface_no <> 0) Or (element_no <> 0) Then
                     If fcbi = "YES" Then
-                        Call output_2D_nodeset(w, nodeset, pressureflood_set_no, pressureflood)
+                        Call output_2D_nodeset(w, nodeset, surface_no, surface)
                         initial_pressure_list.Add(cond_no)
                         initial_pressure_nodeset_list.Add(nodeset)
                         nodeset = nodeset + 1
                     ElseIf fcbi = "CENTER" Then
-                        Call output_2D_elementset(w, prop_topo, prop_id, elementset, pressureflood_set_no, pressureflood, pressureflood_eset_no, pressureflood_eset)
+                        Call output_2D_elementset(w, prop_topo, prop_id, elementset, surface_no, surface, element_no, element)
                         initial_pressure_list.Add(cond_no)
                         initial_pressure_elementset_list.Add(elementset)
                         elementset = elementset + 1
@@ -150,32 +150,32 @@ Module ZalmeriaInitialCondition
                     initial_cond_no = initial_cond_no - 1
                     App.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities are specified for initial boundary condition " & cond_no)
                 End If
-                initial_data.Truncate(0)
+                pressure.Truncate(0)
             ElseIf fdtype = 3 Then ' initial temperature
                 ' Temperature uses the same layout as pressure, with the temperature value in
                 ' place of the pressure.
                 rc = temperature.GetTitle("initial_temperature_2D_" & i)
-                Dim temp_flood_set_no, temp_floodno, temp_flood_eset_no As Integer
-                Dim temp_flood = Nothing
-                Dim temp_flood_eset = Nothing
+                Dim surface_no, apply_to, element_no As Integer
+                Dim surface = Nothing
+                Dim element = Nothing
                 Dim temper As Double
 
-                temperature.ReadLong(temp_flood_set_no)
-                temperature.ReadLongArray(temp_flood_set_no, temp_flood)
-                temperature.ReadLong(temp_flood_eset_no)
-                temperature.ReadLongArray(temp_flood_eset_no, temp_flood_eset)
+                temperature.ReadLong(surface_no)
+                temperature.ReadLongArray(surface_no, surface)
+                temperature.ReadLong(element_no)
+                temperature.ReadLongArray(element_no, element)
                 temperature.ReadDouble(temper)
-                temperature.ReadLong(temp_floodno)
+                temperature.ReadLong(apply_to)
 
 
-                If (temp_flood_set_no <> 0) Or (temp_flood_eset_no <> 0) Then
+                If (surface_no <> 0) Or (element_no <> 0) Then
                     If fcbi = "YES" Then
-                        Call output_2D_nodeset(w, nodeset, temp_flood_set_no, temp_flood)
+                        Call output_2D_nodeset(w, nodeset, surface_no, surface)
                         initial_temperature_list.Add(cond_no)
                         initial_temperature_nodeset_list.Add(nodeset)
                         nodeset = nodeset + 1
                     ElseIf fcbi = "CENTER" Then
-                        Call output_2D_elementset(w, prop_topo, prop_id, elementset, temp_flood_set_no, temp_flood, temp_flood_eset_no, temp_flood_eset)
+                        Call output_2D_elementset(w, prop_topo, prop_id, elementset, surface_no, surface, element_no, element)
                         initial_temperature_list.Add(cond_no)
                         initial_temperature_elementset_list.Add(elementset)
                         elementset = elementset + 1
@@ -190,44 +190,44 @@ Module ZalmeriaInitialCondition
                 End If
                 temperature.Truncate(0)
             ElseIf fdtype = 4 Then ' initial turbulence
-                rc = initial_flood_data.GetTitle("initial_turbulence_2D_" & i)
-                Dim initial_flood_data_set, iniel_no, turbulence_lo As Integer
-                Dim initial_flood_data_no = Nothing
-                Dim iniel_data = Nothing
-                Dim ekn, eni As Double
+                rc = turbulence.GetTitle("initial_turbulence_2D_" & i)
+                Dim surface_no, element_no, apply_to As Integer
+                Dim surface = Nothing
+                Dim element = Nothing
+                Dim k_energy, e_dissipation As Double
 
                 ' Turbulence record layout is the surface count and IDs, the element count and
                 ' IDs, two doubles written as K-ENERGY and E-DISSIPATION, then a trailing long.
-                initial_flood_data.ReadLong(initial_flood_data_set)
-                initial_flood_data.ReadLongArray(initial_flood_data_set, initial_flood_data_no)
-                initial_flood_data.ReadLong(iniel_no)
-                initial_flood_data.ReadLongArray(iniel_no, iniel_data)
-                initial_flood_data.ReadDouble(ekn)
-                initial_flood_data.ReadDouble(eni)
-                initial_flood_data.ReadLong(turbulence_lo)
+                turbulence.ReadLong(surface_no)
+                turbulence.ReadLongArray(surface_no, surface)
+                turbulence.ReadLong(element_no)
+                turbulence.ReadLongArray(element_no, element)
+                turbulence.ReadDouble(k_energy)
+                turbulence.ReadDouble(e_dissipation)
+                turbulence.ReadLong(apply_to)
 
-                If (initial_flood_data_set <> 0) Or (iniel_no <> 0) Then
+                If (surface_no <> 0) Or (element_no <> 0) Then
                     If fcbi = "YES" Then
-                        Call output_2D_nodeset(w, nodeset, initial_flood_data_set, initial_flood_data_no)
+                        Call output_2D_nodeset(w, nodeset, surface_no, surface)
                         initial_turbulence_list.Add(cond_no)
                         initial_turbulence_nodeset_list.Add(nodeset)
                         nodeset = nodeset + 1
                     ElseIf fcbi = "CENTER" Then
-                        Call output_2D_elementset(w, prop_topo, prop_id, elementset, initial_flood_data_set, initial_flood_data_no, iniel_no, iniel_data)
+                        Call output_2D_elementset(w, prop_topo, prop_id, elementset, surface_no, surface, element_no, element)
                         initial_turbulence_list.Add(cond_no)
                         initial_turbulence_elementset_list.Add(elementset)
                         elementset = elementset + 1
 
                     End If
                     w.writeline("INITIAL-CONDITION NAME=" & cond_no)
-                    w.writeline(" 'K-ENERGY'  " & ekn)
-                    w.writeline(" 'E-DISSIPATION'  " & eni)
+                    w.writeline(" 'K-ENERGY'  " & k_energy)
+                    w.writeline(" 'E-DISSIPATION'  " & e_dissipation)
                     w.WriteLine("*")
                 Else
                     initial_cond_no = initial_cond_no - 1
                     App.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities are specified for initial boundary condition " & cond_no)
                 End If
-                initial_flood_data.Truncate(0)
+                turbulence.Truncate(0)
 
             End If
         Next i
@@ -399,8 +399,8 @@ Module ZalmeriaInitialCondition
         Dim initial_turbulence_elementset_list As New ArrayList
 
 
-        Dim initial_data As femap.UserData = App.feUserData
-        Dim initial_flood_data As femap.UserData = App.feUserData
+        Dim pressure As femap.UserData = App.feUserData
+        Dim turbulence As femap.UserData = App.feUserData
         Dim temperature As femap.UserData = App.feUserData
         Dim velocity As femap.UserData = App.feUserData
         Dim fdtype As Integer
@@ -415,37 +415,37 @@ Module ZalmeriaInitialCondition
             If fdtype = 1 Then ' initial velocity
                 ' As in 2D, the detail record is keyed by the loop position i, not by cond_no.
                 rc = velocity.GetTitle("initial_velocity_3D_" & i)
-                Dim eli_no, elvo_no, volume_no, velocity_no As Integer
-                Dim eli = Nothing
-                Dim elvo = Nothing
+                Dim solid_no, volume_no, element_no, apply_to As Integer
+                Dim solid = Nothing
+                Dim volume = Nothing
                 Dim element = Nothing
                 Dim u, v, w_vel As Double
 
                 ' 3D velocity record layout is three counted ID arrays, passed to the writers as
                 ' solids, volumes and elements. They are followed by u, v, w and a trailing long
                 ' that is read but not written.
-                velocity.ReadLong(eli_no)
-                velocity.ReadLongArray(eli_no, eli)
-                velocity.ReadLong(elvo_no)
-                velocity.ReadLongArray(elvo_no, elvo)
+                velocity.ReadLong(solid_no)
+                velocity.ReadLongArray(solid_no, solid)
                 velocity.ReadLong(volume_no)
-                velocity.ReadLongArray(volume_no, element)
+                velocity.ReadLongArray(volume_no, volume)
+                velocity.ReadLong(element_no)
+                velocity.ReadLongArray(element_no, element)
                 velocity.ReadDouble(u)
                 velocity.ReadDouble(v)
                 velocity.ReadDouble(w_vel)
-                velocity.ReadLong(velocity_no)
+                velocity.ReadLong(apply_to)
 
                 ' The condition is written if any of the three arrays is non-empty.
-                If (eli_no <> 0) Or (elvo_no <> 0) Or (volume_no <> 0) Then
+                If (solid_no <> 0) Or (volume_no <> 0) Or (element_no <> 0) Then
                     If fcbi = "YES" Then
                         ' Node sets use only the first two arrays. The third array reaches output
                         ' only through element sets in "CENTER" mode.
-                        Call output_3D_nodeset(w, nodeset, eli_no, eli, elvo_no, elvo)
+                        Call output_3D_nodeset(w, nodeset, solid_no, solid, volume_no, volume)
                         initial_velocity_list.Add(cond_no)
                         initial_velocity_nodeset_list.Add(nodeset)
                         nodeset = nodeset + 1
                     ElseIf fcbi = "CENTER" Then
-                        Call output_3D_elementset(w, prop_topo, prop_id, elementset, eli_no, eli, elvo_no, elvo, volume_no, element)
+                        Call output_3D_elementset(w, prop_topo, prop_id, elementset, solid_no, solid, volume_no, volume, element_no, element)
                         initial_velocity_list.Add(cond_no)
                         initial_velocity_elementset_list.Add(elementset)
                         elementset = elementset + 1
@@ -464,33 +464,33 @@ Module ZalmeriaInitialCondition
                 End If
                 velocity.Truncate(0)
             ElseIf fdtype = 2 Then ' initial pressure
-                rc = initial_data.GetTitle("initial_pressure_3D_" & i)
-                Dim pressureflood_set_no, pressurefloodno As Integer
-                Dim pressureflood_eset_no, pressureflood_eset_elno As Integer
-                Dim pressureflood = Nothing
-                Dim pressureflood_eset = Nothing
-                Dim pressureflood_eset_el = Nothing
+                rc = pressure.GetTitle("initial_pressure_3D_" & i)
+                Dim solid_no, apply_to As Integer
+                Dim volume_no, element_no As Integer
+                Dim solid = Nothing
+                Dim volume = Nothing
+                Dim element = Nothing
                 Dim pre As Double
 
                 ' The pressure, temperature and turbulence records in 3D each add a third counted
                 ' ID array before the values.
-                initial_data.ReadLong(pressureflood_set_no)
-                initial_data.ReadLongArray(pressureflood_set_no, pressureflood)
-                initial_data.ReadLong(pressureflood_eset_no)
-                initial_data.ReadLongArray(pressureflood_eset_no, pressureflood_eset)
-                initial_data.ReadLong(pressureflood_eset_elno)
-                initial_data.ReadLongArray(pressureflood_eset_elno, pressureflood_eset_el)
-                initial_data.ReadDouble(pre)
-                initial_data.ReadLong(pressurefloodno)
+                pressure.ReadLong(solid_no)
+                pressure.ReadLongArray(solid_no, solid)
+                pressure.ReadLong(volume_no)
+                pressure.ReadLongArray(volume_no, volume)
+                pressure.ReadLong(element_no)
+                pressure.ReadLongArray(element_no, element)
+                pressure.ReadDouble(pre)
+                pressure.ReadLong(apply_to)
 
-                If (pressureflood_set_no <> 0) Or (pressureflood_eset_no <> 0) Or (pressureflood_eset_elno <> 0) Then
+                If (solid_no <> 0) Or (volume_no <> 0) Or (element_no <> 0) Then
                     If fcbi = "YES" Then
-                        Call output_3D_nodeset(w, nodeset, pressureflood_set_no, pressureflood, pressureflood_eset_no, pressureflood_eset)
+                        Call output_3D_nodeset(w, nodeset, solid_no, solid, volume_no, volume)
                         initial_pressure_list.Add(cond_no)
                         initial_pressure_nodeset_list.Add(nodeset)
                         nodeset = nodeset + 1
                     ElseIf fcbi = "CENTER" Then
-                        Call output_3D_elementset(w, prop_topo, prop_id, elementset, pressureflood_set_no, pressureflood, pressureflood_eset_no, pressureflood_eset, pressureflood_eset_elno, pressureflood_eset_el)
+                        Call output_3D_elementset(w, prop_topo, prop_id, elementset, solid_no, solid, volume_no, volume, element_no, element)
                         initial_pressure_list.Add(cond_no)
                         initial_pressure_elementset_list.Add(elementset)
                         elementset = elementset + 1
@@ -503,33 +503,33 @@ Module ZalmeriaInitialCondition
                     initial_cond_no = initial_cond_no - 1
                     App.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities are specified for initial boundary condition " & cond_no)
                 End If
-                initial_data.Truncate(0)
+                pressure.Truncate(0)
             ElseIf fdtype = 3 Then ' initial temperature
                 rc = temperature.GetTitle("initial_temperature_3D_" & i)
-                Dim temp_flood_set_no, temp_floodno As Integer
-                Dim temp_flood_eset_no, temp_flood_eset_elno As Integer
-                Dim temp_flood = Nothing
-                Dim temp_flood_eset = Nothing
-                Dim temp_flood_eset_el = Nothing
+                Dim solid_no, apply_to As Integer
+                Dim volume_no, element_no As Integer
+                Dim solid = Nothing
+                Dim volume = Nothing
+                Dim element = Nothing
                 Dim temper As Double
 
-                temperature.ReadLong(temp_flood_set_no)
-                temperature.ReadLongArray(temp_flood_set_no, temp_flood)
-                temperature.ReadLong(temp_flood_eset_no)
-                temperature.ReadLongArray(temp_flood_eset_no, temp_flood_eset)
-                temperature.ReadLong(temp_flood_eset_elno)
-                temperature.ReadLongArray(temp_flood_eset_elno, temp_flood_eset_el)
+                temperature.ReadLong(solid_no)
+                temperature.ReadLongArray(solid_no, solid)
+                temperature.ReadLong(volume_no)
+                temperature.ReadLongArray(volume_no, volume)
+                temperature.ReadLong(element_no)
+                temperature.ReadLongArray(element_no, element)
                 temperature.ReadDouble(temper)
-                temperature.ReadLong(temp_floodno)
+                temperature.ReadLong(apply_to)
 
-                If (temp_flood_set_no <> 0) Or (temp_flood_eset_no <> 0) Or (temp_flood_eset_elno <> 0) Then
+                If (solid_no <> 0) Or (volume_no <> 0) Or (element_no <> 0) Then
                     If fcbi = "YES" Then
-                        Call output_3D_nodeset(w, nodeset, temp_flood_set_no, temp_flood, temp_flood_eset_no, temp_flood_eset)
+                        Call output_3D_nodeset(w, nodeset, solid_no, solid, volume_no, volume)
                         initial_temperature_list.Add(cond_no)
                         initial_temperature_nodeset_list.Add(nodeset)
                         nodeset = nodeset + 1
                     ElseIf fcbi = "CENTER" Then
-                        Call output_3D_elementset(w, prop_topo, prop_id, elementset, temp_flood_set_no, temp_flood, temp_flood_eset_no, temp_flood_eset, temp_flood_eset_elno, temp_flood_eset_el)
+                        Call output_3D_elementset(w, prop_topo, prop_id, elementset, solid_no, solid, volume_no, volume, element_no, element)
                         initial_temperature_list.Add(cond_no)
                         initial_temperature_elementset_list.Add(elementset)
                         elementset = elementset + 1
@@ -544,45 +544,45 @@ Module ZalmeriaInitialCondition
                 End If
                 temperature.Truncate(0)
             ElseIf fdtype = 4 Then ' initial turbulence
-                rc = initial_flood_data.GetTitle("initial_turbulence_3D_" & i)
-                Dim initial_flood_data_set, iniel_no, iniel_elno, turbulence_lo As Integer
-                Dim initial_flood_data_no = Nothing
-                Dim iniel_data = Nothing
-                Dim iniel_el = Nothing
-                Dim ekn, eni As Double
+                rc = turbulence.GetTitle("initial_turbulence_3D_" & i)
+                Dim solid_no, volume_no, element_no, apply_to As Integer
+                Dim solid = Nothing
+                Dim volume = Nothing
+                Dim element = Nothing
+                Dim k_energy, e_dissipation As Double
 
-                initial_flood_data.ReadLong(initial_flood_data_set)
-                initial_flood_data.ReadLongArray(initial_flood_data_set, initial_flood_data_no)
-                initial_flood_data.ReadLong(iniel_no)
-                initial_flood_data.ReadLongArray(iniel_no, iniel_data)
-                initial_flood_data.ReadLong(iniel_elno)
-                initial_flood_data.ReadLongArray(iniel_elno, iniel_el)
-                initial_flood_data.ReadDouble(ekn)
-                initial_flood_data.ReadDouble(eni)
-                initial_flood_data.ReadLong(turbulence_lo)
+                turbulence.ReadLong(solid_no)
+                turbulence.ReadLongArray(solid_no, solid)
+                turbulence.ReadLong(volume_no)
+                turbulence.ReadLongArray(volume_no, volume)
+                turbulence.ReadLong(element_no)
+                turbulence.ReadLongArray(element_no, element)
+                turbulence.ReadDouble(k_energy)
+                turbulence.ReadDouble(e_dissipation)
+                turbulence.ReadLong(apply_to)
 
-                If (initial_flood_data_set <> 0) Or (iniel_no <> 0) Or (iniel_elno <> 0) Then
+                If (solid_no <> 0) Or (volume_no <> 0) Or (element_no <> 0) Then
                     If fcbi = "YES" Then
-                        Call output_3D_nodeset(w, nodeset, initial_flood_data_set, initial_flood_data_no, iniel_no, iniel_data)
+                        Call output_3D_nodeset(w, nodeset, solid_no, solid, volume_no, volume)
                         initial_turbulence_list.Add(cond_no)
                         initial_turbulence_nodeset_list.Add(nodeset)
                         nodeset = nodeset + 1
                     ElseIf fcbi = "CENTER" Then
-                        Call output_3D_elementset(w, prop_topo, prop_id, elementset, initial_flood_data_set, initial_flood_data_no, iniel_no, iniel_data, iniel_elno, iniel_el)
+                        Call output_3D_elementset(w, prop_topo, prop_id, elementset, solid_no, solid, volume_no, volume, element_no, element)
                         initial_turbulence_list.Add(cond_no)
                         initial_turbulence_elementset_list.Add(elementset)
                         elementset = elementset + 1
 
                     End If
                     w.writeline("INITIAL-CONDITION NAME=" & cond_no)
-                    w.writeline(" 'K-ENERGY'  " & ekn)
-                    w.writeline(" 'E-DISSIPATION'  " & eni)
+                    w.writeline(" 'K-ENERGY'  " & k_energy)
+                    w.writeline(" 'E-DISSIPATION'  " & e_dissipation)
                     w.WriteLine("*")
                 Else
                     initial_cond_no = initial_cond_no - 1
                     App.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities are specified for initial boundary condition " & cond_no)
                 End If
-                initial_flood_data.Truncate(0)
+                turbulence.Truncate(0)
 
             End If
         Next i
