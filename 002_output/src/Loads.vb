@@ -71,13 +71,13 @@ Module Loads
     ''' <summary>
     ''' Writes one node ID per line. If Get or Nodes returns anything but -1, nothing is written.
     ''' </summary>
-    Sub point_nodeset(ByVal load_gemo, ByVal nodeset, ByVal w)
+    Sub point_nodeset(ByVal load_geom, ByVal nodeset, ByVal w)
         Dim ret As Integer
         Dim theFeEntity As femap.Point = App.fePoint
         Dim ivalue As Integer
         Dim avalues As Object = Nothing
 
-        ret = theFeEntity.Get(load_gemo.geomID)
+        ret = theFeEntity.Get(load_geom.geomID)
         If ret <> -1 Then Return
 
         ret = theFeEntity.Nodes(ivalue, avalues)
@@ -88,13 +88,13 @@ Module Loads
 
     End Sub
 
-    Sub curve_nodeset(ByVal load_gemo, ByVal nodeset, ByVal w)
+    Sub curve_nodeset(ByVal load_geom, ByVal nodeset, ByVal w)
         Dim ret As Integer
         Dim theFeEntity As femap.Curve = App.feCurve
         Dim ivalue As Integer
         Dim avalues As Object = Nothing
 
-        ret = theFeEntity.Get(load_gemo.geomID)
+        ret = theFeEntity.Get(load_geom.geomID)
         If ret <> -1 Then Return
 
         ret = theFeEntity.Nodes(True, True, ivalue, avalues)
@@ -106,7 +106,7 @@ Module Loads
     End Sub
 
 
-    Sub curve_edgeset(ByVal load_gemo, ByVal eledgeset, ByVal prop_topo, ByVal prop_id, ByVal w)
+    Sub curve_edgeset(ByVal load_geom, ByVal eledgeset, ByVal prop_topo, ByVal prop_id, ByVal w)
         Dim component_id As Integer
         Dim avalues As Object = Nothing
         Dim theFeEntity As femap.Curve = App.feCurve
@@ -118,7 +118,7 @@ Module Loads
         Dim ret_elems As Integer
         Dim ret_nodes As Integer
 
-        ret = theFeEntity.Get(load_gemo.geomID)
+        ret = theFeEntity.Get(load_geom.geomID)
         If ret <> -1 Then Return
 
         ret_elems = theFeEntity.ElementsWithFaces(elem_count, theElemID)
@@ -169,13 +169,13 @@ Module Loads
     End Sub
 
 
-    Sub surface_nodeset(ByVal load_gemo, ByVal nodeset, ByVal w)
+    Sub surface_nodeset(ByVal load_geom, ByVal nodeset, ByVal w)
         Dim ret As Integer
         Dim theFeEntity As femap.Surface = App.feSurface
         Dim ivalue As Integer
         Dim avalues As Object = Nothing
 
-        ret = theFeEntity.Get(load_gemo.geomID)
+        ret = theFeEntity.Get(load_geom.geomID)
         If ret <> -1 Then Return
 
         ret = theFeEntity.Nodes(True, True, ivalue, avalues)
@@ -187,7 +187,7 @@ Module Loads
     End Sub
 
 
-    Sub surface_faceset(ByVal load_gemo, ByVal elfaceset, ByVal prop_topo, ByVal prop_id, ByVal w)
+    Sub surface_faceset(ByVal load_geom, ByVal elfaceset, ByVal prop_topo, ByVal prop_id, ByVal w)
         Dim avalues As Object = Nothing
         Dim component_id As Integer
         Dim theFeEntity As femap.Surface = App.feSurface
@@ -199,7 +199,7 @@ Module Loads
         Dim tri_map() As Integer = {-3, 3, 2, -1, -2}
         Dim quad_map() As Integer = {-3, 3, 2, -1, -2, 1}
 
-        ret = theFeEntity.Get(load_gemo.geomID)
+        ret = theFeEntity.Get(load_geom.geomID)
         If ret <> -1 Then Return
 
         ' IElemId and avalues run in step, with iFaceCnt entries of element ID and 1-based face

@@ -10,10 +10,10 @@ Partial Module ZalmeriaBoundaryCondition
     ''' message is given.
     ''' </summary>
     Public Sub slipping_boundary(ByVal prop_topo, ByVal prop_id, ByRef edgeset, ByRef faceset)
-        Dim ierr, i As Integer
+        Dim ierr, ret_nodes As Integer
         Dim elem As femap.Elem
-        Dim elids, face As Object
-        Dim e As Integer
+        Dim elids, face_elems As Object
+        Dim ret_elems As Integer
         Dim g2 As Integer
         Dim curve As femap.Curve
         Dim surface As femap.Surface
@@ -26,11 +26,11 @@ Partial Module ZalmeriaBoundaryCondition
         Dim grids_array As Object
         Dim faces_array As Integer
         Dim topo_type As Integer
-        Dim sbec As Object
+        Dim face_numbers As Object
         Dim face_cnt As Integer
-        Dim dem2_32 As Integer()
-        Dim dem2_64 As Integer()
-        Dim dem3_32 As Integer()
+        Dim tetra_face_codes As Integer()
+        Dim wedge_face_codes As Integer()
+        Dim brick_face_codes As Integer()
         Dim iface As Integer
         Dim line_cnt As Integer
         Dim cnt_lines As Integer
@@ -52,32 +52,33 @@ Partial Module ZalmeriaBoundaryCondition
 
         elids = Nothing
         grids_array = Nothing
-        face = Nothing
-        sbec = Nothing
+        face_elems = Nothing
+        face_numbers = Nothing
         elem_normal = Nothing
 
-        ' Face-number tables for solid elements, indexed by the face number minus one. dem2_32
-        ' covers tetra faces 1 to 4, dem2_64 wedge faces 1 to 5, and dem3_32 brick faces 1 to 6.
-        ' For example, brick face 6 reads dem3_32(5) = 1, and wedge face 1 reads dem2_64(0) = -3.
+        ' Face-number tables for solid elements, indexed by the face number minus one.
+        ' tetra_face_codes covers tetra faces 1 to 4, wedge_face_codes wedge faces 1 to 5, and
+        ' brick_face_codes brick faces 1 to 6. For example, brick face 6 reads
+        ' brick_face_codes(5) = 1, and wedge face 1 reads wedge_face_codes(0) = -3.
         ' The signed values are written out as they stand.
-        ReDim dem2_32(3)
-        dem2_32(0) = 4
-        dem2_32(1) = 3
-        dem2_32(2) = 1
-        dem2_32(3) = 2
-        ReDim dem2_64(4)
-        dem2_64(0) = -3
-        dem2_64(1) = 3
-        dem2_64(2) = 2
-        dem2_64(3) = -1
-        dem2_64(4) = -2
-        ReDim dem3_32(5)
-        dem3_32(0) = -3
-        dem3_32(1) = 3
-        dem3_32(2) = 2
-        dem3_32(3) = -1
-        dem3_32(4) = -2
-        dem3_32(5) = 1
+        ReDim tetra_face_codes(3)
+        tetra_face_codes(0) = 4
+        tetra_face_codes(1) = 3
+        tetra_face_codes(2) = 1
+        tetra_face_codes(3) = 2
+        ReDim wedge_face_codes(4)
+        wedge_face_codes(0) = -3
+        wedge_face_codes(1) = 3
+        wedge_face_codes(2) = 2
+        wedge_face_codes(3) = -1
+        wedge_face_codes(4) = -2
+        ReDim brick_face_codes(5)
+        brick_face_codes(0) = -3
+        brick_face_codes(1) = 3
+        brick_face_codes(2) = 2
+        brick_face_codes(3) = -1
+        brick_face_codes(4) = -2
+        brick_face_codes(5) = 1
 
         set_cnt = 0
         ' Header layout: the boundary count, then a set count. The reads must follow this order.
@@ -143,9 +144,9 @@ Partial Module ZalmeriaBoundaryCondition
                             If (ierr = -1) Then
                                 ' Both calls must return -1 before any element of this curve is
                                 ' used. A failed curve lookup skips the curve with no message.
-                                e = curve.ElementsWithFaces(faces_array, elids)
-                                i = curve.Nodes(True, True, grids_in_set, grids_array)
-                                If (e = -1 And i = -1) Then
+                                ret_elems = curve.ElementsWithFaces(faces_array, elids)
+                                ret_nodes = curve.Nodes(True, True, grids_in_set, grids_array)
+                                If (ret_elems = -1 And ret_nodes = -1) Then
                                     For g2 = 0 To faces_array - 1
                                         elem.Get(elids(g2))
 
@@ -438,24 +439,24 @@ skip_here:
                             ierr = surface.Get(ent_grid_surf(plane_no))
 
                             If ierr = -1 Then
-                                ' face(g2) holds element IDs, and sbec(g2) holds the matching
-                                ' 1-based face numbers.
-                                ierr = surface.ElementFaces(True, True, False, face_cnt, face, sbec)
+                                ' face_elems(g2) holds element IDs, and face_numbers(g2) holds
+                                ' the matching 1-based face numbers.
+                                ierr = surface.ElementFaces(True, True, False, face_cnt, face_elems, face_numbers)
 
                                 If (ierr = -1) Then
                                     For g2 = 0 To face_cnt - 1
-                                        elem.Get(face(g2))
+                                        elem.Get(face_elems(g2))
                                         iface = prop_topo(prop_id.IndexOf(elem.propID), elem.topology)
 
                                         Select Case elem.topology
                                             Case femap.zTopologyType.FTO_TRIA3, femap.zTopologyType.FTO_TRIA6, femap.zTopologyType.FTO_QUAD4, femap.zTopologyType.FTO_QUAD8
                                                 ' For triangles and quads, face 1 is written as 3
                                                 ' and face 2 as -3. Faces 3 to 6 write nothing.
-                                                Select Case sbec(g2)
+                                                Select Case face_numbers(g2)
                                                     Case 1
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", "3", face(g2), iface)
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", "3", face_elems(g2), iface)
                                                     Case 2
-                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", "-3", face(g2), iface)
+                                                        w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", "-3", face_elems(g2), iface)
                                                     Case 3, 4, 5, 6
 
                                                 End Select
@@ -463,19 +464,19 @@ skip_here:
                                                 ' The face number is used as a table index. A face
                                                 ' number outside 1 to 4 here (1 to 5 for wedges, 1
                                                 ' to 6 for bricks) raises an index exception.
-                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", dem2_32(sbec(g2) - 1), face(g2), iface)
+                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", tetra_face_codes(face_numbers(g2) - 1), face_elems(g2), iface)
                                             Case femap.zTopologyType.FTO_WEDGE6, femap.zTopologyType.FTO_WEDGE15
-                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", dem2_64(sbec(g2) - 1), face(g2), iface)
+                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", wedge_face_codes(face_numbers(g2) - 1), face_elems(g2), iface)
                                             Case femap.zTopologyType.FTO_BRICK8, femap.zTopologyType.FTO_BRICK20
-                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", dem3_32(sbec(g2) - 1), face(g2), iface)
+                                                w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", brick_face_codes(face_numbers(g2) - 1), face_elems(g2), iface)
                                         End Select
 
                                     Next g2
                                 End If
                                 ' Cleared so the next surface's call does not see this surface's
                                 ' arrays.
-                                face = Nothing
-                                sbec = Nothing
+                                face_elems = Nothing
+                                face_numbers = Nothing
                             End If
 
                         Next plane_no
@@ -504,11 +505,11 @@ skip_here:
                                         Case 3, 4, 5, 6
                                     End Select
                                 Case femap.zTopologyType.FTO_TETRA4, femap.zTopologyType.FTO_TETRA10
-                                    w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", dem2_32(ent_grid_line(plane_no) - 1), ent2_grid_surf(plane_no), iface)
+                                    w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", tetra_face_codes(ent_grid_line(plane_no) - 1), ent2_grid_surf(plane_no), iface)
                                 Case femap.zTopologyType.FTO_WEDGE6, femap.zTopologyType.FTO_WEDGE15
-                                    w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", dem2_64(ent_grid_line(plane_no) - 1), ent2_grid_surf(plane_no), iface)
+                                    w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", wedge_face_codes(ent_grid_line(plane_no) - 1), ent2_grid_surf(plane_no), iface)
                                 Case femap.zTopologyType.FTO_BRICK8, femap.zTopologyType.FTO_BRICK20
-                                    w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", dem3_32(ent_grid_line(plane_no) - 1), ent2_grid_surf(plane_no), iface)
+                                    w.WriteLine("{0,12:d}{1,12:d}{2,12:d}", brick_face_codes(ent_grid_line(plane_no) - 1), ent2_grid_surf(plane_no), iface)
                             End Select
 skip8:
                         Next plane_no

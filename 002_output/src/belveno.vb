@@ -2209,17 +2209,17 @@ Analysis_End:
         Dim Vfactid As Integer
         Dim napply As Integer
         Dim tf As Integer
-        Dim lode As Integer
+        Dim nodeset As Integer
         Dim eflag As Integer
         Dim lid As Integer
         Dim fid As Integer
 
-        ' napply numbers APPLY-LOAD rows, and lode, fid and lid name node sets, element-face sets
-        ' and element-edge sets. They count on across all definitions and are then handed to the
-        ' boundary and initial condition routines.
+        ' napply numbers APPLY-LOAD rows, and nodeset, fid and lid name node sets, element-face
+        ' sets and element-edge sets. They count on across all definitions and are then handed to
+        ' the boundary and initial condition routines.
         napply = 1
         tf = 1
-        lode = 1
+        nodeset = 1
         eflag = 1
         lid = 1
         fid = 1
@@ -2266,7 +2266,7 @@ Analysis_End:
                         'heat
                         Case 9
                             ' nodal temperature
-                            w.WriteLine("NODESET NAME=" & lode & " OPTION=NODE")
+                            w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
 
 
                             ' Every load's node goes into the set, but magnitude and function are
@@ -2289,16 +2289,16 @@ Analysis_End:
                             w.WriteLine("*")
 
                             meqs.Add(loaddef.ID) ' array for whole set: T=2
-                            sets.Add(lode) ' array of nodes
+                            sets.Add(nodeset) ' array of nodes
                             emeqs.Add(loadid + 1) ' list of QT=2
                             ftarray.Add(loadid)
-                            lode = lode + 1
+                            nodeset = nodeset + 1
 
 
                         Case 10
                             ' nodal heat flow
 
-                            w.WriteLine("NODESET NAME=" & lode & " OPTION=NODE")
+                            w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
 
                             Do While loaddef.NextLoad(meshloads)
 
@@ -2317,10 +2317,10 @@ Analysis_End:
                             w.WriteLine("*")
 
                             qdmeqs.Add(loaddef.ID)
-                            qdsets.Add(lode)
+                            qdsets.Add(nodeset)
                             qdmeshqs.Add(loadid + 1)
                             ftarray.Add(loadid)
-                            lode = lode + 1
+                            nodeset = nodeset + 1
 
                         Case 11
                             ' heat generation on nodes
@@ -2524,10 +2524,10 @@ Analysis_End:
                         Case 89
                             ' temperature
 
-                            w.WriteLine("NODESET NAME=" & lode & " OPTION=NODE")
+                            w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
 
                             Do While loaddef.NextLoad(geomloads)
-                                Loads.point_nodeset(geomloads, lode, w)
+                                Loads.point_nodeset(geomloads, nodeset, w)
                                 load = geomloads.temp
                                 loadid = geomloads.TempVsTime
 
@@ -2542,18 +2542,18 @@ Analysis_End:
                             w.WriteLine("*")
 
                             meqs.Add(loaddef.ID)
-                            sets.Add(lode)
+                            sets.Add(nodeset)
                             emeqs.Add(loadid + 1)
                             ftarray.Add(loadid)
-                            lode = lode + 1
+                            nodeset = nodeset + 1
 
                         Case 90
                             ' heat load
 
-                            w.WriteLine("NODESET NAME=" & lode & " OPTION=NODE")
+                            w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
 
                             Do While loaddef.NextLoad(geomloads)
-                                Loads.point_nodeset(geomloads, lode, w)
+                                Loads.point_nodeset(geomloads, nodeset, w)
                                 load = geomloads.HeatFlux
                                 loadid = geomloads.LoadFunction
 
@@ -2568,10 +2568,10 @@ Analysis_End:
                             w.WriteLine("*")
 
                             qdmeqs.Add(loaddef.ID)
-                            qdsets.Add(lode)
+                            qdsets.Add(nodeset)
                             qdmeshqs.Add(loadid + 1)
                             ftarray.Add(loadid)
-                            lode = lode + 1
+                            nodeset = nodeset + 1
 
                         Case 91
 
@@ -2590,10 +2590,10 @@ Analysis_End:
 
                         Case 133
 
-                            w.WriteLine("NODESET NAME=" & lode & " OPTION=NODE")
+                            w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
 
                             Do While loaddef.NextLoad(geomloads)
-                                Loads.curve_nodeset(geomloads, lode, w)
+                                Loads.curve_nodeset(geomloads, nodeset, w)
                                 load = geomloads.temp
                                 loadid = geomloads.TempVsTime
 
@@ -2607,10 +2607,10 @@ Analysis_End:
                             w.WriteLine("*")
 
                             meqs.Add(loaddef.ID)
-                            sets.Add(lode)
+                            sets.Add(nodeset)
                             emeqs.Add(loadid + 1)
                             ftarray.Add(loadid)
-                            lode = lode + 1
+                            nodeset = nodeset + 1
 
                         ' These codes are accepted with no output and no message.
                         Case 134, 135, 136
@@ -2758,10 +2758,10 @@ Analysis_End:
 
                         Case 173
 
-                            w.WriteLine("NODESET NAME=" & lode & " OPTION=NODE")
+                            w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
 
                             Do While loaddef.NextLoad(geomloads)
-                                Loads.surface_nodeset(geomloads, lode, w)
+                                Loads.surface_nodeset(geomloads, nodeset, w)
                                 load = geomloads.temp
                                 loadid = geomloads.TempVsTime
 
@@ -2775,10 +2775,10 @@ Analysis_End:
                             w.WriteLine("*")
 
                             meqs.Add(loaddef.ID)
-                            sets.Add(lode)
+                            sets.Add(nodeset)
                             emeqs.Add(loadid + 1)
                             ftarray.Add(loadid)
-                            lode = lode + 1
+                            nodeset = nodeset + 1
 
                         ' These codes are accepted with no output and no message.
                         Case 174, 175, 176
@@ -3036,11 +3036,11 @@ Analysis_End:
         Select Case ZalmeriaAnalysisSettings.flow_dimension
             Case "General 3D"
 
-                Call ZalmeriaBoundaryCondition.ZalmeriaBoundary3D(w, arrayPropInfo, ArrayFEprops, fid, lode, napply, ftarray)
+                Call ZalmeriaBoundaryCondition.ZalmeriaBoundary3D(w, arrayPropInfo, ArrayFEprops, fid, nodeset, napply, ftarray)
 
             Case "2D in YZ"
 
-                Call ZalmeriaBoundaryCondition.ZalmeriaBoundary2D(w, arrayPropInfo, ArrayFEprops, lid, lode, napply, ftarray)
+                Call ZalmeriaBoundaryCondition.ZalmeriaBoundary2D(w, arrayPropInfo, ArrayFEprops, lid, nodeset, napply, ftarray)
 
         End Select
 
@@ -3092,12 +3092,12 @@ Analysis_End:
         ' Defines the Initial Conditions for Parameters
         Select Case ZalmeriaAnalysisSettings.flow_dimension
 
-            ' The initial condition routines continue the node-set numbering from lode.
+            ' The initial condition routines continue the node-set numbering from nodeset.
             Case "General 3D"
-                Call ZalmeriaInitialCondition.ZalmeriaInitialCondition3D(w, arrayPropInfo, ArrayFEprops, ZalmeriaAnalysisSettings.element_formulaion, eflag, lode)
+                Call ZalmeriaInitialCondition.ZalmeriaInitialCondition3D(w, arrayPropInfo, ArrayFEprops, ZalmeriaAnalysisSettings.element_formulaion, eflag, nodeset)
 
             Case "2D in YZ"
-                Call ZalmeriaInitialCondition.ZalmeriaInitialCondition2D(w, arrayPropInfo, ArrayFEprops, ZalmeriaAnalysisSettings.element_formulaion, eflag, lode)
+                Call ZalmeriaInitialCondition.ZalmeriaInitialCondition2D(w, arrayPropInfo, ArrayFEprops, ZalmeriaAnalysisSettings.element_formulaion, eflag, nodeset)
 
         End Select
 
