@@ -69,7 +69,7 @@ Module Loads
 
 
     ''' <summary>
-    ''' Writes one node ID per line. If Get or Nodes returns anything but -1, nothing is written.
+    ''' Writes one node ID per line. If Get or Nodes returns anything but FE_OK, nothing is written.
     ''' </summary>
     Sub point_nodeset(ByVal load_geom, ByVal nodeset, ByVal w)
         Dim ret As Integer
@@ -78,10 +78,10 @@ Module Loads
         Dim avalues As Object = Nothing
 
         ret = theFeEntity.Get(load_geom.geomID)
-        If ret <> -1 Then Return
+        If ret <> femap.zReturnCode.FE_OK Then Return
 
         ret = theFeEntity.Nodes(ivalue, avalues)
-        If ret <> -1 Then Return
+        If ret <> femap.zReturnCode.FE_OK Then Return
         For l As Integer = 0 To ivalue - 1
             w.writeline(avalues(l))
         Next
@@ -95,10 +95,10 @@ Module Loads
         Dim avalues As Object = Nothing
 
         ret = theFeEntity.Get(load_geom.geomID)
-        If ret <> -1 Then Return
+        If ret <> femap.zReturnCode.FE_OK Then Return
 
         ret = theFeEntity.Nodes(True, True, ivalue, avalues)
-        If ret <> -1 Then Return
+        If ret <> femap.zReturnCode.FE_OK Then Return
         For l As Integer = 0 To ivalue - 1
             w.writeline(avalues(l))
         Next
@@ -119,13 +119,13 @@ Module Loads
         Dim ret_nodes As Integer
 
         ret = theFeEntity.Get(load_geom.geomID)
-        If ret <> -1 Then Return
+        If ret <> femap.zReturnCode.FE_OK Then Return
 
         ret_elems = theFeEntity.ElementsWithFaces(elem_count, theElemID)
         ret_nodes = theFeEntity.Nodes(True, True, ivalue, avalues)
         ' Both the element list and the node list are needed, so if either call fails the curve
         ' writes nothing.
-        If Not (ret_elems = -1 And ret_nodes = -1) Then Return
+        If Not (ret_elems = femap.zReturnCode.FE_OK And ret_nodes = femap.zReturnCode.FE_OK) Then Return
 
         For elem_index As Integer = 0 To elem_count - 1
             theelem_entity.Get(theElemID(elem_index))
@@ -176,10 +176,10 @@ Module Loads
         Dim avalues As Object = Nothing
 
         ret = theFeEntity.Get(load_geom.geomID)
-        If ret <> -1 Then Return
+        If ret <> femap.zReturnCode.FE_OK Then Return
 
         ret = theFeEntity.Nodes(True, True, ivalue, avalues)
-        If ret <> -1 Then Return
+        If ret <> femap.zReturnCode.FE_OK Then Return
         For l As Integer = 0 To ivalue - 1
             w.writeline(avalues(l))
         Next
@@ -200,12 +200,12 @@ Module Loads
         Dim quad_map() As Integer = {-3, 3, 2, -1, -2, 1}
 
         ret = theFeEntity.Get(load_geom.geomID)
-        If ret <> -1 Then Return
+        If ret <> femap.zReturnCode.FE_OK Then Return
 
         ' IElemId and avalues run in step, with iFaceCnt entries of element ID and 1-based face
-        ' number. Any result other than -1 writes nothing.
+        ' number. Any result other than FE_OK writes nothing.
         ret = theFeEntity.ElementFaces(False, True, False, iFaceCnt, IElemId, avalues)
-        If ret = -1 Then
+        If ret = femap.zReturnCode.FE_OK Then
             For elem_index As Integer = 0 To iFaceCnt - 1
                 theelem_entity.Get(IElemId(elem_index))
                 component_id = prop_topo(prop_id.IndexOf(theelem_entity.propID), theelem_entity.topology)

@@ -177,12 +177,12 @@ Partial Module ZalmeriaBoundaryCondition
                         'BC Element Faces
                         For elemfacecnt = 0 To bcfacecount - 1
                             rc = feSurface.Get(facelist(elemfacecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 ' ElementFaces fills eids and faceids as parallel arrays of faceNo
                                 ' entries, so element eids(n) touches the surface at FEMAP face
                                 ' faceids(n).
                                 rc = feSurface.ElementFaces(False, 1, 0, faceNo, eids, faceids)
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For elemcnt = 0 To faceNo - 1
                                         feElem.Get(eids(elemcnt))
                                         ' prop_topo is indexed by the position of the element's
@@ -220,10 +220,9 @@ end_of_elem_case_wall3D:
                         'BC Elements
                         For elemlistcnt = 0 To bcelemcount - 1
                             rc = feElem.Get(elemlist(elemlistcnt))
-                            ' Comparing an Integer with Nothing compares it with 0, so only a
-                            ' return of 0 is treated as missing. The element is then left out of
-                            ' the set and a warning is issued.
-                            If rc = Nothing Then
+                            ' Only a return of FE_FAIL is treated as missing. The element is then
+                            ' left out of the set and a warning is issued.
+                            If rc = femap.zReturnCode.FE_FAIL Then
                                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Element " & elemlist(elemlistcnt) & " does not exist in definition of wall boundary condition " & bcID & ".")
                                 ' Jumping to the label just before Next skips the rest of this
                                 ' element and moves on to the next one.
@@ -352,9 +351,9 @@ end_of_elemlist_cnt_wall3D:
                         'BC Element Faces
                         For elemfacecnt = 0 To bcfacecount - 1
                             rc = feSurface.Get(facelist(elemfacecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 rc = feSurface.ElementFaces(False, 1, 0, faceNo, eids, faceids)
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For elemcnt = 0 To faceNo - 1
                                         feElem.Get(eids(elemcnt))
                                         propID_num = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
@@ -381,7 +380,7 @@ end_of_elem_case_wall3D2:
                         For elemlistcnt = 0 To bcelemcount - 1
 
                             rc = feElem.Get(elemlist(elemlistcnt))
-                            If rc = Nothing Then
+                            If rc = femap.zReturnCode.FE_FAIL Then
                                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Element " & elemlist(elemlistcnt) & " does not exist in definition of FSI boundary condition " & bcID & ".")
                                 GoTo end_of_elemlist_cnt_wall3D2
                             End If
@@ -471,9 +470,9 @@ end_of_elemlist_cnt_wall3D2:
 
                         For elemfacecnt = 0 To bcfacecount - 1
                             rc = feSurface.Get(facelist(elemfacecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 rc = feSurface.ElementFaces(False, 1, 0, faceNo, eids, faceids)
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For elemcnt = 0 To faceNo - 1
                                         feElem.Get(eids(elemcnt))
                                         propID_num = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
@@ -500,7 +499,7 @@ end_of_elem_case:
                         'BC Elements
                         For elemlistcnt = 0 To bcelemcount - 1
                             rc = feElem.Get(elemlist(elemlistcnt))
-                            If rc = Nothing Then
+                            If rc = femap.zReturnCode.FE_FAIL Then
                                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Element " & elemlist(elemlistcnt) & " does not exist in definition of boundary pressure boundary condition " & bcID & ".")
                                 GoTo end_of_elemlist_cnt
                             End If
@@ -592,9 +591,9 @@ end_of_elemlist_cnt:
                         'BC Nodes
                         For nodecnt = 0 To bcpointcount - 1
                             rc = fePoint.Get(pointlist(nodecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 rc = fePoint.Nodes(NoID_num, NoID)
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For nodeidcnt = 0 To NoID_num - 1
                                         w.writeline(NoID(nodeidcnt))
                                     Next nodeidcnt
@@ -609,11 +608,11 @@ end_of_elemlist_cnt:
                         'BC Nodes in a Curve
                         For nodecnt = 0 To bccurvecount - 1
                             rc = feCurve.Get(curvelist(nodecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 'Call API to create nodelist from elements/curves/surfaces IDLIST
                                 rc = feCurve.Nodes(True, True, NoID_num, NoID)
                                 'Write to Script File
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For nodeidcnt = 0 To NoID_num - 1
                                         w.writeline(NoID(nodeidcnt))
                                     Next nodeidcnt
@@ -625,11 +624,11 @@ end_of_elemlist_cnt:
                         'BC Nodes in a surface
                         For nodecnt = 0 To bcfacecount - 1
                             rc = feSurface.Get(facelist(nodecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 'Call API to create nodelist from elements/curves/surfaces IDLIST
                                 rc = feSurface.Nodes(True, True, NoID_num, NoID)
                                 'Write to Script File
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For nodeidcnt = 0 To NoID_num - 1
                                         w.writeline(NoID(nodeidcnt))
                                     Next nodeidcnt
@@ -642,7 +641,7 @@ end_of_elemlist_cnt:
                             rc = feNode.Get(nodelist(nodecnt))
                             ' A missing node gets a warning and is left out. The set header and
                             ' closing asterisk are still written even if no node remains.
-                            If rc = Nothing Then
+                            If rc = femap.zReturnCode.FE_FAIL Then
                                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Node " & nodelist(nodecnt) & " does not exist in definition of fixed pressure boundary condition " & bcID & ".")
                             Else
                                 w.writeline(nodelist(nodecnt))
@@ -720,9 +719,9 @@ end_of_elemlist_cnt:
                         'BC Nodes
                         For nodecnt = 0 To bcpointcount - 1
                             rc = fePoint.Get(pointlist(nodecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 rc = fePoint.Nodes(NoID_num, NoID)
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For nodeidcnt = 0 To NoID_num - 1
                                         w.writeline(NoID(nodeidcnt))
                                     Next nodeidcnt
@@ -735,11 +734,11 @@ end_of_elemlist_cnt:
                         'BC Nodes in a Curve
                         For nodecnt = 0 To bccurvecount - 1
                             rc = feCurve.Get(curvelist(nodecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 'Call API to create nodelist from elements/curves/surfaces IDLIST
                                 rc = feCurve.Nodes(True, True, NoID_num, NoID)
                                 'Write to Script File
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For nodeidcnt = 0 To NoID_num - 1
                                         w.writeline(NoID(nodeidcnt))
                                     Next nodeidcnt
@@ -751,11 +750,11 @@ end_of_elemlist_cnt:
                         'BC Nodes in a surface
                         For nodecnt = 0 To bcfacecount - 1
                             rc = feSurface.Get(facelist(nodecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 'Call API to create nodelist from elements/curves/surfaces IDLIST
                                 rc = feSurface.Nodes(True, True, NoID_num, NoID)
                                 'Write to Script File
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For nodeidcnt = 0 To NoID_num - 1
                                         w.writeline(NoID(nodeidcnt))
                                     Next nodeidcnt
@@ -766,7 +765,7 @@ end_of_elemlist_cnt:
 
                         For nodecnt = 0 To bcnodecount - 1
                             rc = feNode.Get(nodelist(nodecnt))
-                            If rc = Nothing Then
+                            If rc = femap.zReturnCode.FE_FAIL Then
                                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Node " & nodelist(nodecnt) & " does not exist in definition of inlet velocity boundary condition " & bcID & ".")
                             Else
                                 w.writeline(nodelist(nodecnt))
@@ -855,9 +854,9 @@ end_of_elemlist_cnt:
                         'BC Nodes
                         For nodecnt = 0 To bcpointcount - 1
                             rc = fePoint.Get(pointlist(nodecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 rc = fePoint.Nodes(NoID_num, NoID)
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For nodeidcnt = 0 To NoID_num - 1
                                         w.writeline(NoID(nodeidcnt))
                                     Next nodeidcnt
@@ -870,11 +869,11 @@ end_of_elemlist_cnt:
                         'BC Nodes in a Curve
                         For nodecnt = 0 To bccurvecount - 1
                             rc = feCurve.Get(curvelist(nodecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 'Call API to create nodelist from elements/curves/surfaces IDLIST
                                 rc = feCurve.Nodes(True, True, NoID_num, NoID)
                                 'Write to Script File
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For nodeidcnt = 0 To NoID_num - 1
                                         w.writeline(NoID(nodeidcnt))
                                     Next nodeidcnt
@@ -886,11 +885,11 @@ end_of_elemlist_cnt:
                         'BC Nodes in a surface
                         For nodecnt = 0 To bcfacecount - 1
                             rc = feSurface.Get(facelist(nodecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 'Call API to create nodelist from elements/curves/surfaces IDLIST
                                 rc = feSurface.Nodes(True, True, NoID_num, NoID)
                                 'Write to Script File
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For nodeidcnt = 0 To NoID_num - 1
                                         w.writeline(NoID(nodeidcnt))
                                     Next nodeidcnt
@@ -901,7 +900,7 @@ end_of_elemlist_cnt:
 
                         For nodecnt = 0 To bcnodecount - 1
                             rc = feNode.Get(nodelist(nodecnt))
-                            If rc = Nothing Then
+                            If rc = femap.zReturnCode.FE_FAIL Then
                                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Node " & nodelist(nodecnt) & " does not exist in definition of inlet turbulence boundary condition " & bcID & ".")
                             Else
                                 w.writeline(nodelist(nodecnt))
@@ -986,9 +985,9 @@ end_of_elemlist_cnt:
                         'BC Element Faces
                         For elemfacecnt = 0 To bcfacecount - 1
                             rc = feSurface.Get(facelist(elemfacecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 rc = feSurface.ElementFaces(False, 1, 0, faceNo, eids, faceids)
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For elemcnt = 0 To faceNo - 1
                                         feElem.Get(eids(elemcnt))
                                         propID_num = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
@@ -1015,7 +1014,7 @@ end_of_elem_count:
                         'BC Elements
                         For elemlistcnt = 0 To bcelemcount - 1
                             rc = feElem.Get(elemlist(elemlistcnt))
-                            If rc = Nothing Then
+                            If rc = femap.zReturnCode.FE_FAIL Then
                                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Element " & elemlist(elemlistcnt) & " does not exist in definition of gap boundary condition " & bcID & ".")
                                 GoTo end_of_elemlist_cnt_act
                             End If
@@ -1146,9 +1145,9 @@ end_of_elemlist_cnt_act:
                         'BC Element Faces
                         For elemfacecnt = 0 To bcfacecount - 1
                             rc = feSurface.Get(facelist(elemfacecnt))
-                            If rc = -1 Then
+                            If rc = femap.zReturnCode.FE_OK Then
                                 rc = feSurface.ElementFaces(False, 1, 0, faceNo, eids, faceids)
-                                If rc = -1 Then
+                                If rc = femap.zReturnCode.FE_OK Then
                                     For elemcnt = 0 To faceNo - 1
                                         feElem.Get(eids(elemcnt))
                                         propID_num = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
@@ -1175,7 +1174,7 @@ end_of_elem_case_wall3D3:
                         'BC Elements
                         For elemlistcnt = 0 To bcelemcount - 1
                             rc = feElem.Get(elemlist(elemlistcnt))
-                            If rc = Nothing Then
+                            If rc = femap.zReturnCode.FE_FAIL Then
                                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Element " & elemlist(elemlistcnt) & " does not exist in definition of moving wall boundary condition " & bcID & ".")
                                 GoTo end_of_elemlist_cnt_wall3D3
                             End If

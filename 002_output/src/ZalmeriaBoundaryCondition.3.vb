@@ -16,9 +16,8 @@ Partial Module ZalmeriaBoundaryCondition
         feUD.ReadLong(idum)   ' number of blk    value =0
         feUD.Truncate(0)
 
-        ' -1 is the FEMAP success code, so nothing is written unless the header title is found and
-        ' its count is positive.
-        If rc = -1 And nBcs > 0 Then
+        ' Nothing is written unless the header title is found and its count is positive.
+        If rc = femap.zReturnCode.FE_OK And nBcs > 0 Then
             For index As Integer = 1 To nBcs
                 rc = feUD.GetTitle("boundary_cell_table_" & index)
 

@@ -87,7 +87,7 @@ Partial Module ZalmeriaBoundaryCondition
         sec_data.ReadLong(cnt_lines)
         sec_data.ReadLong(set_cnt)
 
-        If ierr = -1 And cnt_lines > 0 Then
+        If ierr = femap.zReturnCode.FE_OK And cnt_lines > 0 Then
 
             ' Each boundary has its own record, titled with this 1-based counter. The loop bound
             ' is fixed when the loop starts, so lowering cnt_lines inside the loop does not
@@ -141,12 +141,12 @@ Partial Module ZalmeriaBoundaryCondition
                         For plane_no = 0 To ent_grid_id_array - 1
                             ierr = curve.Get(ent_grid_id(plane_no))
 
-                            If (ierr = -1) Then
-                                ' Both calls must return -1 before any element of this curve is
+                            If (ierr = femap.zReturnCode.FE_OK) Then
+                                ' Both calls must return FE_OK before any element of this curve is
                                 ' used. A failed curve lookup skips the curve with no message.
                                 ret_elems = curve.ElementsWithFaces(faces_array, elids)
                                 ret_nodes = curve.Nodes(True, True, grids_in_set, grids_array)
-                                If (ret_elems = -1 And ret_nodes = -1) Then
+                                If (ret_elems = femap.zReturnCode.FE_OK And ret_nodes = femap.zReturnCode.FE_OK) Then
                                     For g2 = 0 To faces_array - 1
                                         elem.Get(elids(g2))
 
@@ -265,10 +265,10 @@ Partial Module ZalmeriaBoundaryCondition
                         For k = 0 To ent2_id_array - 1
                             ierr = elem.Get(ent2_id(k))
 
-                            ' A zero return means the element was not found. It is reported and
+                            ' An FE_FAIL return means the element was not found. It is reported and
                             ' skipped, and the set is still written.
-                            If ierr = 0 Then
-                                App.feAppMessage(3, "Element " & ent2_id(k) & " does not exist in definition of slipping boundary condition " & boundry_name & ".")
+                            If ierr = femap.zReturnCode.FE_FAIL Then
+                                App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Element " & ent2_id(k) & " does not exist in definition of slipping boundary condition " & boundry_name & ".")
                                 GoTo skip_here
                             End If
 
@@ -438,12 +438,12 @@ skip_here:
                         For plane_no = 0 To ent_grid_surf_array - 1
                             ierr = surface.Get(ent_grid_surf(plane_no))
 
-                            If ierr = -1 Then
+                            If ierr = femap.zReturnCode.FE_OK Then
                                 ' face_elems(g2) holds element IDs, and face_numbers(g2) holds
                                 ' the matching 1-based face numbers.
                                 ierr = surface.ElementFaces(True, True, False, face_cnt, face_elems, face_numbers)
 
-                                If (ierr = -1) Then
+                                If (ierr = femap.zReturnCode.FE_OK) Then
                                     For g2 = 0 To face_cnt - 1
                                         elem.Get(face_elems(g2))
                                         iface = prop_topo(prop_id.IndexOf(elem.propID), elem.topology)
@@ -486,10 +486,10 @@ skip_here:
                         For plane_no = 0 To ent2_grid_surf_array - 1
                             ierr = elem.Get(ent2_grid_surf(plane_no))
 
-                            ' A zero return means the element was not found. It is reported and
+                            ' An FE_FAIL return means the element was not found. It is reported and
                             ' skipped, and the set is still written.
-                            If ierr = 0 Then
-                                App.feAppMessage(3, "Element " & ent2_grid_surf(plane_no) & " does not exist in definition of slipping boundary condition " & boundry_name & ".")
+                            If ierr = femap.zReturnCode.FE_FAIL Then
+                                App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Element " & ent2_grid_surf(plane_no) & " does not exist in definition of slipping boundary condition " & boundry_name & ".")
                                 GoTo skip8
                             End If
 

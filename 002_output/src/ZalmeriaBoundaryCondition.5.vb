@@ -27,9 +27,9 @@ Partial Module ZalmeriaBoundaryCondition
         lf_data.ReadLong(next_item)
         lf_data.Truncate(0)
 
-        ' GetTitle returns -1 only when the named block is stored; any other value means there are
-        ' no definitions, so nothing is written.
-        If rc <> -1 Then Exit Sub
+        ' GetTitle returns FE_OK only when the named block is stored; any other value means there
+        ' are no definitions, so nothing is written.
+        If rc <> femap.zReturnCode.FE_OK Then Exit Sub
         If lf_count <= 0 Then Exit Sub
 
         For i = 1 To lf_count
@@ -109,11 +109,11 @@ Partial Module ZalmeriaBoundaryCondition
                         ' Each point pair gets its own header and "*" block.
                         For j = 0 To leader_count - 1
                             leader_rc = pt.Get(leader_ids(j))
-                            ' Get returns -1 when the point exists; Nodes then fills the array
+                            ' Get returns FE_OK when the point exists; Nodes then fills the array
                             ' with that point's nodes and sets the count.
-                            If leader_rc = -1 Then pt.Nodes(leader_node_count, leader_nodes)
+                            If leader_rc = femap.zReturnCode.FE_OK Then pt.Nodes(leader_node_count, leader_nodes)
                             follower_rc = pt.Get(follower_ids(j))
-                            If follower_rc = -1 Then follower_rc = pt.Nodes(follower_node_count, follower_nodes)
+                            If follower_rc = femap.zReturnCode.FE_OK Then follower_rc = pt.Nodes(follower_node_count, follower_nodes)
                             'write
                             BelveNo.w.WriteLine("LFOLLOWER NODE NAME=" & lf_id & " LFTYPE=" & Type _
                                         & " FACTOR=" & Factor & " SLIP-BOUND=" & slip_bound & " ANGLE=" & angle)

@@ -839,8 +839,8 @@ end_of_read_bc1:
         Dim NoID_num As Integer
 
         For nodecnt = 0 To pointcount - 1
-            If fePoint.Get(pointlist(nodecnt)) = -1 Then
-                If fePoint.Nodes(NoID_num, NoID) = -1 Then
+            If fePoint.Get(pointlist(nodecnt)) = femap.zReturnCode.FE_OK Then
+                If fePoint.Nodes(NoID_num, NoID) = femap.zReturnCode.FE_OK Then
                     For nodeidcnt = 0 To NoID_num - 1
                         w.writeline(NoID(nodeidcnt))
                     Next nodeidcnt
@@ -850,8 +850,8 @@ end_of_read_bc1:
         Next nodecnt
 
         For nodecnt = 0 To curvecount - 1
-            If feCurve.Get(curvelist(nodecnt)) = -1 Then
-                If feCurve.Nodes(True, True, NoID_num, NoID) = -1 Then
+            If feCurve.Get(curvelist(nodecnt)) = femap.zReturnCode.FE_OK Then
+                If feCurve.Nodes(True, True, NoID_num, NoID) = femap.zReturnCode.FE_OK Then
                     For nodeidcnt = 0 To NoID_num - 1
                         w.writeline(NoID(nodeidcnt))
                     Next nodeidcnt
@@ -861,8 +861,8 @@ end_of_read_bc1:
         Next nodecnt
 
         For nodecnt = 0 To facecount - 1
-            If feSurface.Get(facelist(nodecnt)) = -1 Then
-                If feSurface.Nodes(True, True, NoID_num, NoID) = -1 Then
+            If feSurface.Get(facelist(nodecnt)) = femap.zReturnCode.FE_OK Then
+                If feSurface.Nodes(True, True, NoID_num, NoID) = femap.zReturnCode.FE_OK Then
                     For nodeidcnt = 0 To NoID_num - 1
                         w.writeline(NoID(nodeidcnt))
                     Next nodeidcnt
@@ -873,7 +873,7 @@ end_of_read_bc1:
 
         ' The set header and closing asterisk are the caller's, written even if no node remains.
         For nodecnt = 0 To nodecount - 1
-            If feNode.Get(nodelist(nodecnt)) = Nothing Then
+            If feNode.Get(nodelist(nodecnt)) = femap.zReturnCode.FE_FAIL Then
                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Node " & nodelist(nodecnt) & " does not exist in definition of " & kind & " boundary condition " & bcID & ".")
             Else
                 w.writeline(nodelist(nodecnt))
@@ -899,8 +899,8 @@ end_of_read_bc1:
 
         'BC Element Edges on Curves
         For curvecnt = 0 To curvecount - 1
-            If feCurve.Get(curvelist(curvecnt)) = -1 Then
-                If feCurve.ElementsWithFaces(elemNo, eids) = -1 And feCurve.Nodes(True, True, gridNo, grids) = -1 Then
+            If feCurve.Get(curvelist(curvecnt)) = femap.zReturnCode.FE_OK Then
+                If feCurve.ElementsWithFaces(elemNo, eids) = femap.zReturnCode.FE_OK And feCurve.Nodes(True, True, gridNo, grids) = femap.zReturnCode.FE_OK Then
                     For elemcnt = 0 To elemNo - 1
                         feElem.Get(eids(elemcnt))
                         propID_num = prop_topo(prop_id.IndexOf(feElem.propID), feElem.topology)
@@ -928,7 +928,7 @@ end_of_read_bc1:
 
         'BC Elements
         For elemlistcnt = 0 To elemcount - 1
-            If feElem.Get(elemlist(elemlistcnt)) = Nothing Then
+            If feElem.Get(elemlist(elemlistcnt)) = femap.zReturnCode.FE_FAIL Then
                 App.feAppMessage(femap.zMessageColor.FCM_WARNING, "Element " & elemlist(elemlistcnt) & " does not exist in definition of " & kind & " boundary condition " & bcID & ".")
                 Continue For
             End If

@@ -308,12 +308,11 @@ Module ZalmeriaInitialCondition
         'output surface items
         For i = 0 To surface_no - 1
 
-            ' -1 is the Femap API success code. A surface that cannot be loaded is skipped without
-            ' a message.
+            ' A surface that cannot be loaded is skipped without a message.
             status = surf.Get(surface(i))
-            If status = -1 Then
+            If status = femap.zReturnCode.FE_OK Then
                 status = surf.Elements(elem_no, elem_ids)
-                If status = -1 Then
+                If status = femap.zReturnCode.FE_OK Then
                     For j = 0 To elem_no - 1
                         elem.Get(elem_ids(j))
                         ' Row index is the element's property position in prop_id, and the column
@@ -329,11 +328,11 @@ Module ZalmeriaInitialCondition
         'output element items
         For i = 0 To element_no - 1
 
-            ' Here Get returns 0 for a missing element. That element is reported and left out of
-            ' the set, and the set continues.
+            ' Here Get returns FE_FAIL for a missing element. That element is reported and left out
+            ' of the set, and the set continues.
             status = elem.Get(element(i))
-            If status = 0 Then
-                App.feAppMessage(CType(3, femap.zMessageColor), "Element " & element(i) & " does not exist in definition of initial condition.")
+            If status = femap.zReturnCode.FE_FAIL Then
+                App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Element " & element(i) & " does not exist in definition of initial condition.")
             Else
                 number = prop_topo(prop_id.IndexOf(elem.propID), elem.topology)
                 w.writeline(element(i) & " " & number)
@@ -357,11 +356,11 @@ Module ZalmeriaInitialCondition
         For i = 0 To surface_no - 1
 
             status = surf.Get(surface(i))
-            If status = -1 Then
+            If status = femap.zReturnCode.FE_OK Then
                 ' Nodes are collected from the surface loaded by the Get just above. The variant
                 ' is reset after each surface so the next call fills a fresh array.
                 status = surf.Nodes(True, True, count, nodes)
-                If status = -1 Then
+                If status = femap.zReturnCode.FE_OK Then
                     For j = 0 To count - 1
                         w.writeline(nodes(j))
                     Next
@@ -656,12 +655,11 @@ Module ZalmeriaInitialCondition
         'output solid items
         For i = 0 To solid_no - 1
 
-            ' -1 is the Femap API success code. Solids that fail to load are skipped without a
-            ' message.
+            ' Solids that fail to load are skipped without a message.
             status = solid_vol.Get(solid(i))
-            If status = -1 Then
+            If status = femap.zReturnCode.FE_OK Then
                 status = solid_vol.Elements(elem_no, elem_ids)
-                If status = -1 Then
+                If status = femap.zReturnCode.FE_OK Then
                     For j = 0 To elem_no - 1
                         elem.Get(elem_ids(j))
                         ' The prop_topo lookup runs before the topology filter. An element of a
@@ -686,9 +684,9 @@ Module ZalmeriaInitialCondition
 
             ' Volume IDs are loaded through the same Solid object as the solid IDs.
             status = solid_vol.Get(volume(i))
-            If status = -1 Then
+            If status = femap.zReturnCode.FE_OK Then
                 status = solid_vol.Elements(elem_no, elem_ids)
-                If status = -1 Then
+                If status = femap.zReturnCode.FE_OK Then
                     For j = 0 To elem_no - 1
                         elem.Get(elem_ids(j))
                         number = prop_topo(prop_id.IndexOf(elem.propID), elem.topology)
@@ -713,8 +711,8 @@ Module ZalmeriaInitialCondition
             ' A missing element is reported and skipped. An existing element of another topology
             ' is skipped without a message.
             status = elem.Get(element(i))
-            If status = 0 Then
-                App.feAppMessage(CType(3, femap.zMessageColor), "Element " & element(i) & " does not exist in definition of initial condition.")
+            If status = femap.zReturnCode.FE_FAIL Then
+                App.feAppMessage(femap.zMessageColor.FCM_ERROR, "Element " & element(i) & " does not exist in definition of initial condition.")
             Else
                 number = prop_topo(prop_id.IndexOf(elem.propID), elem.topology)
                 Select Case elem.topology
@@ -746,11 +744,11 @@ Module ZalmeriaInitialCondition
         For i = 0 To solid_no - 1
 
             status = solid_vol.Get(solid(i))
-            If status = -1 Then
+            If status = femap.zReturnCode.FE_OK Then
                 ' Nodes come from the entity loaded by the Get just above. The variant is reset
                 ' after each entity so the next call fills a fresh array.
                 status = solid_vol.Nodes(True, True, count, nodes)
-                If status = -1 Then
+                If status = femap.zReturnCode.FE_OK Then
                     For j = 0 To count - 1
                         w.writeline(nodes(j))
                     Next
@@ -762,9 +760,9 @@ Module ZalmeriaInitialCondition
         For i = 0 To volume_no - 1
 
             status = solid_vol.Get(volume(i))
-            If status = -1 Then
+            If status = femap.zReturnCode.FE_OK Then
                 status = solid_vol.Nodes(True, True, count, nodes)
-                If status = -1 Then
+                If status = femap.zReturnCode.FE_OK Then
                     For j = 0 To count - 1
                         w.writeline(nodes(j))
                     Next

@@ -893,7 +893,7 @@ Partial Module BelveNo
         '   get a list of all the Node ID's in the model
 
         numr = node.GetAllArray(0, inodecount, NodeId, Nx, Ny, Nz, Nvs, Ntps, NumDOF, DOFid)
-        If (numr = 0) Then
+        If (numr = femap.zReturnCode.FE_FAIL) Then
             App.feAppMessage(femap.zMessageColor.FCM_ERROR, _
                     "Unable to retrieve nodal data from the model.")
         End If
@@ -3174,9 +3174,9 @@ Analysis_End:
         Dim notes As String = ""
         Dim NoteArr() As String
         numr = App.feNotesGet(1, notes)
-        ' Notes are written only when the call returns -1. Each line becomes a '*' line, and
+        ' Notes are written only when the call returns FE_OK. Each line becomes a '*' line, and
         ' splitting on line feed leaves any carriage return at the end of a line.
-        If (numr = -1) Then
+        If (numr = femap.zReturnCode.FE_OK) Then
             NoteArr = Split(notes, vbLf)
             w.WriteLine("* FEMAP MODEL NOTES: ")
             For i = 0 To UBound(NoteArr)
