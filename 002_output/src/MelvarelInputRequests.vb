@@ -5,13 +5,10 @@ Module MelvarelInputRequests
         'gets input from user data for Input
         Dim App As femap.model
         Dim UserData As femap.UserData
-        Dim UDSet As Integer
-        Dim InputReqTitle As String
 
         App = GetObject(, "femap.model")
         UserData = App.feUserData
-        InputReqTitle = "input_req_set_f"
-        UDSet = UserData.GetTitle(InputReqTitle)
+        UserData.GetTitle("input_req_set_f")
         UserData.ReadString(input_file)
     End Sub
 End Module

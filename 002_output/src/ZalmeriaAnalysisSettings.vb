@@ -39,7 +39,6 @@ Module ZalmeriaAnalysisSettings
         Dim usr As femap.UserData
         usr = App.feUserData
         Dim rc As Integer
-        Dim return_code As Integer
         rc = usr.GetTitle("zalmeria_idof")
         ' The 5-entry idof array is read first. If the title is not found, all five entries are
         ' set to 0 instead.
@@ -104,10 +103,9 @@ Module ZalmeriaAnalysisSettings
         usr.ReadLong(outer_max_iteration)
         ' The flat array is in column-major order: element (ii, jj) is at jj*11 + ii. For example,
         ' (2, 1) comes from index 13.
-        return_code = usr.ReadDoubleArray(99, td_array)
+        rc = usr.ReadDoubleArray(99, td_array)
         ' The if-test below depends on this return code. If the read fails,
         ' outer_iteration_parameters keeps its earlier contents.
-        rc = return_code
         If rc = zReturnCode.FE_OK Then
             For ii = 0 To 10
                 For jj = 0 To 8

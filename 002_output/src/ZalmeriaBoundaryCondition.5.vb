@@ -2,15 +2,13 @@ Partial Module ZalmeriaBoundaryCondition
 
     Public Sub leader_follower()
         Dim i, j, k, leader_node_count, follower_node_count As Integer
-        Dim lf_data, point_data, e, fc, node_data As femap.UserData
+        Dim lf_data, point_data, node_data As femap.UserData
         Dim pt As femap.Point
         Dim follower_nodes, leader_nodes As Object
         Dim rc, lf_count, leader_rc, follower_rc, next_item As Integer
 
         lf_data = App.feUserData
         point_data = App.feUserData
-        e = App.feUserData
-        fc = App.feUserData
         node_data = App.feUserData
         pt = App.fePoint
 

@@ -196,7 +196,7 @@ Partial Module BelveNo
         End If
 
         If ZalmeriaAnalysisSettings.fsi_interaction = "YES" Then
-            w.WriteLine("TOLERANCES FLUID-STRUCTURE CONVERGENCE=" + CStr(ZalmeriaAnalysisSettings.fsi_convergence) _
+            w.WriteLine("TOLERANCES FLUID-STRUCTURE CONVERGENCE=" + ZalmeriaAnalysisSettings.fsi_convergence _
                         + " ITLIM=" + CStr(ZalmeriaAnalysisSettings.fsi_itlim) _
                         + " COUPLING=" + ZalmeriaAnalysisSettings.fsi_coupling + ",")
 
