@@ -69,7 +69,7 @@ Public Class Form1
         Dim fe_ud3 As femap.UserData = app.feUserData
         Dim fe_ud4 As femap.UserData = app.feUserData
         Dim fe_ud5 As femap.UserData = app.feUserData
-        Dim title As Integer = fe_ud1.GetTitle("leader_follower_data")
+        Dim rc As Integer = fe_ud1.GetTitle("leader_follower_data")
         Dim leader_follower_size As Integer
         ' The header is the relation count followed by the last handed-out number, in the order
         ' OK_Button_Click writes them.
@@ -78,7 +78,7 @@ Public Class Form1
         fe_ud1.Truncate(0)
         ' Stored relations are loaded only when the header lookup returned -1 and the count is
         ' positive. Otherwise the form starts with everything disabled until Add is pressed.
-        If (title = -1 And leader_follower_size > 0) Then
+        If (rc = -1 And leader_follower_size > 0) Then
 
             Dim lf_id As Integer
             Dim lf_follower_type As Integer
@@ -88,7 +88,7 @@ Public Class Form1
 
             For i = 1 To leader_follower_size
 
-                title = fe_ud1.GetTitle("leader_follower_data_" & i)
+                rc = fe_ud1.GetTitle("leader_follower_data_" & i)
 
                 ' These six fields are read in the same order OK_Button_Click writes them into
                 ' each "leader_follower_data_" record.
@@ -105,7 +105,7 @@ Public Class Form1
                 ' and lf position then differ.
                 Select Case lf_define_type
                     Case 0 'node define type
-                        title = fe_ud4.GetTitle("leader_follower_node_" & i)
+                        rc = fe_ud4.GetTitle("leader_follower_node_" & i)
                         Dim temp_node_1 As Object = Nothing
                         Dim temp_node_2 As Object = Nothing
 
@@ -124,7 +124,7 @@ Public Class Form1
                         lf.Add(lf_point_test)
                         fe_ud4.Truncate(0)
                     Case 1 'point define type
-                        title = fe_ud2.GetTitle("leader_follower_point_" & i)
+                        rc = fe_ud2.GetTitle("leader_follower_point_" & i)
                         Dim temp_point_1 As Object = Nothing
                         Dim temp_point_2 As Object = Nothing
 
@@ -139,7 +139,7 @@ Public Class Form1
                         lf.Add(lf_point_test)
                         fe_ud2.Truncate(0)
                     Case 2 'line define type
-                        title = fe_ud3.GetTitle("leader_follower_line_" & i)
+                        rc = fe_ud3.GetTitle("leader_follower_line_" & i)
                         Dim temp_line_1 As Object = Nothing
                         Dim temp_line_2 As Object = Nothing
 
@@ -154,7 +154,7 @@ Public Class Form1
                         lf.Add(lf_point_test)
                         fe_ud3.Truncate(0)
                     Case 3 'surface define type
-                        title = fe_ud5.GetTitle("leader_follower_surface_" & i)
+                        rc = fe_ud5.GetTitle("leader_follower_surface_" & i)
                         Dim temp_surface_1 As Object = Nothing
                         Dim temp_surface_2 As Object = Nothing
                         Dim temp_size_1 As Integer
@@ -222,7 +222,7 @@ Public Class Form1
         ' The count and index here are what Form1_Load reads back as the header.
         fe_ud1.WriteLong(lf.Count)
         fe_ud1.WriteLong(index)
-        Dim title As Integer = fe_ud1.PutTitle("leader_follower_data")
+        Dim rc As Integer = fe_ud1.PutTitle("leader_follower_data")
         fe_ud1.Truncate(0)
 
         Dim slipping_boundary As Integer
@@ -266,7 +266,7 @@ Public Class Form1
 
                     ' The geometry record uses the same suffix i as its data record, which is how
                     ' Form1_Load pairs them.
-                    title = fe_ud4.PutTitle("leader_follower_node_" & i)
+                    rc = fe_ud4.PutTitle("leader_follower_node_" & i)
                     fe_ud4.Truncate(0)
                 Case 1
                     Dim fe_ud2 As femap.UserData = app.feUserData
@@ -278,7 +278,7 @@ Public Class Form1
                     fe_ud2.WriteLong(lf_point_follower.Length)
                     fe_ud2.WriteLongArray(lf_point_follower.Length, lf_point_follower)
 
-                    title = fe_ud2.PutTitle("leader_follower_point_" & i)
+                    rc = fe_ud2.PutTitle("leader_follower_point_" & i)
                     fe_ud2.Truncate(0)
 
                 Case 2
@@ -291,7 +291,7 @@ Public Class Form1
                     fe_ud3.WriteLong(lf_line_follower.Length)
                     fe_ud3.WriteLongArray(lf_line_follower.Length, lf_line_follower)
 
-                    title = fe_ud3.PutTitle("leader_follower_line_" & i)
+                    rc = fe_ud3.PutTitle("leader_follower_line_" & i)
                     fe_ud3.Truncate(0)
                 Case 3
                     Dim fe_ud5 As femap.UserData = app.feUserData
@@ -303,10 +303,10 @@ Public Class Form1
                     fe_ud5.WriteLong(lf_surface_follower.Length)
                     fe_ud5.WriteLongArray(lf_surface_follower.Length, lf_surface_follower)
 
-                    title = fe_ud5.PutTitle("leader_follower_surface_" & i)
+                    rc = fe_ud5.PutTitle("leader_follower_surface_" & i)
                     fe_ud5.Truncate(0)
             End Select
-            title = fe_ud1.PutTitle("leader_follower_data_" & i)
+            rc = fe_ud1.PutTitle("leader_follower_data_" & i)
             fe_ud1.Truncate(0)
         Next
 
@@ -843,10 +843,10 @@ Public Class Form1
             Case 1
                 Dim set_1 As femap.Set
                 set_1 = app.feSet
-                Dim option_1 As Integer = set_1.Select(femap.zDataType.FT_POINT, True, "Please select point to define leader-follower")
+                Dim rc As Integer = set_1.Select(femap.zDataType.FT_POINT, True, "Please select point to define leader-follower")
                 ' A return of 4 produces the "no entities" message, both in a dialog and in the
                 ' Femap message window.
-                If (option_1 = 4) Then
+                If (rc = 4) Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -861,8 +861,8 @@ Public Class Form1
             Case 3
                 Dim set_3 As femap.Set
                 set_3 = app.feSet
-                Dim option_3 As Integer = set_3.Select(femap.zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
-                If (option_3 = 4) Then
+                Dim rc As Integer = set_3.Select(femap.zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If (rc = 4) Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
