@@ -796,8 +796,7 @@ Public Class Form1
     ''' </summary>
     Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox_3D.SelectedIndexChanged
 
-        Dim input_value As Integer = ComboBox_3D.SelectedIndex
-        Select Case input_value
+        Select Case ComboBox_3D.SelectedIndex
             Case 0
                 DataGridView_point.Hide()
                 DataGridView_line.Hide()
