@@ -76,9 +76,9 @@ Public Class Form1
         fe_ud1.ReadLong(leader_follower_size)
         fe_ud1.ReadLong(index)
         fe_ud1.Truncate(0)
-        ' Stored relations are loaded only when the header lookup returned -1 and the count is
+        ' Stored relations are loaded only when the header lookup returned FE_OK and the count is
         ' positive. Otherwise the form starts with everything disabled until Add is pressed.
-        If (rc = -1 And leader_follower_size > 0) Then
+        If (rc = femap.zReturnCode.FE_OK And leader_follower_size > 0) Then
 
             Dim lf_id As Integer
             Dim lf_follower_type As Integer
@@ -843,9 +843,9 @@ Public Class Form1
                 Dim set_1 As femap.Set
                 set_1 = app.feSet
                 Dim rc As Integer = set_1.Select(femap.zDataType.FT_POINT, True, "Please select point to define leader-follower")
-                ' A return of 4 produces the "no entities" message, both in a dialog and in the
+                ' FE_NOT_EXIST produces the "no entities" message, both in a dialog and in the
                 ' Femap message window.
-                If (rc = 4) Then
+                If (rc = femap.zReturnCode.FE_NOT_EXIST) Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -861,7 +861,7 @@ Public Class Form1
                 Dim set_3 As femap.Set
                 set_3 = app.feSet
                 Dim rc As Integer = set_3.Select(femap.zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
-                If (rc = 4) Then
+                If (rc = femap.zReturnCode.FE_NOT_EXIST) Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
