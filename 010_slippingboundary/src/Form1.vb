@@ -1079,15 +1079,15 @@ Public Class Form1
                     Case 0  ' Curve
 
                         Dim set_curve As femap.Set
-                        Dim err_message As Int32
+                        Dim rc As Int32
 
                         set_curve = app.feSet
-                        err_message = set_curve.Select(femap.zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                        rc = set_curve.Select(femap.zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                         ' A cancelled pick leaves the grid as it was.
-                        If err_message = femap.zReturnCode.FE_CANCEL Then Exit Select
+                        If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
 
                         ' display error message if selecting wrong dimension entity
-                        If err_message = 4 Then
+                        If rc = 4 Then
 
                             MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                             app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
@@ -1138,14 +1138,14 @@ Public Class Form1
                     Case 0  ' Surface
 
                         Dim set_surface As femap.Set
-                        Dim err_message As Int32
+                        Dim rc As Int32
 
                         set_surface = app.feSet
-                        err_message = set_surface.Select(femap.zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
-                        If err_message = femap.zReturnCode.FE_CANCEL Then Exit Select
+                        rc = set_surface.Select(femap.zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                        If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
 
                         ' display error message if selecting wrong dimension entity
-                        If err_message = 4 Then
+                        If rc = 4 Then
 
                             MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                             app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
