@@ -119,9 +119,9 @@ Public Class Form1
         ' loaded.
         data_sb_p.ReadLong(index)
 
-        ' Entries load only when GetTitle returned -1 and the count is positive; otherwise editing
+        ' Entries load only when GetTitle returned FE_OK and the count is positive; otherwise editing
         ' stays disabled until Add is pressed.
-        If result = -1 And n_s > 0 Then
+        If result = femap.zReturnCode.FE_OK And n_s > 0 Then
 
             For p = 1 To n_s
 
@@ -1087,7 +1087,7 @@ Public Class Form1
                         If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
 
                         ' display error message if selecting wrong dimension entity
-                        If rc = 4 Then
+                        If rc = femap.zReturnCode.FE_NOT_EXIST Then
 
                             MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                             app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
@@ -1145,7 +1145,7 @@ Public Class Form1
                         If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
 
                         ' display error message if selecting wrong dimension entity
-                        If rc = 4 Then
+                        If rc = femap.zReturnCode.FE_NOT_EXIST Then
 
                             MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                             app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
