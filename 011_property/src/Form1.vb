@@ -142,13 +142,12 @@ Public Class Form1
                 Me.Close()
             End If
 
-            Dim utitle As Integer
             Dim nwords As Integer
 
             ' Header record "prop" holds two longs: the number of stored entries and the last ID
             ' handed out. The read order here must match the write order in OK_Button_Click.
             udat = app.feUserData
-            utitle = udat.GetTitle("prop")
+            rc = udat.GetTitle("prop")
             udat.ReadLong(nwords)
             udat.ReadLong(index)
 
@@ -157,7 +156,7 @@ Public Class Form1
 
             ' A GetTitle result of -1 is taken to mean the header was found. nwords is the number
             ' of "prop_1" .. "prop_n" records to read.
-            If utitle = -1 And nwords > 0 Then
+            If rc = -1 And nwords > 0 Then
                 Dim prop_ID As Integer
                 Dim title As String
                 Dim point As Integer
@@ -166,7 +165,7 @@ Public Class Form1
                 ' death and strain. 2D and 3D solid hold birth, death, strain and a long stress
                 ' reference.
                 For i As Integer = 1 To nwords
-                    utitle = udat.GetTitle("prop_" + CStr(i))
+                    rc = udat.GetTitle("prop_" + CStr(i))
                     ' Reset before each read so a failed ReadString cannot leave the previous
                     ' record's text in place.
                     title = ""
@@ -299,7 +298,7 @@ Public Class Form1
         With app
             Dim applyToText As String = ""
             Dim point As Integer
-            Dim utitle As Integer
+            Dim rc As Integer
             Dim udat As femap.UserData
             Dim prop_ID As Integer
             ' index 0 means no entry exists, so there is nothing on screen to store.
@@ -340,7 +339,7 @@ Public Class Form1
             ' continues from that ID.
             udat.WriteLong(prop.Count)
             udat.WriteLong(index)
-            utitle = udat.PutTitle("prop")
+            rc = udat.PutTitle("prop")
             udat.Truncate(0)
             applyToText = ""
             ' Records are written in collection order as prop_1 .. prop_n. Load reads them back in
@@ -422,7 +421,7 @@ Public Class Form1
                 End If
                 ' The buffer is filed under its title only after all its values are written.
                 ' Truncate then empties it for the next record.
-                utitle = udat.PutTitle("prop_" + CStr(i))
+                rc = udat.PutTitle("prop_" + CStr(i))
                 udat.Truncate(0)
             Next
             Me.Close()
