@@ -184,7 +184,7 @@ Public Class Form1
                         udat.ReadDouble(birth_time)
                         udat.ReadDouble(death_time)
                         prop.Add(New prop_truss(prop_ID, title, birth_time, death_time))
-                        prop_number.Items.Add(CInt(prop_ID))
+                        prop_number.Items.Add(prop_ID)
                         ' Selecting the last entry raises prop_number_SelectedIndexChanged. With
                         ' previousIndex still 0 and indexAdded False, that handler only loads this
                         ' entry into the panel.
@@ -198,7 +198,7 @@ Public Class Form1
                         udat.ReadDouble(birth_time)
                         udat.ReadDouble(death_time)
                         prop.Add(New prop_beam(prop_ID, title, birth_time, death_time))
-                        prop_number.Items.Add(CInt(prop_ID))
+                        prop_number.Items.Add(prop_ID)
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
@@ -214,7 +214,7 @@ Public Class Form1
                         udat.ReadLong(stress_reference)
                         prop.Add(New prop_2d_solid(prop_ID, title, birth_time, death_time,
                                                    plastic_strain, stress_reference))
-                        prop_number.Items.Add(CInt(prop_ID))
+                        prop_number.Items.Add(prop_ID)
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
@@ -230,7 +230,7 @@ Public Class Form1
                         udat.ReadLong(stress_reference)
                         prop.Add(New prop_3d_solid(prop_ID, title, birth_time, death_time,
                                                    plastic_strain, stress_reference))
-                        prop_number.Items.Add(CInt(prop_ID))
+                        prop_number.Items.Add(prop_ID)
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
@@ -243,7 +243,7 @@ Public Class Form1
                         udat.ReadDouble(death_time)
                         udat.ReadDouble(plastic_strain)
                         prop.Add(New prop_shell(prop_ID, title, birth_time, death_time, plastic_strain))
-                        prop_number.Items.Add(CInt(prop_ID))
+                        prop_number.Items.Add(prop_ID)
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
@@ -254,7 +254,7 @@ Public Class Form1
                         udat.ReadDouble(birth_time)
                         udat.ReadDouble(death_time)
                         prop.Add(New prop_spring(prop_ID, title, birth_time, death_time))
-                        prop_number.Items.Add(CInt(prop_ID))
+                        prop_number.Items.Add(prop_ID)
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
