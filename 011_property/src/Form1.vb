@@ -154,9 +154,9 @@ Public Class Form1
             ' Clears the buffer so the next GetTitle starts from an empty record.
             udat.Truncate(0)
 
-            ' A GetTitle result of -1 is taken to mean the header was found. nwords is the number
+            ' A GetTitle result of FE_OK is taken to mean the header was found. nwords is the number
             ' of "prop_1" .. "prop_n" records to read.
-            If rc = -1 And nwords > 0 Then
+            If rc = femap.zReturnCode.FE_OK And nwords > 0 Then
                 Dim prop_ID As Integer
                 Dim title As String
                 Dim point As Integer
