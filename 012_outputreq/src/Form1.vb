@@ -23,13 +23,13 @@ Public Class Form1
 
         'Default Form Settings From Model User Data
         uData = model1.feUserData()
-        Dim id As Integer
+        Dim rc As Integer
         'Check if output_req_set has been set
-        id = uData.GetTitle("output_req_set")
+        rc = uData.GetTitle("output_req_set")
 
         Dim output As String
 
-        If id = -1 Then
+        If rc = -1 Then
             output = "OP2"
             ' This is the first of 19 positional reads: the output type, ten nodal values, four
             ' element values, then four solid values. They must match the WriteString calls in
@@ -247,12 +247,12 @@ Public Class Form1
         uData = model1.feUserData()
         ' This is a fresh UserData object, so the lookup finds the separate "input_file_strategy"
         ' record rather than the one read above.
-        id = uData.GetTitle("input_file_strategy")
+        rc = uData.GetTitle("input_file_strategy")
 
         Dim output_bool As Boolean
 
         'Check if input_file_strategy is already set
-        If id = -1 Then
+        If rc = -1 Then
             output_bool = False
 
             'Read the option
@@ -514,10 +514,10 @@ Public Class Form1
         uData.WriteString(type_17)
         uData.WriteString(type_18)
 
-        Dim id As Integer
+        Dim rc As Integer
 
         'Save the output requests under output_req_set
-        id = uData.PutTitle("output_req_set")
+        rc = uData.PutTitle("output_req_set")
 
         'Write Custom Input File Translation Option
         uData = model1.feUserData()
@@ -535,7 +535,7 @@ Public Class Form1
         uData.WriteBool(output_bool)
 
         ' PutTitle runs after the flag is written and names the record that Form1_Load looks up.
-        id = uData.PutTitle("input_file_strategy")
+        rc = uData.PutTitle("input_file_strategy")
 
         Me.Close()
 
