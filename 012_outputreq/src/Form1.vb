@@ -29,7 +29,7 @@ Public Class Form1
 
         Dim output As String
 
-        If rc = -1 Then
+        If rc = zReturnCode.FE_OK Then
             output = "OP2"
             ' This is the first of 19 positional reads: the output type, ten nodal values, four
             ' element values, then four solid values. They must match the WriteString calls in
@@ -252,7 +252,7 @@ Public Class Form1
         Dim output_bool As Boolean
 
         'Check if input_file_strategy is already set
-        If rc = -1 Then
+        If rc = zReturnCode.FE_OK Then
             output_bool = False
 
             'Read the option
