@@ -53,7 +53,7 @@ Public Class Form1
         Dim field3 As UserData
         Dim field4 As UserData
         Dim field5 As UserData
-        Dim label As Integer
+        Dim rc As Integer
         Dim numfields As Integer
         Dim initialType As Integer
         Dim initialID As Integer
@@ -76,7 +76,7 @@ Public Class Form1
         End If
 
         With app.feUserData
-            label = .GetTitle("zalmeria_solver")
+            rc = .GetTitle("zalmeria_solver")
             .ReadString(fcbi)
 
             ' Element targets are offered only for "CENTER", and "YES" removes them. Any other
@@ -114,13 +114,13 @@ Public Class Form1
             ' Master record layout: the number of conditions, the last number handed out, then one
             ' (ID, type) pair per condition. Type 1 is velocity, 2 pressure, 3 temperature and 4
             ' turbulence.
-            label = field1.GetTitle("initial_data_2D")
+            rc = field1.GetTitle("initial_data_2D")
             field1.ReadLong(numfields)
             field1.ReadLong(index)
 
             ' Conditions are loaded only when GetTitle returns -1 and the count is positive.
             ' Otherwise the editors stay disabled until Add.
-            If label = -1 And numfields > 0 Then
+            If rc = -1 And numfields > 0 Then
 
                 ' The per-type records are named by position i, not by condition ID. They must be
                 ' read in the same order OK_Button writes them, and OK_Button also names them by
@@ -133,7 +133,7 @@ Public Class Form1
                             ' Field order must match OK_Button exactly: surface count, surface
                             ' IDs, element count, element IDs, X, Y and Z velocity, then the
                             ' apply-to flag.
-                            label = field2.GetTitle("initial_velocity_2D_" & i)
+                            rc = field2.GetTitle("initial_velocity_2D_" & i)
 
                             Dim surface As Object = Nothing
                             Dim element As Object = Nothing
@@ -169,7 +169,7 @@ Public Class Form1
                             ' Pressure layout is surface count, surface IDs, element count,
                             ' element IDs, magnitude, then the apply-to flag, the same order
                             ' OK_Button writes it.
-                            label = field3.GetTitle("initial_pressure_2D_" & i)
+                            rc = field3.GetTitle("initial_pressure_2D_" & i)
 
                             Dim surface As Object = Nothing
                             Dim element As Object = Nothing
@@ -195,7 +195,7 @@ Public Class Form1
                         Case 3
                             ' Temperature uses the same layout as pressure, with the magnitude
                             ' holding the temperature.
-                            label = field4.GetTitle("initial_temperature_2D_" & i)
+                            rc = field4.GetTitle("initial_temperature_2D_" & i)
 
                             Dim surface As Object = Nothing
                             Dim element As Object = Nothing
@@ -221,7 +221,7 @@ Public Class Form1
                         Case 4
                             ' Turbulence layout is the counts and ID lists as above, then K
                             ' energy, E dissipation and the apply-to flag.
-                            label = field5.GetTitle("initial_turbulence_2D_" & i)
+                            rc = field5.GetTitle("initial_turbulence_2D_" & i)
 
                             Dim surface As Object = Nothing
                             Dim element As Object = Nothing
@@ -278,7 +278,7 @@ Public Class Form1
         Dim field4 As UserData
         Dim initialID As Integer
         Dim initialType As Integer
-        Dim label As Integer
+        Dim rc As Integer
 
         On Error Resume Next
         app = GetObject(, "femap.model")
@@ -339,7 +339,7 @@ Public Class Form1
                         field2.WriteDouble(yvel)
                         field2.WriteDouble(zvel)
                         field2.WriteLong(applyTo)
-                        label = field2.PutTitle("initial_velocity_2D_" & i)
+                        rc = field2.PutTitle("initial_velocity_2D_" & i)
                         ' Truncate(0) resets the buffer before the next condition of the same type
                         ' is written into it.
                         field2.Truncate(0)
@@ -354,7 +354,7 @@ Public Class Form1
                         field1.WriteLongArray(element.Length, element)
                         field1.WriteDouble(magnitude)
                         field1.WriteLong(applyTo)
-                        label = field1.PutTitle("initial_pressure_2D_" & i)
+                        rc = field1.PutTitle("initial_pressure_2D_" & i)
                         field1.Truncate(0)
                     Case 3
                         Dim surface() As Integer = CType(initial(i), initial_temperature).getSurface()
@@ -367,7 +367,7 @@ Public Class Form1
                         field3.WriteLongArray(element.Length, element)
                         field3.WriteDouble(magnitude)
                         field3.WriteLong(applyTo)
-                        label = field3.PutTitle("initial_temperature_2D_" & i)
+                        rc = field3.PutTitle("initial_temperature_2D_" & i)
                         field3.Truncate(0)
                     Case 4
                         Dim surface() As Integer = CType(initial(i), initial_turbulence).getSurface()
@@ -382,11 +382,11 @@ Public Class Form1
                         field4.WriteDouble(kEnergy)
                         field4.WriteDouble(eDissipation)
                         field4.WriteLong(applyTo)
-                        label = field4.PutTitle("initial_turbulence_2D_" & i)
+                        rc = field4.PutTitle("initial_turbulence_2D_" & i)
                         field4.Truncate(0)
                 End Select
             Next
-            label = .PutTitle("initial_data_2D")
+            rc = .PutTitle("initial_data_2D")
             Me.Close()
         End With
 
