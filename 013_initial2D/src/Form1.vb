@@ -48,11 +48,11 @@ Public Class Form1
 
         Dim app As model
         Dim i As Integer
-        Dim field1 As UserData
-        Dim field2 As UserData
-        Dim field3 As UserData
-        Dim field4 As UserData
-        Dim field5 As UserData
+        Dim master_data As UserData
+        Dim velocity_data As UserData
+        Dim pressure_data As UserData
+        Dim temperature_data As UserData
+        Dim turbulence_data As UserData
         Dim rc As Integer
         Dim numfields As Integer
         Dim initialType As Integer
@@ -93,11 +93,11 @@ Public Class Form1
                 ComboBox_turbulence_1.Items.Add("Element")
             End If
 
-            field1 = app.feUserData
-            field2 = app.feUserData
-            field3 = app.feUserData
-            field4 = app.feUserData
-            field5 = app.feUserData
+            master_data = app.feUserData
+            velocity_data = app.feUserData
+            pressure_data = app.feUserData
+            temperature_data = app.feUserData
+            turbulence_data = app.feUserData
 
             data_table_velocity_1.Columns.Add("Surface Number")
             data_table_velocity_2.Columns.Add("Element Number")
@@ -114,9 +114,9 @@ Public Class Form1
             ' Master record layout: the number of conditions, the last number handed out, then one
             ' (ID, type) pair per condition. Type 1 is velocity, 2 pressure, 3 temperature and 4
             ' turbulence.
-            rc = field1.GetTitle("initial_data_2D")
-            field1.ReadLong(numfields)
-            field1.ReadLong(index)
+            rc = master_data.GetTitle("initial_data_2D")
+            master_data.ReadLong(numfields)
+            master_data.ReadLong(index)
 
             ' Conditions are loaded only when GetTitle returns -1 and the count is positive.
             ' Otherwise the editors stay disabled until Add.
@@ -126,14 +126,14 @@ Public Class Form1
                 ' read in the same order OK_Button writes them, and OK_Button also names them by
                 ' collection position.
                 For i = 1 To numfields
-                    field1.ReadLong(initialID)
-                    field1.ReadLong(initialType)
+                    master_data.ReadLong(initialID)
+                    master_data.ReadLong(initialType)
                     Select Case initialType
                         Case 1
                             ' Field order must match OK_Button exactly: surface count, surface
                             ' IDs, element count, element IDs, X, Y and Z velocity, then the
                             ' apply-to flag.
-                            rc = field2.GetTitle("initial_velocity_2D_" & i)
+                            rc = velocity_data.GetTitle("initial_velocity_2D_" & i)
 
                             Dim surface As Object = Nothing
                             Dim element As Object = Nothing
@@ -144,14 +144,14 @@ Public Class Form1
                             Dim zvel As Double
                             Dim applyTo As Integer
 
-                            field2.ReadLong(surfacecount)
-                            field2.ReadLongArray(surfacecount, surface)
-                            field2.ReadLong(elementcount)
-                            field2.ReadLongArray(elementcount, element)
-                            field2.ReadDouble(xvel)
-                            field2.ReadDouble(yvel)
-                            field2.ReadDouble(zvel)
-                            field2.ReadLong(applyTo)
+                            velocity_data.ReadLong(surfacecount)
+                            velocity_data.ReadLongArray(surfacecount, surface)
+                            velocity_data.ReadLong(elementcount)
+                            velocity_data.ReadLongArray(elementcount, element)
+                            velocity_data.ReadDouble(xvel)
+                            velocity_data.ReadDouble(yvel)
+                            velocity_data.ReadDouble(zvel)
+                            velocity_data.ReadLong(applyTo)
 
                             initial.Add(New initial_velocity(initialID, surface, element, xvel, yvel, zvel, applyTo))
                             ' List item i - 1 corresponds to collection item i, and every handler
@@ -169,7 +169,7 @@ Public Class Form1
                             ' Pressure layout is surface count, surface IDs, element count,
                             ' element IDs, magnitude, then the apply-to flag, the same order
                             ' OK_Button writes it.
-                            rc = field3.GetTitle("initial_pressure_2D_" & i)
+                            rc = pressure_data.GetTitle("initial_pressure_2D_" & i)
 
                             Dim surface As Object = Nothing
                             Dim element As Object = Nothing
@@ -178,12 +178,12 @@ Public Class Form1
                             Dim magnitude As Double
                             Dim applyTo As Integer
 
-                            field3.ReadLong(surfacecount)
-                            field3.ReadLongArray(surfacecount, surface)
-                            field3.ReadLong(elementcount)
-                            field3.ReadLongArray(elementcount, element)
-                            field3.ReadDouble(magnitude)
-                            field3.ReadLong(applyTo)
+                            pressure_data.ReadLong(surfacecount)
+                            pressure_data.ReadLongArray(surfacecount, surface)
+                            pressure_data.ReadLong(elementcount)
+                            pressure_data.ReadLongArray(elementcount, element)
+                            pressure_data.ReadDouble(magnitude)
+                            pressure_data.ReadLong(applyTo)
 
                             initial.Add(New initial_pressure(initialID, surface, element, magnitude, applyTo))
                             initial_condition_number.Items.Add(initialID)
@@ -195,7 +195,7 @@ Public Class Form1
                         Case 3
                             ' Temperature uses the same layout as pressure, with the magnitude
                             ' holding the temperature.
-                            rc = field4.GetTitle("initial_temperature_2D_" & i)
+                            rc = temperature_data.GetTitle("initial_temperature_2D_" & i)
 
                             Dim surface As Object = Nothing
                             Dim element As Object = Nothing
@@ -204,12 +204,12 @@ Public Class Form1
                             Dim magnitude As Double
                             Dim applyTo As Integer
 
-                            field4.ReadLong(surfacecount)
-                            field4.ReadLongArray(surfacecount, surface)
-                            field4.ReadLong(elementcount)
-                            field4.ReadLongArray(elementcount, element)
-                            field4.ReadDouble(magnitude)
-                            field4.ReadLong(applyTo)
+                            temperature_data.ReadLong(surfacecount)
+                            temperature_data.ReadLongArray(surfacecount, surface)
+                            temperature_data.ReadLong(elementcount)
+                            temperature_data.ReadLongArray(elementcount, element)
+                            temperature_data.ReadDouble(magnitude)
+                            temperature_data.ReadLong(applyTo)
 
                             initial.Add(New initial_temperature(initialID, surface, element, magnitude, applyTo))
                             initial_condition_number.Items.Add(initialID)
@@ -221,7 +221,7 @@ Public Class Form1
                         Case 4
                             ' Turbulence layout is the counts and ID lists as above, then K
                             ' energy, E dissipation and the apply-to flag.
-                            rc = field5.GetTitle("initial_turbulence_2D_" & i)
+                            rc = turbulence_data.GetTitle("initial_turbulence_2D_" & i)
 
                             Dim surface As Object = Nothing
                             Dim element As Object = Nothing
@@ -231,13 +231,13 @@ Public Class Form1
                             Dim eDissipation As Double
                             Dim applyTo As Integer
 
-                            field5.ReadLong(surfacecount)
-                            field5.ReadLongArray(surfacecount, surface)
-                            field5.ReadLong(elementcount)
-                            field5.ReadLongArray(elementcount, element)
-                            field5.ReadDouble(kEnergy)
-                            field5.ReadDouble(eDissipation)
-                            field5.ReadLong(applyTo)
+                            turbulence_data.ReadLong(surfacecount)
+                            turbulence_data.ReadLongArray(surfacecount, surface)
+                            turbulence_data.ReadLong(elementcount)
+                            turbulence_data.ReadLongArray(elementcount, element)
+                            turbulence_data.ReadDouble(kEnergy)
+                            turbulence_data.ReadDouble(eDissipation)
+                            turbulence_data.ReadLong(applyTo)
 
                             initial.Add(New initial_turbulence(initialID, surface, element, kEnergy, eDissipation, applyTo))
                             initial_condition_number.Items.Add(initialID)
@@ -272,10 +272,10 @@ Public Class Form1
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
         Dim app As model
         Dim i As Integer
-        Dim field1 As UserData
-        Dim field2 As UserData
-        Dim field3 As UserData
-        Dim field4 As UserData
+        Dim pressure_data As UserData
+        Dim velocity_data As UserData
+        Dim temperature_data As UserData
+        Dim turbulence_data As UserData
         Dim initialID As Integer
         Dim initialType As Integer
         Dim rc As Integer
@@ -305,10 +305,10 @@ Public Class Form1
         End If
 
         With app.feUserData
-            field2 = app.feUserData
-            field1 = app.feUserData
-            field3 = app.feUserData
-            field4 = app.feUserData
+            velocity_data = app.feUserData
+            pressure_data = app.feUserData
+            temperature_data = app.feUserData
+            turbulence_data = app.feUserData
 
             ' Written in the order Form1_Load reads it: count, last number, then an (ID, type)
             ' pair per condition. The title is attached only after the loop.
@@ -331,59 +331,59 @@ Public Class Form1
                         Dim yvel As Double = CType(initial(i), initial_velocity).getY()
                         Dim zvel As Double = CType(initial(i), initial_velocity).getZ()
                         Dim applyTo As Integer = CType(initial(i), initial_velocity).getApply_to()
-                        field2.WriteLong(surface.Length)
-                        field2.WriteLongArray(surface.Length, surface)
-                        field2.WriteLong(element.Length)
-                        field2.WriteLongArray(element.Length, element)
-                        field2.WriteDouble(xvel)
-                        field2.WriteDouble(yvel)
-                        field2.WriteDouble(zvel)
-                        field2.WriteLong(applyTo)
-                        rc = field2.PutTitle("initial_velocity_2D_" & i)
+                        velocity_data.WriteLong(surface.Length)
+                        velocity_data.WriteLongArray(surface.Length, surface)
+                        velocity_data.WriteLong(element.Length)
+                        velocity_data.WriteLongArray(element.Length, element)
+                        velocity_data.WriteDouble(xvel)
+                        velocity_data.WriteDouble(yvel)
+                        velocity_data.WriteDouble(zvel)
+                        velocity_data.WriteLong(applyTo)
+                        rc = velocity_data.PutTitle("initial_velocity_2D_" & i)
                         ' Truncate(0) resets the buffer before the next condition of the same type
                         ' is written into it.
-                        field2.Truncate(0)
+                        velocity_data.Truncate(0)
                     Case 2
                         Dim surface() As Integer = CType(initial(i), initial_pressure).getSurface()
                         Dim element() As Integer = CType(initial(i), initial_pressure).getElement()
                         Dim magnitude As Double = CType(initial(i), initial_pressure).getMagnitude()
                         Dim applyTo As Integer = CType(initial(i), initial_pressure).getApply_to()
-                        field1.WriteLong(surface.Length)
-                        field1.WriteLongArray(surface.Length, surface)
-                        field1.WriteLong(element.Length)
-                        field1.WriteLongArray(element.Length, element)
-                        field1.WriteDouble(magnitude)
-                        field1.WriteLong(applyTo)
-                        rc = field1.PutTitle("initial_pressure_2D_" & i)
-                        field1.Truncate(0)
+                        pressure_data.WriteLong(surface.Length)
+                        pressure_data.WriteLongArray(surface.Length, surface)
+                        pressure_data.WriteLong(element.Length)
+                        pressure_data.WriteLongArray(element.Length, element)
+                        pressure_data.WriteDouble(magnitude)
+                        pressure_data.WriteLong(applyTo)
+                        rc = pressure_data.PutTitle("initial_pressure_2D_" & i)
+                        pressure_data.Truncate(0)
                     Case 3
                         Dim surface() As Integer = CType(initial(i), initial_temperature).getSurface()
                         Dim element() As Integer = CType(initial(i), initial_temperature).getElement()
                         Dim magnitude As Double = CType(initial(i), initial_temperature).getMagnitude()
                         Dim applyTo As Integer = CType(initial(i), initial_temperature).getApply_to()
-                        field3.WriteLong(surface.Length)
-                        field3.WriteLongArray(surface.Length, surface)
-                        field3.WriteLong(element.Length)
-                        field3.WriteLongArray(element.Length, element)
-                        field3.WriteDouble(magnitude)
-                        field3.WriteLong(applyTo)
-                        rc = field3.PutTitle("initial_temperature_2D_" & i)
-                        field3.Truncate(0)
+                        temperature_data.WriteLong(surface.Length)
+                        temperature_data.WriteLongArray(surface.Length, surface)
+                        temperature_data.WriteLong(element.Length)
+                        temperature_data.WriteLongArray(element.Length, element)
+                        temperature_data.WriteDouble(magnitude)
+                        temperature_data.WriteLong(applyTo)
+                        rc = temperature_data.PutTitle("initial_temperature_2D_" & i)
+                        temperature_data.Truncate(0)
                     Case 4
                         Dim surface() As Integer = CType(initial(i), initial_turbulence).getSurface()
                         Dim element() As Integer = CType(initial(i), initial_turbulence).getElement()
                         Dim kEnergy As Double = CType(initial(i), initial_turbulence).getK_energy()
                         Dim eDissipation As Double = CType(initial(i), initial_turbulence).getE_dissipation()
                         Dim applyTo As Integer = CType(initial(i), initial_turbulence).getApply_to()
-                        field4.WriteLong(surface.Length)
-                        field4.WriteLongArray(surface.Length, surface)
-                        field4.WriteLong(element.Length)
-                        field4.WriteLongArray(element.Length, element)
-                        field4.WriteDouble(kEnergy)
-                        field4.WriteDouble(eDissipation)
-                        field4.WriteLong(applyTo)
-                        rc = field4.PutTitle("initial_turbulence_2D_" & i)
-                        field4.Truncate(0)
+                        turbulence_data.WriteLong(surface.Length)
+                        turbulence_data.WriteLongArray(surface.Length, surface)
+                        turbulence_data.WriteLong(element.Length)
+                        turbulence_data.WriteLongArray(element.Length, element)
+                        turbulence_data.WriteDouble(kEnergy)
+                        turbulence_data.WriteDouble(eDissipation)
+                        turbulence_data.WriteLong(applyTo)
+                        rc = turbulence_data.PutTitle("initial_turbulence_2D_" & i)
+                        turbulence_data.Truncate(0)
                 End Select
             Next
             rc = .PutTitle("initial_data_2D")
