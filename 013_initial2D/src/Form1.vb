@@ -118,9 +118,9 @@ Public Class Form1
             master_data.ReadLong(numfields)
             master_data.ReadLong(index)
 
-            ' Conditions are loaded only when GetTitle returns -1 and the count is positive.
+            ' Conditions are loaded only when GetTitle returns FE_OK and the count is positive.
             ' Otherwise the editors stay disabled until Add.
-            If rc = -1 And numfields > 0 Then
+            If rc = zReturnCode.FE_OK And numfields > 0 Then
 
                 ' The per-type records are named by position i, not by condition ID. They must be
                 ' read in the same order OK_Button writes them, and OK_Button also names them by
@@ -1239,9 +1239,9 @@ Public Class Form1
                 ' A cancelled pick leaves the grid as it was.
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                ' A return of 4 is reported with the no-entities message, and the table is still
+                ' FE_NOT_EXIST is reported with the no-entities message, and the table is still
                 ' cleared below.
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -1262,7 +1262,7 @@ Public Class Form1
                 rc = set_element.Select(zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -1301,7 +1301,7 @@ Public Class Form1
                 rc = set_surface.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -1318,7 +1318,7 @@ Public Class Form1
                 rc = set_element.Select(zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -1357,7 +1357,7 @@ Public Class Form1
                 rc = set_surface.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -1374,7 +1374,7 @@ Public Class Form1
                 rc = set_element.Select(zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -1413,7 +1413,7 @@ Public Class Form1
                 rc = set_surface.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -1430,7 +1430,7 @@ Public Class Form1
                 rc = set_element.Select(zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
