@@ -57,9 +57,9 @@ Public Class Form1
 
         ud1 = MyModel.feUserData
 
-        Dim tagt As Integer
-        tagt = ud1.GetTitle("zalmeria_analyze_data")
-        If tagt = femap.zReturnCode.FE_OK Then
+        Dim rc As Integer
+        rc = ud1.GetTitle("zalmeria_analyze_data")
+        If rc = femap.zReturnCode.FE_OK Then
             Dim MemUnit_Mstore As String = "MB"
             Dim MemUnit_Mmax As String = "MB"
             Dim MemUnit_Msparse As String = "MB"
@@ -312,9 +312,9 @@ Public Class Form1
             aui_exe = MELVAREL_HOME & "\x64\aui900.exe"
             Dim ud1 As femap.UserData = MyModel.feUserData
             Dim tagt_restart_analysis As String = "NO"
-            Dim tagt As Integer = ud1.GetTitle("zalmeria_fsi")
+            Dim rc As Integer = ud1.GetTitle("zalmeria_fsi")
             ud1.ReadString(tagt_restart_analysis)
-            If tagt = femap.zReturnCode.FE_OK And tagt_restart_analysis = "YES" Then
+            If rc = femap.zReturnCode.FE_OK And tagt_restart_analysis = "YES" Then
                 MsgBox("Licence privilege restriction:" & Chr(10) & _
                                        "No privilege for solution of fluid-structure interaction problems.", MsgBoxStyle.Critical, "Error")
                 Exit Sub
@@ -720,10 +720,10 @@ Public Class Form1
         End If
         ud1.WriteString(job_name_switch)
 
-        Dim tagt As Integer
+        Dim rc As Integer
         ' The title goes on only after every field is written. Form1_Load looks for this title
         ' first and reads the fields only if it is found.
-        tagt = ud1.PutTitle("zalmeria_analyze_data")
+        rc = ud1.PutTitle("zalmeria_analyze_data")
 
     End Sub
 
