@@ -63,11 +63,11 @@ Public Class Form1
             Dim MemUnit_Mstore As String = "MB"
             Dim MemUnit_Mmax As String = "MB"
             Dim MemUnit_Msparse As String = "MB"
-            Dim direction As Boolean = False
+            Dim automatic_memory As Boolean = False
             Dim MSPARSE_temp As Double = 0
             Dim MMAX_temp As Double = 256
             Dim MSTORE_temp As Double = 256
-            Dim tagt0 As Int32 = 0
+            Dim memory_mode As Int32 = 0
 
             ' These reads must follow the write order in save() exactly. A value read out of place
             ' lands in the wrong variable without any error.
@@ -76,11 +76,11 @@ Public Class Form1
             ud1.ReadString(heading)
             ud1.ReadBool(interactive_mode)
             ud1.ReadLong(ncpu)
-            ud1.ReadLong(tagt0)
+            ud1.ReadLong(memory_mode)
             ud1.ReadString(MemUnit_Mstore)
             ud1.ReadString(MemUnit_Mmax)
             ud1.ReadString(MemUnit_Msparse)
-            ud1.ReadBool(direction)
+            ud1.ReadBool(automatic_memory)
             ud1.ReadDouble(MSPARSE_temp)
             ud1.ReadDouble(MMAX_temp)
             ud1.ReadDouble(MSTORE_temp)
@@ -118,7 +118,7 @@ Public Class Form1
             End If
             TextBox1.Text = ncpu
             ' Any other stored value leaves ComboBox1 as the designer set it.
-            Select Case tagt0
+            Select Case memory_mode
                 Case 0
                     ComboBox1.Text = "Max. Memory for Solution"
                 Case 1
@@ -156,10 +156,10 @@ Public Class Form1
             TextBox2.Text = MSPARSE_temp
             TextBox3.Text = MMAX_temp
             TextBox6.Text = MSTORE_temp
-            If direction Then
+            If automatic_memory Then
                 CheckBox1.Checked = True
             End If
-            If Not direction Then
+            If Not automatic_memory Then
                 CheckBox1.Checked = False
             End If
 
@@ -648,15 +648,15 @@ Public Class Form1
         ncpu = Val(TextBox1.Text)
         ud1.WriteLong(ncpu)
 
-        Dim tagt0 As Integer
+        Dim memory_mode As Integer
         ' An index of -1 leaves 0 stored, the solution-memory mode.
         Select Case ComboBox1.SelectedIndex
             Case 0
-                tagt0 = 0
+                memory_mode = 0
             Case 1
-                tagt0 = 1
+                memory_mode = 1
         End Select
-        ud1.WriteLong(tagt0)
+        ud1.WriteLong(memory_mode)
 
         Dim MemUnit_Mstore As String = "MB"
         Dim MemUnit_Mmax As String = "MB"
@@ -693,14 +693,14 @@ Public Class Form1
         End Select
         ud1.WriteString(MemUnit_Msparse)
 
-        Dim direction As Boolean = False
+        Dim automatic_memory As Boolean = False
         If CheckBox1.Checked Then
-            direction = True
+            automatic_memory = True
         End If
         If Not CheckBox1.Checked Then
-            direction = False
+            automatic_memory = False
         End If
-        ud1.WriteBool(direction)
+        ud1.WriteBool(automatic_memory)
 
         Dim MSPARSE_NUM As Double = 0
         Dim MMAX_NUM As Double = 256
