@@ -11,9 +11,9 @@ Public Class Form1
         If Err.Number <> 0 Then Exit Sub
 
         Dim fem_user_data As femap.UserData = app.feUserData
-        Dim UDPN As Integer
+        Dim rc As Integer
 
-        UDPN = fem_user_data.GetTitle("zalmeria_flow_assumption")
+        rc = fem_user_data.GetTitle("zalmeria_flow_assumption")
 
         Dim AD_STR, AD_STR2, AXISMMETRIC_STR As String
 
