@@ -131,7 +131,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    ' Answers the next modal box with OK (a forms Timer closes it, DESIGN §8).
+    ' Answers the next modal box with OK (a forms Timer closes it).
     Private Shared Sub ConfirmNextBox(owner As Form)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
