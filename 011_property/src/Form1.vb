@@ -159,7 +159,7 @@ Public Class Form1
             If rc = femap.zReturnCode.FE_OK And nwords > 0 Then
                 Dim prop_ID As Integer
                 Dim title As String
-                Dim point As Integer
+                Dim apply_to_id As Integer
                 ' Each record holds a long ID and the "Apply to" text, then doubles that depend on
                 ' the category. Truss, beam and spring hold birth and death. Shell holds birth,
                 ' death and strain. 2D and 3D solid hold birth, death, strain and a long stress
@@ -175,9 +175,9 @@ Public Class Form1
                     ' The category comes from the model as it is now. A record whose property is
                     ' gone or no longer in a supported list matches no branch. It is then left out
                     ' of both prop and prop_number, and its values are not read.
-                    point = CInt(Val(title))
+                    apply_to_id = CInt(Val(title))
 
-                    If melvarel_truss.IndexOf(point) >= 0 Then
+                    If melvarel_truss.IndexOf(apply_to_id) >= 0 Then
                         Dim birth_time As Double = 0
                         Dim death_time As Double = 0
 
@@ -191,7 +191,7 @@ Public Class Form1
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
-                    ElseIf melvarel_beam.IndexOf(point) >= 0 Then
+                    ElseIf melvarel_beam.IndexOf(apply_to_id) >= 0 Then
                         Dim birth_time As Double = 0
                         Dim death_time As Double = 0
 
@@ -202,7 +202,7 @@ Public Class Form1
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
-                    ElseIf melvarel_2D_solid.IndexOf(point) >= 0 Then
+                    ElseIf melvarel_2D_solid.IndexOf(apply_to_id) >= 0 Then
                         Dim birth_time As Double = 0
                         Dim death_time As Double = 0
                         Dim plastic_strain As Double = 0
@@ -218,7 +218,7 @@ Public Class Form1
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
-                    ElseIf melvarel_3D_solid.IndexOf(point) >= 0 Then
+                    ElseIf melvarel_3D_solid.IndexOf(apply_to_id) >= 0 Then
                         Dim birth_time As Double = 0
                         Dim death_time As Double = 0
                         Dim plastic_strain As Double = 0
@@ -234,7 +234,7 @@ Public Class Form1
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
-                    ElseIf melvarel_shell.IndexOf(point) >= 0 Then
+                    ElseIf melvarel_shell.IndexOf(apply_to_id) >= 0 Then
                         Dim birth_time As Double = 0
                         Dim death_time As Double = 0
                         Dim plastic_strain As Double = 0
@@ -247,7 +247,7 @@ Public Class Form1
                         If i = nwords Then
                             prop_number.SelectedItem = prop_ID
                         End If
-                    ElseIf melvarel_spring.IndexOf(point) >= 0 Then
+                    ElseIf melvarel_spring.IndexOf(apply_to_id) >= 0 Then
                         Dim birth_time As Double = 0
                         Dim death_time As Double = 0
 
@@ -297,7 +297,7 @@ Public Class Form1
 
         With app
             Dim applyToText As String = ""
-            Dim point As Integer
+            Dim apply_to_id As Integer
             Dim rc As Integer
             Dim udat As femap.UserData
             Dim prop_ID As Integer
@@ -348,14 +348,14 @@ Public Class Form1
                 prop_ID = CType(prop.Item(i), prop).getID
                 applyToText = CType(prop.Item(i), prop).getApply_to
 
-                point = CInt(Val(applyToText))
+                apply_to_id = CInt(Val(applyToText))
 
                 ' ID and text come before the category values, the same order Load reads them in.
                 ' The branch chosen must match the one Load will choose, or the doubles read back
                 ' will be misaligned.
                 udat.WriteLong(prop_ID)
                 udat.WriteString(applyToText)
-                If melvarel_truss.IndexOf(point) >= 0 Then
+                If melvarel_truss.IndexOf(apply_to_id) >= 0 Then
                     Dim birth_time As Double = 0
                     Dim death_time As Double = 0
 
@@ -363,7 +363,7 @@ Public Class Form1
                     death_time = CType(prop.Item(i), prop_truss).getDeath_time
                     udat.WriteDouble(birth_time)
                     udat.WriteDouble(death_time)
-                ElseIf melvarel_beam.IndexOf(point) >= 0 Then
+                ElseIf melvarel_beam.IndexOf(apply_to_id) >= 0 Then
                     Dim birth_time As Double = 0
                     Dim death_time As Double = 0
 
@@ -371,7 +371,7 @@ Public Class Form1
                     death_time = CType(prop.Item(i), prop_beam).getDeath_time
                     udat.WriteDouble(birth_time)
                     udat.WriteDouble(death_time)
-                ElseIf melvarel_2D_solid.IndexOf(point) >= 0 Then
+                ElseIf melvarel_2D_solid.IndexOf(apply_to_id) >= 0 Then
                     Dim birth_time As Double = 0
                     Dim death_time As Double = 0
                     Dim plastic_strain As Double = 0
@@ -385,7 +385,7 @@ Public Class Form1
                     udat.WriteDouble(death_time)
                     udat.WriteDouble(plastic_strain)
                     udat.WriteLong(stress_reference)
-                ElseIf melvarel_3D_solid.IndexOf(point) >= 0 Then
+                ElseIf melvarel_3D_solid.IndexOf(apply_to_id) >= 0 Then
                     Dim birth_time As Double = 0
                     Dim death_time As Double = 0
                     Dim plastic_strain As Double = 0
@@ -399,7 +399,7 @@ Public Class Form1
                     udat.WriteDouble(death_time)
                     udat.WriteDouble(plastic_strain)
                     udat.WriteLong(stress_reference)
-                ElseIf melvarel_shell.IndexOf(point) >= 0 Then
+                ElseIf melvarel_shell.IndexOf(apply_to_id) >= 0 Then
                     Dim birth_time As Double = 0
                     Dim death_time As Double = 0
                     Dim plastic_strain As Double = 0
@@ -410,7 +410,7 @@ Public Class Form1
                     udat.WriteDouble(birth_time)
                     udat.WriteDouble(death_time)
                     udat.WriteDouble(plastic_strain)
-                ElseIf melvarel_spring.IndexOf(point) >= 0 Then
+                ElseIf melvarel_spring.IndexOf(apply_to_id) >= 0 Then
                     Dim birth_time As Double = 0
                     Dim death_time As Double = 0
 
@@ -515,11 +515,11 @@ Public Class Form1
             indexAdded = False
         Else
             Dim applyToText As String = ""
-            Dim point As Integer
+            Dim apply_to_id As Integer
             applyToText = CType(Me.prop.Item(selectedIndex), prop).getApply_to
-            point = CInt(Val(applyToText))
+            apply_to_id = CInt(Val(applyToText))
 
-            If melvarel_truss.IndexOf(point) >= 0 Then
+            If melvarel_truss.IndexOf(apply_to_id) >= 0 Then
                 If selectedIndex <= Me.prop.Count Then
                     ' Setting the text selects the matching Apply_to item. Through
                     ' Apply_to_SelectedIndexChanged, this shows that type's panel before its boxes
@@ -531,13 +531,13 @@ Public Class Form1
                     Me.Truss_TextBox_2.Text = CType(Me.prop.Item(selectedIndex), prop_truss).getDeath_time
                 End If
 
-            ElseIf melvarel_beam.IndexOf(point) >= 0 Then
+            ElseIf melvarel_beam.IndexOf(apply_to_id) >= 0 Then
                 If selectedIndex <= Me.prop.Count Then
                     Me.Apply_to.Text = CType(Me.prop.Item(selectedIndex), prop).getApply_to
                     Me.Beam_TextBox_1.Text = CType(Me.prop.Item(selectedIndex), prop_beam).getBirth_time
                     Me.Beam_TextBox_2.Text = CType(Me.prop.Item(selectedIndex), prop_beam).getDeath_time
                 End If
-            ElseIf melvarel_2D_solid.IndexOf(point) >= 0 Then
+            ElseIf melvarel_2D_solid.IndexOf(apply_to_id) >= 0 Then
                 If selectedIndex <= Me.prop.Count Then
                     Me.Apply_to.Text = CType(Me.prop.Item(selectedIndex), prop).getApply_to
                     Me.Solid_2D_TextBox_1.Text = CType(Me.prop.Item(selectedIndex), prop_2d_solid).getBirth_time
@@ -555,7 +555,7 @@ Public Class Form1
                             RadioButton3.Checked = True
                     End Select
                 End If
-            ElseIf melvarel_3D_solid.IndexOf(point) >= 0 Then
+            ElseIf melvarel_3D_solid.IndexOf(apply_to_id) >= 0 Then
                 If selectedIndex <= Me.prop.Count Then
                     Me.Apply_to.Text = CType(Me.prop.Item(selectedIndex), prop).getApply_to
                     Me.Solid_3D_TextBox_1.Text = CType(Me.prop.Item(selectedIndex), prop_3d_solid).getBirth_time
@@ -570,14 +570,14 @@ Public Class Form1
                             RadioButton5.Checked = True
                     End Select
                 End If
-            ElseIf melvarel_shell.IndexOf(point) >= 0 Then
+            ElseIf melvarel_shell.IndexOf(apply_to_id) >= 0 Then
                 If selectedIndex <= Me.prop.Count Then
                     Me.Apply_to.Text = CType(Me.prop.Item(selectedIndex), prop).getApply_to
                     Me.Shell_TextBox_1.Text = CType(Me.prop.Item(selectedIndex), prop_shell).getBirth_time
                     Me.Shell_TextBox_2.Text = CType(Me.prop.Item(selectedIndex), prop_shell).getDeath_time
                     Me.Shell_TextBox_3.Text = CType(Me.prop.Item(selectedIndex), prop_shell).getPlastic_strain()
                 End If
-            ElseIf melvarel_spring.IndexOf(point) >= 0 Then
+            ElseIf melvarel_spring.IndexOf(apply_to_id) >= 0 Then
                 If selectedIndex <= Me.prop.Count Then
                     Me.Apply_to.Text = CType(Me.prop.Item(selectedIndex), prop).getApply_to
                     Me.Spring_TextBox_1.Text = CType(Me.prop.Item(selectedIndex), prop_spring).getBirth_time
@@ -765,16 +765,16 @@ Public Class Form1
         End If
 
         Dim applyToText As String = ""
-        Dim point As Integer
+        Dim apply_to_id As Integer
         Dim prop_ID As Integer = CType(prop.Item(saveIndex), prop).getID
         applyToText = CType(prop.Item(saveIndex), prop).getApply_to
 
-        point = CInt(Val(applyToText))
+        apply_to_id = CInt(Val(applyToText))
 
         ' The stored entry's target is not a truss property, because the user changed "Apply to"
         ' or the entry was just appended. It is replaced by a fresh prop_truss with the same ID so
         ' the casts below match its class.
-        If melvarel_truss.IndexOf(point) < 0 Then
+        If melvarel_truss.IndexOf(apply_to_id) < 0 Then
             prop.Remove(saveIndex)
             prop.Add(New prop_truss(prop_ID, Nothing, 0.0, 0.0), Before:=saveIndex)
 
@@ -805,13 +805,13 @@ Public Class Form1
         End If
 
         Dim applyToText As String = ""
-        Dim point As Integer
+        Dim apply_to_id As Integer
         Dim prop_ID As Integer = CType(prop.Item(saveIndex), prop).getID
         applyToText = CType(prop.Item(saveIndex), prop).getApply_to
 
-        point = CInt(Val(applyToText))
+        apply_to_id = CInt(Val(applyToText))
 
-        If melvarel_beam.IndexOf(point) < 0 Then
+        If melvarel_beam.IndexOf(apply_to_id) < 0 Then
             prop.Remove(saveIndex)
             prop.Add(New prop_beam(prop_ID, Nothing, 0.0, 0.0), Before:=saveIndex)
 
@@ -837,13 +837,13 @@ Public Class Form1
         End If
 
         Dim applyToText As String = ""
-        Dim point As Integer
+        Dim apply_to_id As Integer
         Dim prop_ID As Integer = CType(prop.Item(saveIndex), prop).getID
         applyToText = CType(prop.Item(saveIndex), prop).getApply_to
 
-        point = CInt(Val(applyToText))
+        apply_to_id = CInt(Val(applyToText))
 
-        If melvarel_2D_solid.IndexOf(point) < 0 Then
+        If melvarel_2D_solid.IndexOf(apply_to_id) < 0 Then
             prop.Remove(saveIndex)
             prop.Add(New prop_2d_solid(prop_ID, Nothing, 0.0, 0.0, 0.0, 0), Before:=saveIndex)
 
@@ -883,13 +883,13 @@ Public Class Form1
         End If
 
         Dim applyToText As String = ""
-        Dim point As Integer
+        Dim apply_to_id As Integer
         Dim prop_ID As Integer = CType(prop.Item(saveIndex), prop).getID
         applyToText = CType(prop.Item(saveIndex), prop).getApply_to
 
-        point = CInt(Val(applyToText))
+        apply_to_id = CInt(Val(applyToText))
 
-        If melvarel_3D_solid.IndexOf(point) < 0 Then
+        If melvarel_3D_solid.IndexOf(apply_to_id) < 0 Then
             prop.Remove(saveIndex)
             prop.Add(New prop_3d_solid(prop_ID, Nothing, 0.0, 0.0, 0.0, 0), Before:=saveIndex)
 
@@ -922,13 +922,13 @@ Public Class Form1
         End If
 
         Dim applyToText As String = ""
-        Dim point As Integer
+        Dim apply_to_id As Integer
         Dim prop_ID As Integer = CType(prop.Item(saveIndex), prop).getID
         applyToText = CType(prop.Item(saveIndex), prop).getApply_to
 
-        point = CInt(Val(applyToText))
+        apply_to_id = CInt(Val(applyToText))
 
-        If melvarel_shell.IndexOf(point) < 0 Then
+        If melvarel_shell.IndexOf(apply_to_id) < 0 Then
             prop.Remove(saveIndex)
             prop.Add(New prop_shell(prop_ID, Nothing, 0.0, 0.0, 0.0), Before:=saveIndex)
 
@@ -955,13 +955,13 @@ Public Class Form1
         End If
 
         Dim applyToText As String = ""
-        Dim point As Integer
+        Dim apply_to_id As Integer
         Dim prop_ID As Integer = CType(prop.Item(saveIndex), prop).getID
         applyToText = CType(prop.Item(saveIndex), prop).getApply_to
 
-        point = CInt(Val(applyToText))
+        apply_to_id = CInt(Val(applyToText))
 
-        If melvarel_spring.IndexOf(point) < 0 Then
+        If melvarel_spring.IndexOf(apply_to_id) < 0 Then
             prop.Remove(saveIndex)
             prop.Add(New prop_spring(prop_ID, Nothing, 0.0, 0.0), Before:=saveIndex)
 
