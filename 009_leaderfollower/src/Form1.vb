@@ -46,7 +46,7 @@ Public Class Form1
         ' Used here to list the boundary ids; each relation below then reads its own boundary id
         ' into it.
         Dim slipping_boundary_id As Integer = 0
-        Dim slipping_boundary_title As Integer = fe_ud.GetTitle("slipping_boundary_data")
+        Dim rc As Integer = fe_ud.GetTitle("slipping_boundary_data")
         Dim slipping_boundary_size As Integer
         fe_ud.ReadLong(slipping_boundary_size)
         ' The read position steps by 12 after a start of 8: Jump(8) before the first id, then
@@ -69,7 +69,7 @@ Public Class Form1
         Dim fe_ud3 As femap.UserData = app.feUserData
         Dim fe_ud4 As femap.UserData = app.feUserData
         Dim fe_ud5 As femap.UserData = app.feUserData
-        Dim rc As Integer = fe_ud1.GetTitle("leader_follower_data")
+        rc = fe_ud1.GetTitle("leader_follower_data")
         Dim leader_follower_size As Integer
         ' The header is the relation count followed by the last handed-out number, in the order
         ' OK_Button_Click writes them.
