@@ -120,8 +120,8 @@ Public Class Form1
                         fe_ud4.ReadLongArray(temp_size_2, temp_node_2)
                         ' Constructor arguments are id, define type, follower type, angle,
                         ' displacement factor, slipping boundary, leader ids and follower ids.
-                        Dim lf_point_test As leader_follower = New leader_follower_node(lf_id, lf_define_type, lf_follower_type, lf_angle, lf_displacement_factor, slipping_boundary_id, CType(temp_node_1, Integer()), CType(temp_node_2, Integer()))
-                        lf.Add(lf_point_test)
+                        Dim loaded_relation As leader_follower = New leader_follower_node(lf_id, lf_define_type, lf_follower_type, lf_angle, lf_displacement_factor, slipping_boundary_id, CType(temp_node_1, Integer()), CType(temp_node_2, Integer()))
+                        lf.Add(loaded_relation)
                         fe_ud4.Truncate(0)
                     Case 1 'point define type
                         rc = fe_ud2.GetTitle("leader_follower_point_" & i)
@@ -135,8 +135,8 @@ Public Class Form1
                         fe_ud2.ReadLongArray(temp_size_1, temp_point_1)
                         fe_ud2.ReadLong(temp_size_2)
                         fe_ud2.ReadLongArray(temp_size_2, temp_point_2)
-                        Dim lf_point_test As leader_follower = New leader_follower_point(lf_id, lf_define_type, lf_follower_type, lf_angle, lf_displacement_factor, slipping_boundary_id, CType(temp_point_1, Integer()), CType(temp_point_2, Integer()))
-                        lf.Add(lf_point_test)
+                        Dim loaded_relation As leader_follower = New leader_follower_point(lf_id, lf_define_type, lf_follower_type, lf_angle, lf_displacement_factor, slipping_boundary_id, CType(temp_point_1, Integer()), CType(temp_point_2, Integer()))
+                        lf.Add(loaded_relation)
                         fe_ud2.Truncate(0)
                     Case 2 'line define type
                         rc = fe_ud3.GetTitle("leader_follower_line_" & i)
@@ -150,8 +150,8 @@ Public Class Form1
                         fe_ud3.ReadLongArray(temp_size_1, temp_line_1)
                         fe_ud3.ReadLong(temp_size_2)
                         fe_ud3.ReadLongArray(temp_size_2, temp_line_2)
-                        Dim lf_point_test As leader_follower = New leader_follower_line(lf_id, lf_define_type, lf_follower_type, lf_angle, lf_displacement_factor, slipping_boundary_id, CType(temp_line_1, Integer()), CType(temp_line_2, Integer()))
-                        lf.Add(lf_point_test)
+                        Dim loaded_relation As leader_follower = New leader_follower_line(lf_id, lf_define_type, lf_follower_type, lf_angle, lf_displacement_factor, slipping_boundary_id, CType(temp_line_1, Integer()), CType(temp_line_2, Integer()))
+                        lf.Add(loaded_relation)
                         fe_ud3.Truncate(0)
                     Case 3 'surface define type
                         rc = fe_ud5.GetTitle("leader_follower_surface_" & i)
@@ -164,8 +164,8 @@ Public Class Form1
                         fe_ud5.ReadLongArray(temp_size_1, temp_surface_1)
                         fe_ud5.ReadLong(temp_size_2)
                         fe_ud5.ReadLongArray(temp_size_2, temp_surface_2)
-                        Dim lf_point_test As leader_follower = New leader_follower_surface(lf_id, lf_define_type, lf_follower_type, lf_angle, lf_displacement_factor, slipping_boundary_id, CType(temp_surface_1, Integer()), CType(temp_surface_2, Integer()))
-                        lf.Add(lf_point_test)
+                        Dim loaded_relation As leader_follower = New leader_follower_surface(lf_id, lf_define_type, lf_follower_type, lf_angle, lf_displacement_factor, slipping_boundary_id, CType(temp_surface_1, Integer()), CType(temp_surface_2, Integer()))
+                        lf.Add(loaded_relation)
                         fe_ud5.Truncate(0)
                 End Select
                 lf_number.Items.Add(lf_id)
