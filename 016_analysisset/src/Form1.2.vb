@@ -43,12 +43,12 @@ Partial Public Class Form1
         Dim uData As femap.UserData
         uData = App.feUserData
 
-        Dim slot As Integer
-        'set up an integer to store a title
-        slot = (uData.GetTitle("melvarel_analysis_set"))
+        Dim title_rc As Integer
+        'GetTitle's return code
+        title_rc = (uData.GetTitle("melvarel_analysis_set"))
         ' The stored record is read only when GetTitle returns -1. Any other value falls back to
         ' Statics.
-        If slot = -1 Then
+        If title_rc = -1 Then
             Dim s As String = "MELVAREL"
             Dim l As Integer = 0
             ' This read order (string, then long) must match the write order in OK_Click.
@@ -242,7 +242,7 @@ load_collapse:
 
         Dim s As String
         Dim l As Integer
-        Dim slot As Integer
+        Dim rc As Integer
 
         s = "MELVAREL"
         l = 0
@@ -278,7 +278,7 @@ load_collapse:
         uData.WriteString(s)
         uData.WriteLong(l)
         ' The record must be complete before End runs, because End ends the process at once.
-        slot = uData.PutTitle("melvarel_analysis_set")
+        rc = uData.PutTitle("melvarel_analysis_set")
         End
 
     End Sub

@@ -34,14 +34,14 @@ Partial Public Class Form1
 
 
         'retriave data from title
-        Dim Large_input As Integer
+        Dim rc As Integer
         ' GetTitle positions the record for reading. Only -1 is taken as "found". Any other
         ' return, including a failed call skipped by On Error Resume Next, falls through to the
         ' defaults branch.
-        Large_input = theUserData.GetTitle("melvarel_statics")
+        rc = theUserData.GetTitle("melvarel_statics")
 
 
-        If Large_input = -1 Then
+        If rc = -1 Then
             ' The title was found retrieve all the data from the title and reassign it to the form
             Dim ANALYSIS_TYPE As String
             ANALYSIS_TYPE = "ATS"
@@ -436,12 +436,12 @@ Partial Public Class Form1
 
 
         'retriave data from title
-        Dim Large_input As Integer
+        Dim rc As Integer
         ' Only -1 counts as found, as in the statics load.
-        Large_input = theUserData.GetTitle("melvarel_implicit")
+        rc = theUserData.GetTitle("melvarel_implicit")
 
 
-        If Large_input = -1 Then
+        If rc = -1 Then
             ' The title was found retrieve all the data from the title and reassign it to the form
             Dim ANALYSIS_TYPE As String
             ANALYSIS_TYPE = "ATS"
@@ -729,12 +729,12 @@ Partial Public Class Form1
 
 
         'retriave data from title
-        Dim Large_input As Integer
+        Dim rc As Integer
         ' Only -1 counts as found, as in the other loads.
-        Large_input = theUserData.GetTitle("melvarel_explicit")
+        rc = theUserData.GetTitle("melvarel_explicit")
 
 
-        If Large_input = -1 Then
+        If rc = -1 Then
             ' The title was found retrieve all the data from the title and reassign it to the form
             Dim NUMBER_OF_TIME_STEP As Integer
             Dim INITIAL_TIME_STEP, STOP_TIME, EXPECTED_STAGNATION_TIME, KEOFF As Double

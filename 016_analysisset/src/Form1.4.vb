@@ -25,11 +25,11 @@ Partial Public Class Form1
         Dim app_uD As UserData
         app_uD = model.feUserData
 
-        Dim Instance As Integer = app_uD.GetTitle("melvarel_freq")
+        Dim rc As Integer = app_uD.GetTitle("melvarel_freq")
 
         ' Whenever GetTitle returns anything other than -1, the controls get these fixed values
         ' and nothing is read.
-        If Instance <> -1 Then
+        If rc <> -1 Then
             TextBox_melvarel_freq1.Text = "1"
             TextBox_melvarel_freq2.Text = "0"
             CheckBox_melvarel_freq1.Checked = False
@@ -351,7 +351,7 @@ Partial Public Class Form1
 
         ' PutTitle comes after the last write, so any value added here must also go before this
         ' line.
-        Dim Instance As Integer = app_uD.PutTitle("melvarel_freq")
+        Dim rc As Integer = app_uD.PutTitle("melvarel_freq")
     End Sub
     ''' <summary>
     ''' Reads the mode-superposition count and YES/NO flag. For YES it then loads the frequency
@@ -369,11 +369,11 @@ Partial Public Class Form1
         Dim app_uD As UserData
         app_uD = model.feUserData
 
-        Dim Instance As Integer = app_uD.GetTitle("melvarel_mode_superposition")
+        Dim rc As Integer = app_uD.GetTitle("melvarel_mode_superposition")
 
         ' The same GetTitle rule as in melvarel_freq_load applies. For a value other than -1, only
         ' these two controls are set, and the frequency options are not loaded.
-        If Instance <> -1 Then
+        If rc <> -1 Then
             RadioButton_melvarel_mode_superposition1.Checked = True
             TextBox_melvarel_mode_superposition1.Text = "0"
             Exit Sub
@@ -426,7 +426,7 @@ Partial Public Class Form1
         End If
         app_uD.WriteLong(Val1)
         app_uD.WriteString(FlagValue)
-        Dim Instance As Integer = app_uD.PutTitle("melvarel_mode_superposition")
+        Dim rc As Integer = app_uD.PutTitle("melvarel_mode_superposition")
     End Sub
     ''' <summary>
     ''' Reads the collapse settings in this order: type, number, degree of freedom, value,
@@ -445,11 +445,11 @@ Partial Public Class Form1
         Dim app_uD As UserData
         app_uD = model.feUserData
 
-        Dim Instance As Integer = app_uD.GetTitle("melvarel_collapse")
+        Dim rc As Integer = app_uD.GetTitle("melvarel_collapse")
 
         ' The same GetTitle rule applies. For a value other than -1, the defaults are set,
         ' including an empty number, an empty value and an empty last field.
-        If Instance <> -1 Then
+        If rc <> -1 Then
             GroupBox_melvarel_collapse1.Enabled = True
             GroupBox_melvarel_collapse2.Enabled = True
             GroupBox_melvarel_collapse3.Enabled = True
@@ -642,7 +642,7 @@ Partial Public Class Form1
         app_uD.WriteDouble(Val3)
 
         ' PutTitle comes last, after all ten values have been written.
-        Dim Instance As Integer = app_uD.PutTitle("melvarel_collapse")
+        Dim rc As Integer = app_uD.PutTitle("melvarel_collapse")
 
     End Sub
 
