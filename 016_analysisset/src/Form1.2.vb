@@ -46,9 +46,9 @@ Partial Public Class Form1
         Dim title_rc As Integer
         'GetTitle's return code
         title_rc = (uData.GetTitle("melvarel_analysis_set"))
-        ' The stored record is read only when GetTitle returns -1. Any other value falls back to
+        ' The stored record is read only when GetTitle returns FE_OK. Any other value falls back to
         ' Statics.
-        If title_rc = -1 Then
+        If title_rc = femap.zReturnCode.FE_OK Then
             Dim s As String = "MELVAREL"
             Dim l As Integer = 0
             ' This read order (string, then long) must match the write order in OK_Click.

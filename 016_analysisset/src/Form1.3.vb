@@ -35,13 +35,13 @@ Partial Public Class Form1
 
         'retriave data from title
         Dim rc As Integer
-        ' GetTitle positions the record for reading. Only -1 is taken as "found". Any other
+        ' GetTitle positions the record for reading. Only FE_OK is taken as "found". Any other
         ' return, including a failed call skipped by On Error Resume Next, falls through to the
         ' defaults branch.
         rc = theUserData.GetTitle("melvarel_statics")
 
 
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
             ' The title was found retrieve all the data from the title and reassign it to the form
             Dim ANALYSIS_TYPE As String
             ANALYSIS_TYPE = "ATS"
@@ -437,11 +437,11 @@ Partial Public Class Form1
 
         'retriave data from title
         Dim rc As Integer
-        ' Only -1 counts as found, as in the statics load.
+        ' Only FE_OK counts as found, as in the statics load.
         rc = theUserData.GetTitle("melvarel_implicit")
 
 
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
             ' The title was found retrieve all the data from the title and reassign it to the form
             Dim ANALYSIS_TYPE As String
             ANALYSIS_TYPE = "ATS"
@@ -730,11 +730,11 @@ Partial Public Class Form1
 
         'retriave data from title
         Dim rc As Integer
-        ' Only -1 counts as found, as in the other loads.
+        ' Only FE_OK counts as found, as in the other loads.
         rc = theUserData.GetTitle("melvarel_explicit")
 
 
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
             ' The title was found retrieve all the data from the title and reassign it to the form
             Dim NUMBER_OF_TIME_STEP As Integer
             Dim INITIAL_TIME_STEP, STOP_TIME, EXPECTED_STAGNATION_TIME, KEOFF As Double

@@ -27,9 +27,9 @@ Partial Public Class Form1
 
         Dim rc As Integer = app_uD.GetTitle("melvarel_freq")
 
-        ' Whenever GetTitle returns anything other than -1, the controls get these fixed values
+        ' Whenever GetTitle returns anything other than FE_OK, the controls get these fixed values
         ' and nothing is read.
-        If rc <> -1 Then
+        If rc <> zReturnCode.FE_OK Then
             TextBox_melvarel_freq1.Text = "1"
             TextBox_melvarel_freq2.Text = "0"
             CheckBox_melvarel_freq1.Checked = False
@@ -371,9 +371,9 @@ Partial Public Class Form1
 
         Dim rc As Integer = app_uD.GetTitle("melvarel_mode_superposition")
 
-        ' The same GetTitle rule as in melvarel_freq_load applies. For a value other than -1, only
+        ' The same GetTitle rule as in melvarel_freq_load applies. For a value other than FE_OK, only
         ' these two controls are set, and the frequency options are not loaded.
-        If rc <> -1 Then
+        If rc <> zReturnCode.FE_OK Then
             RadioButton_melvarel_mode_superposition1.Checked = True
             TextBox_melvarel_mode_superposition1.Text = "0"
             Exit Sub
@@ -447,9 +447,9 @@ Partial Public Class Form1
 
         Dim rc As Integer = app_uD.GetTitle("melvarel_collapse")
 
-        ' The same GetTitle rule applies. For a value other than -1, the defaults are set,
+        ' The same GetTitle rule applies. For a value other than FE_OK, the defaults are set,
         ' including an empty number, an empty value and an empty last field.
-        If rc <> -1 Then
+        If rc <> zReturnCode.FE_OK Then
             GroupBox_melvarel_collapse1.Enabled = True
             GroupBox_melvarel_collapse2.Enabled = True
             GroupBox_melvarel_collapse3.Enabled = True
