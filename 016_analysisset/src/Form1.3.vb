@@ -43,13 +43,13 @@ Partial Public Class Form1
 
         If rc = femap.zReturnCode.FE_OK Then
             ' The title was found retrieve all the data from the title and reassign it to the form
-            Dim ANALYSIS_TYPE As String
-            ANALYSIS_TYPE = "ATS"
+            Dim ATS_SCHEME As String
+            ATS_SCHEME = "ATS"
             ' The preset is what the form uses if the read leaves the variable unchanged.
-            theUserData.ReadString(ANALYSIS_TYPE)
+            theUserData.ReadString(ATS_SCHEME)
 
             ' A stored keyword not listed here leaves the combo box text as it was.
-            Select Case ANALYSIS_TYPE
+            Select Case ATS_SCHEME
                 Case "OFF"
                     ' Each text must match a combo box item exactly, so that the display text and
                     ' SelectedIndex stay in step with the keyword chosen on save.
@@ -62,21 +62,21 @@ Partial Public Class Form1
                     ComboBox_melvarel_statics1.Text = "TLA with Stabilization (TLA-S)"
             End Select
 
-            Dim NUMBER_OF_TIME_STEP As Integer
-            Dim INITIAL_TIME_STEP, MINIMUM_TIME_STEP As Double
+            Dim MAX_SUBDIVISIONS As Integer
+            Dim MAX_TIME_STEP_FACTOR, TIME_STEP_DIVIDING_FACTOR As Double
             Dim MODIFY_TIME_STEP As String
-            NUMBER_OF_TIME_STEP = 10
-            INITIAL_TIME_STEP = 3
-            MINIMUM_TIME_STEP = 2.0
+            MAX_SUBDIVISIONS = 10
+            MAX_TIME_STEP_FACTOR = 3
+            TIME_STEP_DIVIDING_FACTOR = 2.0
             MODIFY_TIME_STEP = "AUTOMATIC"
-            theUserData.ReadLong(NUMBER_OF_TIME_STEP)
-            theUserData.ReadDouble(INITIAL_TIME_STEP)
-            theUserData.ReadDouble(MINIMUM_TIME_STEP)
+            theUserData.ReadLong(MAX_SUBDIVISIONS)
+            theUserData.ReadDouble(MAX_TIME_STEP_FACTOR)
+            theUserData.ReadDouble(TIME_STEP_DIVIDING_FACTOR)
             theUserData.ReadString(MODIFY_TIME_STEP)
 
-            TextBox_melvarel_statics1.Text = NUMBER_OF_TIME_STEP
-            TextBox_melvarel_statics2.Text = INITIAL_TIME_STEP
-            TextBox_melvarel_statics3.Text = MINIMUM_TIME_STEP
+            TextBox_melvarel_statics1.Text = MAX_SUBDIVISIONS
+            TextBox_melvarel_statics2.Text = MAX_TIME_STEP_FACTOR
+            TextBox_melvarel_statics3.Text = TIME_STEP_DIVIDING_FACTOR
 
             Select Case MODIFY_TIME_STEP
                 Case "AUTOMATIC"
@@ -90,56 +90,56 @@ Partial Public Class Form1
             End Select
 
 
-            Dim MAX_NUMBER_OF_LOAD_TIME_BISECTION As Integer
+            Dim NUMBER_OF_TIME_STEPS As Integer
             Dim MAX_NUMBER_OF_EQ_ITERTAIONS As Integer
-            Dim VALIDATES As Double
-            MAX_NUMBER_OF_LOAD_TIME_BISECTION = 50
+            Dim MAX_INCREMENTAL_DISPLACEMENT_FACTOR As Double
+            NUMBER_OF_TIME_STEPS = 50
             MAX_NUMBER_OF_EQ_ITERTAIONS = 30
-            VALIDATES = 0.05
-            theUserData.ReadLong(MAX_NUMBER_OF_LOAD_TIME_BISECTION)
+            MAX_INCREMENTAL_DISPLACEMENT_FACTOR = 0.05
+            theUserData.ReadLong(NUMBER_OF_TIME_STEPS)
             theUserData.ReadLong(MAX_NUMBER_OF_EQ_ITERTAIONS)
-            theUserData.ReadDouble(VALIDATES)
+            theUserData.ReadDouble(MAX_INCREMENTAL_DISPLACEMENT_FACTOR)
 
-            TextBox_melvarel_statics4.Text = MAX_NUMBER_OF_LOAD_TIME_BISECTION
+            TextBox_melvarel_statics4.Text = NUMBER_OF_TIME_STEPS
             TextBox_melvarel_statics5.Text = MAX_NUMBER_OF_EQ_ITERTAIONS
-            TextBox_melvarel_statics6.Text = VALIDATES
+            TextBox_melvarel_statics6.Text = MAX_INCREMENTAL_DISPLACEMENT_FACTOR
 
 
-            Dim UNBALANCED_LOAD_TOLERANCE_NORM_MIN, UNBALANCED_LOAD_TOLERANCE_NORM_MAX, INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN, INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX As Double
+            Dim TLA_S_STIFFNESS_STABILIZATION_FACTOR, TLA_S_LOW_SPEED_DAMPING_FACTOR, TLA_S_LOW_SPEED_INERTIA_FACTOR, TLA_S_CONTACT_DAMPING_FACTOR As Double
 
-            UNBALANCED_LOAD_TOLERANCE_NORM_MIN = 0.0000000001
-            UNBALANCED_LOAD_TOLERANCE_NORM_MAX = 0.0001
-            INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN = 1
-            INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX = 0.001
-            theUserData.ReadDouble(UNBALANCED_LOAD_TOLERANCE_NORM_MIN)
-            theUserData.ReadDouble(UNBALANCED_LOAD_TOLERANCE_NORM_MAX)
-            theUserData.ReadDouble(INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN)
-            theUserData.ReadDouble(INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX)
+            TLA_S_STIFFNESS_STABILIZATION_FACTOR = 0.0000000001
+            TLA_S_LOW_SPEED_DAMPING_FACTOR = 0.0001
+            TLA_S_LOW_SPEED_INERTIA_FACTOR = 1
+            TLA_S_CONTACT_DAMPING_FACTOR = 0.001
+            theUserData.ReadDouble(TLA_S_STIFFNESS_STABILIZATION_FACTOR)
+            theUserData.ReadDouble(TLA_S_LOW_SPEED_DAMPING_FACTOR)
+            theUserData.ReadDouble(TLA_S_LOW_SPEED_INERTIA_FACTOR)
+            theUserData.ReadDouble(TLA_S_CONTACT_DAMPING_FACTOR)
 
-            TextBox_melvarel_statics7.Text = UNBALANCED_LOAD_TOLERANCE_NORM_MIN
-            TextBox_melvarel_statics8.Text = UNBALANCED_LOAD_TOLERANCE_NORM_MAX
-            TextBox_melvarel_statics9.Text = INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN
-            TextBox_melvarel_statics10.Text = INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX
+            TextBox_melvarel_statics7.Text = TLA_S_STIFFNESS_STABILIZATION_FACTOR
+            TextBox_melvarel_statics8.Text = TLA_S_LOW_SPEED_DAMPING_FACTOR
+            TextBox_melvarel_statics9.Text = TLA_S_LOW_SPEED_INERTIA_FACTOR
+            TextBox_melvarel_statics10.Text = TLA_S_CONTACT_DAMPING_FACTOR
 
-            Dim WRITE_RESTART_FILES As String
-            Dim STABILIZATION_CONSTANT_MIN, STABILIZATION_CONSTANT_MAX As Double
-            Dim STABILIZATION_ENERGY_TOLERANCE As String
-            Dim STABILIZATION_ENERGY_TOLERANCE_VALUE As Double
-            WRITE_RESTART_FILES = "NO"
-            STABILIZATION_CONSTANT_MIN = 0.0001
-            STABILIZATION_CONSTANT_MAX = 1
-            STABILIZATION_ENERGY_TOLERANCE = "AUTOMATIC"
-            STABILIZATION_ENERGY_TOLERANCE_VALUE = 0.0000000001
-            theUserData.ReadString(WRITE_RESTART_FILES)
-            theUserData.ReadDouble(STABILIZATION_CONSTANT_MIN)
-            theUserData.ReadDouble(STABILIZATION_CONSTANT_MAX)
-            theUserData.ReadString(STABILIZATION_ENERGY_TOLERANCE)
-            theUserData.ReadDouble(STABILIZATION_ENERGY_TOLERANCE_VALUE)
+            Dim USE_LOW_SPEED_DYNAMICS As String
+            Dim LOW_SPEED_DAMPING_FACTOR, LOW_SPEED_INERTIA_FACTOR As Double
+            Dim STIFFNESS_MATRIX_STABILIZATION As String
+            Dim STABILIZATION_FACTOR As Double
+            USE_LOW_SPEED_DYNAMICS = "NO"
+            LOW_SPEED_DAMPING_FACTOR = 0.0001
+            LOW_SPEED_INERTIA_FACTOR = 1
+            STIFFNESS_MATRIX_STABILIZATION = "AUTOMATIC"
+            STABILIZATION_FACTOR = 0.0000000001
+            theUserData.ReadString(USE_LOW_SPEED_DYNAMICS)
+            theUserData.ReadDouble(LOW_SPEED_DAMPING_FACTOR)
+            theUserData.ReadDouble(LOW_SPEED_INERTIA_FACTOR)
+            theUserData.ReadString(STIFFNESS_MATRIX_STABILIZATION)
+            theUserData.ReadDouble(STABILIZATION_FACTOR)
 
 
-            ' Restart output is shown as on only for ATS. The two stabilization text boxes are
+            ' Low-speed dynamics is shown as on only for ATS. Its two factor text boxes are
             ' enabled together with the checkbox so their state follows it.
-            If WRITE_RESTART_FILES = "YES" And ANALYSIS_TYPE = "ATS" Then
+            If USE_LOW_SPEED_DYNAMICS = "YES" And ATS_SCHEME = "ATS" Then
                 CheckBox_melvarel_statics1.CheckState = CheckState.Checked
                 TextBox_melvarel_statics11.Enabled = True
                 TextBox_melvarel_statics12.Enabled = True
@@ -150,10 +150,10 @@ Partial Public Class Form1
             End If
             ' The values are filled in even when the boxes are disabled, so they survive a later
             ' save unchanged.
-            TextBox_melvarel_statics11.Text = STABILIZATION_CONSTANT_MIN
-            TextBox_melvarel_statics12.Text = STABILIZATION_CONSTANT_MAX
+            TextBox_melvarel_statics11.Text = LOW_SPEED_DAMPING_FACTOR
+            TextBox_melvarel_statics12.Text = LOW_SPEED_INERTIA_FACTOR
 
-            Select Case STABILIZATION_ENERGY_TOLERANCE
+            Select Case STIFFNESS_MATRIX_STABILIZATION
                 Case "NO"
                     ComboBox_melvarel_statics3.Text = "No"
                 Case "YES"
@@ -162,19 +162,19 @@ Partial Public Class Form1
                     ComboBox_melvarel_statics3.Text = "Automatic"
             End Select
 
-            TextBox_melvarel_statics13.Text = STABILIZATION_ENERGY_TOLERANCE_VALUE
+            TextBox_melvarel_statics13.Text = STABILIZATION_FACTOR
 
-            Dim ARC_LENGTH_METHOD As String
-            Dim STEP_SIZE_ABSOLUTE, STEP_SIZE_RELATIVE As Double
-            ARC_LENGTH_METHOD = "NO"
-            STEP_SIZE_ABSOLUTE = 0.0
-            STEP_SIZE_RELATIVE = 0.0
-            theUserData.ReadString(ARC_LENGTH_METHOD)
-            theUserData.ReadDouble(STEP_SIZE_ABSOLUTE)
-            theUserData.ReadDouble(STEP_SIZE_RELATIVE)
+            Dim CONTACT_DAMPING As String
+            Dim CONTACT_DAMPING_NORMAL, CONTACT_DAMPING_TANGENTIAL As Double
+            CONTACT_DAMPING = "NO"
+            CONTACT_DAMPING_NORMAL = 0.0
+            CONTACT_DAMPING_TANGENTIAL = 0.0
+            theUserData.ReadString(CONTACT_DAMPING)
+            theUserData.ReadDouble(CONTACT_DAMPING_NORMAL)
+            theUserData.ReadDouble(CONTACT_DAMPING_TANGENTIAL)
 
 
-            Select Case ARC_LENGTH_METHOD
+            Select Case CONTACT_DAMPING
                 Case "NO"
                     ComboBox_melvarel_statics4.Text = "No"
                 Case "INITIAL"
@@ -183,8 +183,8 @@ Partial Public Class Form1
                     ComboBox_melvarel_statics4.Text = "For All Steps"
             End Select
 
-            TextBox_melvarel_statics14.Text = STEP_SIZE_ABSOLUTE
-            TextBox_melvarel_statics15.Text = STEP_SIZE_RELATIVE
+            TextBox_melvarel_statics14.Text = CONTACT_DAMPING_NORMAL
+            TextBox_melvarel_statics15.Text = CONTACT_DAMPING_TANGENTIAL
 
         Else
             'Title doesn't exist -> assign default values
@@ -230,7 +230,7 @@ Partial Public Class Form1
 
         ' Errors are skipped statement by statement. If a Val result overflows the Integer it is
         ' assigned to, that assignment is skipped and the preset value above is written instead.
-        ' For example, "9999999999" leaves NUMBER_OF_TIME_STEP at 10.
+        ' For example, "9999999999" leaves MAX_SUBDIVISIONS at 10.
         On Error Resume Next
 
         Dim myModel As femap.model
@@ -243,41 +243,41 @@ Partial Public Class Form1
         Dim theUserData As femap.UserData 'Create a new UserData object
         theUserData = myModel.feUserData()
 
-        ' define the analysis_type
-        Dim analysis_type As String
-        analysis_type = "ATS"
+        ' define the ATS scheme
+        Dim ats_scheme As String
+        ats_scheme = "ATS"
 
         ' The index-to-keyword order must match the item order in the combo box and the keyword
         ' cases in melvarel_statics_load. A SelectedIndex of -1, with nothing selected, keeps "ATS".
         Select Case ComboBox_melvarel_statics1.SelectedIndex
             Case 0
-                analysis_type = "OFF"
+                ats_scheme = "OFF"
             Case 1
-                analysis_type = "ATS"
+                ats_scheme = "ATS"
             Case 2
-                analysis_type = "TLA"
+                ats_scheme = "TLA"
             Case 3
-                analysis_type = "TLA-S"
+                ats_scheme = "TLA-S"
         End Select
-        theUserData.WriteString(analysis_type)
+        theUserData.WriteString(ats_scheme)
 
         ' define Time Control
-        Dim NUMBER_OF_TIME_STEP As Integer
-        Dim INITIAL_TIME_STEP, MINIMUM_TIME_STEP As Double
+        Dim MAX_SUBDIVISIONS As Integer
+        Dim MAX_TIME_STEP_FACTOR, TIME_STEP_DIVIDING_FACTOR As Double
         Dim MODIFY_TIME_STEP As String
 
-        NUMBER_OF_TIME_STEP = 10
-        INITIAL_TIME_STEP = 3
-        MINIMUM_TIME_STEP = 2.0
+        MAX_SUBDIVISIONS = 10
+        MAX_TIME_STEP_FACTOR = 3
+        TIME_STEP_DIVIDING_FACTOR = 2.0
         MODIFY_TIME_STEP = "AUTOMATIC"
 
         ' Val reads the leading numeric part and ignores the rest, with "." as the decimal point.
         ' "12abc" gives 12, "abc" or an empty box gives 0, and "1.0e-10" gives 1E-10. Assigning
         ' the Double to an Integer rounds to the nearest even value, so "2.5" gives 2 and "3.5"
         ' gives 4.
-        NUMBER_OF_TIME_STEP = Val(TextBox_melvarel_statics1.Text)
-        INITIAL_TIME_STEP = Val(TextBox_melvarel_statics2.Text)
-        MINIMUM_TIME_STEP = Val(TextBox_melvarel_statics3.Text)
+        MAX_SUBDIVISIONS = Val(TextBox_melvarel_statics1.Text)
+        MAX_TIME_STEP_FACTOR = Val(TextBox_melvarel_statics2.Text)
+        TIME_STEP_DIVIDING_FACTOR = Val(TextBox_melvarel_statics3.Text)
 
         ' Index order AUTOMATIC, NO, YES, ORIGINAL must match both the combo box items and the
         ' keyword cases in the load method.
@@ -293,119 +293,119 @@ Partial Public Class Form1
         End Select
 
         ' WriteLong takes a 32-bit value, which matches the VB.NET Integer used here.
-        theUserData.WriteLong(NUMBER_OF_TIME_STEP)
-        theUserData.WriteDouble(INITIAL_TIME_STEP)
-        theUserData.WriteDouble(MINIMUM_TIME_STEP)
+        theUserData.WriteLong(MAX_SUBDIVISIONS)
+        theUserData.WriteDouble(MAX_TIME_STEP_FACTOR)
+        theUserData.WriteDouble(TIME_STEP_DIVIDING_FACTOR)
         theUserData.WriteString(MODIFY_TIME_STEP)
 
         ' define Equilibrium Control
-        Dim MAX_NUMBER_OF_LOAD_TIME_BISECTION As Integer
+        Dim NUMBER_OF_TIME_STEPS As Integer
         Dim MAX_NUMBER_OF_EQ_ITERTAIONS As Integer
-        Dim VALIDATES As Double
+        Dim MAX_INCREMENTAL_DISPLACEMENT_FACTOR As Double
 
-        MAX_NUMBER_OF_LOAD_TIME_BISECTION = 50
+        NUMBER_OF_TIME_STEPS = 50
         MAX_NUMBER_OF_EQ_ITERTAIONS = 30
-        VALIDATES = 0.05
+        MAX_INCREMENTAL_DISPLACEMENT_FACTOR = 0.05
 
         ' Same Val rules apply: fractional counts are rounded and non-numeric text becomes 0.
-        MAX_NUMBER_OF_LOAD_TIME_BISECTION = Val(TextBox_melvarel_statics4.Text)
+        NUMBER_OF_TIME_STEPS = Val(TextBox_melvarel_statics4.Text)
         MAX_NUMBER_OF_EQ_ITERTAIONS = Val(TextBox_melvarel_statics5.Text)
-        VALIDATES = Val(TextBox_melvarel_statics6.Text)
+        MAX_INCREMENTAL_DISPLACEMENT_FACTOR = Val(TextBox_melvarel_statics6.Text)
 
-        theUserData.WriteLong(MAX_NUMBER_OF_LOAD_TIME_BISECTION)
+        theUserData.WriteLong(NUMBER_OF_TIME_STEPS)
         theUserData.WriteLong(MAX_NUMBER_OF_EQ_ITERTAIONS)
-        theUserData.WriteDouble(VALIDATES)
+        theUserData.WriteDouble(MAX_INCREMENTAL_DISPLACEMENT_FACTOR)
 
 
-        ' define Convergence Tolerance Limits
-        Dim UNBALANCED_LOAD_TOLERANCE_NORM_MIN, UNBALANCED_LOAD_TOLERANCE_NORM_MAX, INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN, INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX As Double
+        ' define TLA-S Settings
+        Dim TLA_S_STIFFNESS_STABILIZATION_FACTOR, TLA_S_LOW_SPEED_DAMPING_FACTOR, TLA_S_LOW_SPEED_INERTIA_FACTOR, TLA_S_CONTACT_DAMPING_FACTOR As Double
 
-        UNBALANCED_LOAD_TOLERANCE_NORM_MIN = 0.0000000001
-        UNBALANCED_LOAD_TOLERANCE_NORM_MAX = 0.0001
-        INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN = 1
-        INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX = 0.001
+        TLA_S_STIFFNESS_STABILIZATION_FACTOR = 0.0000000001
+        TLA_S_LOW_SPEED_DAMPING_FACTOR = 0.0001
+        TLA_S_LOW_SPEED_INERTIA_FACTOR = 1
+        TLA_S_CONTACT_DAMPING_FACTOR = 0.001
 
-        UNBALANCED_LOAD_TOLERANCE_NORM_MIN = Val(TextBox_melvarel_statics7.Text)
-        UNBALANCED_LOAD_TOLERANCE_NORM_MAX = Val(TextBox_melvarel_statics8.Text)
-        INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN = Val(TextBox_melvarel_statics9.Text)
-        INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX = Val(TextBox_melvarel_statics10.Text)
+        TLA_S_STIFFNESS_STABILIZATION_FACTOR = Val(TextBox_melvarel_statics7.Text)
+        TLA_S_LOW_SPEED_DAMPING_FACTOR = Val(TextBox_melvarel_statics8.Text)
+        TLA_S_LOW_SPEED_INERTIA_FACTOR = Val(TextBox_melvarel_statics9.Text)
+        TLA_S_CONTACT_DAMPING_FACTOR = Val(TextBox_melvarel_statics10.Text)
 
 
-        theUserData.WriteDouble(UNBALANCED_LOAD_TOLERANCE_NORM_MIN)
-        theUserData.WriteDouble(UNBALANCED_LOAD_TOLERANCE_NORM_MAX)
-        theUserData.WriteDouble(INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MIN)
-        theUserData.WriteDouble(INCREMENTAL_DISPLACEMENT_TOLERANCE_NORM_MAX)
+        theUserData.WriteDouble(TLA_S_STIFFNESS_STABILIZATION_FACTOR)
+        theUserData.WriteDouble(TLA_S_LOW_SPEED_DAMPING_FACTOR)
+        theUserData.WriteDouble(TLA_S_LOW_SPEED_INERTIA_FACTOR)
+        theUserData.WriteDouble(TLA_S_CONTACT_DAMPING_FACTOR)
 
         'define Other
-        Dim WRITE_RESTART_FILES As String
-        Dim STABILIZATION_CONSTANT_MIN, STABILIZATION_CONSTANT_MAX As Double
-        Dim STABILIZATION_ENERGY_TOLERANCE As String
-        Dim STABILIZATION_ENERGY_TOLERANCE_VALUE As Double
+        Dim USE_LOW_SPEED_DYNAMICS As String
+        Dim LOW_SPEED_DAMPING_FACTOR, LOW_SPEED_INERTIA_FACTOR As Double
+        Dim STIFFNESS_MATRIX_STABILIZATION As String
+        Dim STABILIZATION_FACTOR As Double
 
-        WRITE_RESTART_FILES = "NO"
-        STABILIZATION_CONSTANT_MIN = 0.0001
-        STABILIZATION_CONSTANT_MAX = 1
-        STABILIZATION_ENERGY_TOLERANCE = "NO"
-        STABILIZATION_ENERGY_TOLERANCE_VALUE = 0.0000000001
+        USE_LOW_SPEED_DYNAMICS = "NO"
+        LOW_SPEED_DAMPING_FACTOR = 0.0001
+        LOW_SPEED_INERTIA_FACTOR = 1
+        STIFFNESS_MATRIX_STABILIZATION = "NO"
+        STABILIZATION_FACTOR = 0.0000000001
 
-        ' The checkbox alone decides the flag here, whatever the analysis type. On load, however,
-        ' it is shown checked only when the type is also "ATS".
+        ' The checkbox alone decides the flag here, whatever the ATS scheme. On load, however,
+        ' it is shown checked only when the scheme is also "ATS".
         If CheckBox_melvarel_statics1.CheckState = CheckState.Checked Then
-            WRITE_RESTART_FILES = "YES"
+            USE_LOW_SPEED_DYNAMICS = "YES"
         Else
-            WRITE_RESTART_FILES = "NO"
+            USE_LOW_SPEED_DYNAMICS = "NO"
         End If
 
         ' These two are written even when their text boxes are disabled, so the record always
         ' keeps all 20 fields.
-        STABILIZATION_CONSTANT_MIN = Val(TextBox_melvarel_statics11.Text)
-        STABILIZATION_CONSTANT_MAX = Val(TextBox_melvarel_statics12.Text)
+        LOW_SPEED_DAMPING_FACTOR = Val(TextBox_melvarel_statics11.Text)
+        LOW_SPEED_INERTIA_FACTOR = Val(TextBox_melvarel_statics12.Text)
 
 
         ' Index order No, Yes, Automatic must match the item order and the keyword cases in
         ' melvarel_statics_load.
         Select Case ComboBox_melvarel_statics3.SelectedIndex
             Case 0
-                STABILIZATION_ENERGY_TOLERANCE = "NO"
+                STIFFNESS_MATRIX_STABILIZATION = "NO"
             Case 1
-                STABILIZATION_ENERGY_TOLERANCE = "YES"
+                STIFFNESS_MATRIX_STABILIZATION = "YES"
             Case 2
-                STABILIZATION_ENERGY_TOLERANCE = "AUTOMATIC"
+                STIFFNESS_MATRIX_STABILIZATION = "AUTOMATIC"
         End Select
 
-        STABILIZATION_ENERGY_TOLERANCE_VALUE = Val(TextBox_melvarel_statics13.Text)
+        STABILIZATION_FACTOR = Val(TextBox_melvarel_statics13.Text)
 
 
-        theUserData.WriteString(WRITE_RESTART_FILES)
-        theUserData.WriteDouble(STABILIZATION_CONSTANT_MIN)
-        theUserData.WriteDouble(STABILIZATION_CONSTANT_MAX)
-        theUserData.WriteString(STABILIZATION_ENERGY_TOLERANCE)
-        theUserData.WriteDouble(STABILIZATION_ENERGY_TOLERANCE_VALUE)
+        theUserData.WriteString(USE_LOW_SPEED_DYNAMICS)
+        theUserData.WriteDouble(LOW_SPEED_DAMPING_FACTOR)
+        theUserData.WriteDouble(LOW_SPEED_INERTIA_FACTOR)
+        theUserData.WriteString(STIFFNESS_MATRIX_STABILIZATION)
+        theUserData.WriteDouble(STABILIZATION_FACTOR)
 
-        'define Arc_length
-        Dim ARC_LENGTH_METHOD As String
-        Dim STEP_SIZE_ABSOLUTE, STEP_SIZE_RELATIVE As Double
-        ARC_LENGTH_METHOD = "NO"
-        STEP_SIZE_ABSOLUTE = 0.0
-        STEP_SIZE_RELATIVE = 0.0
+        'define Contact Damping
+        Dim CONTACT_DAMPING As String
+        Dim CONTACT_DAMPING_NORMAL, CONTACT_DAMPING_TANGENTIAL As Double
+        CONTACT_DAMPING = "NO"
+        CONTACT_DAMPING_NORMAL = 0.0
+        CONTACT_DAMPING_TANGENTIAL = 0.0
 
         ' Index order No, First Step Only, For All Steps must match the item order and the keyword
         ' cases in melvarel_statics_load.
         Select Case ComboBox_melvarel_statics4.SelectedIndex
             Case 0
-                ARC_LENGTH_METHOD = "NO"
+                CONTACT_DAMPING = "NO"
             Case 1
-                ARC_LENGTH_METHOD = "INITIAL"
+                CONTACT_DAMPING = "INITIAL"
             Case 2
-                ARC_LENGTH_METHOD = "CONSTANT"
+                CONTACT_DAMPING = "CONSTANT"
         End Select
 
-        STEP_SIZE_ABSOLUTE = Val(TextBox_melvarel_statics14.Text)
-        STEP_SIZE_RELATIVE = Val(TextBox_melvarel_statics15.Text)
+        CONTACT_DAMPING_NORMAL = Val(TextBox_melvarel_statics14.Text)
+        CONTACT_DAMPING_TANGENTIAL = Val(TextBox_melvarel_statics15.Text)
 
-        theUserData.WriteString(ARC_LENGTH_METHOD)
-        theUserData.WriteDouble(STEP_SIZE_ABSOLUTE)
-        theUserData.WriteDouble(STEP_SIZE_RELATIVE)
+        theUserData.WriteString(CONTACT_DAMPING)
+        theUserData.WriteDouble(CONTACT_DAMPING_NORMAL)
+        theUserData.WriteDouble(CONTACT_DAMPING_TANGENTIAL)
 
         'save the data
         Dim mReturnCode As Integer
