@@ -443,35 +443,35 @@ Partial Public Class Form1
 
         If rc = femap.zReturnCode.FE_OK Then
             ' The title was found retrieve all the data from the title and reassign it to the form
-            Dim ANALYSIS_TYPE As String
-            ANALYSIS_TYPE = "ATS"
-            theUserData.ReadString(ANALYSIS_TYPE)
+            Dim ATS_SCHEME As String
+            ATS_SCHEME = "ATS"
+            theUserData.ReadString(ATS_SCHEME)
 
             ' Only "OFF" and "ATS" are handled, because the implicit save writes only these two
             ' keywords.
-            Select Case ANALYSIS_TYPE
+            Select Case ATS_SCHEME
                 Case "OFF"
                     ComboBox_melvarel_implicit1.Text = "None"
                 Case "ATS"
                     ComboBox_melvarel_implicit1.Text = "Automatic Time Stepping (ATS)"
             End Select
 
-            Dim NUMBER_OF_TIME_STEP As Integer
-            Dim INITIAL_TIME_STEP, MINIMUM_TIME_STEP As Double
+            Dim MAX_SUBDIVISIONS As Integer
+            Dim MAX_TIME_STEP_FACTOR, TIME_STEP_DIVIDING_FACTOR As Double
             Dim MODIFY_TIME_STEP As String
-            NUMBER_OF_TIME_STEP = 15
-            INITIAL_TIME_STEP = 3
-            MINIMUM_TIME_STEP = 2.0
+            MAX_SUBDIVISIONS = 15
+            MAX_TIME_STEP_FACTOR = 3
+            TIME_STEP_DIVIDING_FACTOR = 2.0
             MODIFY_TIME_STEP = "AUTOMATIC"
 
-            theUserData.ReadLong(NUMBER_OF_TIME_STEP)
-            theUserData.ReadDouble(INITIAL_TIME_STEP)
-            theUserData.ReadDouble(MINIMUM_TIME_STEP)
+            theUserData.ReadLong(MAX_SUBDIVISIONS)
+            theUserData.ReadDouble(MAX_TIME_STEP_FACTOR)
+            theUserData.ReadDouble(TIME_STEP_DIVIDING_FACTOR)
             theUserData.ReadString(MODIFY_TIME_STEP)
 
-            TextBox_melvarel_implicit1.Text = NUMBER_OF_TIME_STEP
-            TextBox_melvarel_implicit2.Text = INITIAL_TIME_STEP
-            TextBox_melvarel_implicit3.Text = MINIMUM_TIME_STEP
+            TextBox_melvarel_implicit1.Text = MAX_SUBDIVISIONS
+            TextBox_melvarel_implicit2.Text = MAX_TIME_STEP_FACTOR
+            TextBox_melvarel_implicit3.Text = TIME_STEP_DIVIDING_FACTOR
 
             Select Case MODIFY_TIME_STEP
                 Case "AUTOMATIC"
@@ -487,16 +487,16 @@ Partial Public Class Form1
             ' The method keyword sits between the time-control fields and the three method
             ' parameters, and is read in that position.
             Dim MTHOD As String
-            Dim Gamma, B, YITA As Double
+            Dim DELTA, ALPHA, GAMMA As Double
 
             MTHOD = "COMPOSITE"
-            Gamma = 0.5
-            B = 0.25
-            YITA = 0.5
+            DELTA = 0.5
+            ALPHA = 0.25
+            GAMMA = 0.5
             theUserData.ReadString(MTHOD)
-            theUserData.ReadDouble(Gamma)
-            theUserData.ReadDouble(B)
-            theUserData.ReadDouble(YITA)
+            theUserData.ReadDouble(DELTA)
+            theUserData.ReadDouble(ALPHA)
+            theUserData.ReadDouble(GAMMA)
 
             ' Only the two keywords written by melvarel_implicit_save are recognised. Anything else
             ' leaves the combo box text unchanged.
@@ -507,18 +507,18 @@ Partial Public Class Form1
                     ComboBox_melvarel_implicit3.Text = "Bathe"
             End Select
 
-            TextBox_melvarel_implicit4.Text = Gamma
-            TextBox_melvarel_implicit5.Text = B
-            TextBox_melvarel_implicit6.Text = YITA
+            TextBox_melvarel_implicit4.Text = DELTA
+            TextBox_melvarel_implicit5.Text = ALPHA
+            TextBox_melvarel_implicit6.Text = GAMMA
 
-            Dim ENG As String
-            Dim Energy_Param As Double
-            ENG = "NO"
-            Energy_Param = 0.0000000001
-            theUserData.ReadString(ENG)
-            theUserData.ReadDouble(Energy_Param)
+            Dim STIFFNESS_MATRIX_STABILIZATION As String
+            Dim STABILIZATION_FACTOR As Double
+            STIFFNESS_MATRIX_STABILIZATION = "NO"
+            STABILIZATION_FACTOR = 0.0000000001
+            theUserData.ReadString(STIFFNESS_MATRIX_STABILIZATION)
+            theUserData.ReadDouble(STABILIZATION_FACTOR)
 
-            Select Case ENG
+            Select Case STIFFNESS_MATRIX_STABILIZATION
                 Case "NO"
                     ComboBox_melvarel_implicit4.Text = "No"
                 Case "YES"
@@ -527,19 +527,19 @@ Partial Public Class Form1
                     ComboBox_melvarel_implicit4.Text = "Automatic"
             End Select
 
-            TextBox_melvarel_implicit7.Text = Energy_Param
+            TextBox_melvarel_implicit7.Text = STABILIZATION_FACTOR
 
-            Dim ARC_LENGTH_METHOD As String
-            Dim STEP_SIZE_ABSOLUTE, STEP_SIZE_RELATIVE As Double
-            ARC_LENGTH_METHOD = "NO"
-            STEP_SIZE_ABSOLUTE = 0.0
-            STEP_SIZE_RELATIVE = 0.0
-            theUserData.ReadString(ARC_LENGTH_METHOD)
-            theUserData.ReadDouble(STEP_SIZE_ABSOLUTE)
-            theUserData.ReadDouble(STEP_SIZE_RELATIVE)
+            Dim CONTACT_DAMPING As String
+            Dim CONTACT_DAMPING_NORMAL, CONTACT_DAMPING_TANGENTIAL As Double
+            CONTACT_DAMPING = "NO"
+            CONTACT_DAMPING_NORMAL = 0.0
+            CONTACT_DAMPING_TANGENTIAL = 0.0
+            theUserData.ReadString(CONTACT_DAMPING)
+            theUserData.ReadDouble(CONTACT_DAMPING_NORMAL)
+            theUserData.ReadDouble(CONTACT_DAMPING_TANGENTIAL)
 
 
-            Select Case ARC_LENGTH_METHOD
+            Select Case CONTACT_DAMPING
                 Case "NO"
                     ComboBox_melvarel_implicit5.Text = "No"
                 Case "INITIAL"
@@ -548,8 +548,8 @@ Partial Public Class Form1
                     ComboBox_melvarel_implicit5.Text = "For All Steps"
             End Select
 
-            TextBox_melvarel_implicit8.Text = STEP_SIZE_ABSOLUTE
-            TextBox_melvarel_implicit9.Text = STEP_SIZE_RELATIVE
+            TextBox_melvarel_implicit8.Text = CONTACT_DAMPING_NORMAL
+            TextBox_melvarel_implicit9.Text = CONTACT_DAMPING_TANGENTIAL
 
         Else
             'Title doesn't exist -> assign default values
@@ -588,35 +588,35 @@ Partial Public Class Form1
         Dim theUserData As femap.UserData 'Create a new UserData object
         theUserData = myModel.feUserData()
 
-        ' define the analysis_type
-        Dim analysis_type As String
-        analysis_type = "ATS"
+        ' define the ATS scheme
+        Dim ats_scheme As String
+        ats_scheme = "ATS"
 
         ' Index 0 and 1 must match the item order in the combo box. Any other index, including -1,
         ' keeps "ATS".
         Select Case ComboBox_melvarel_implicit1.SelectedIndex
             Case 0
-                analysis_type = "OFF"
+                ats_scheme = "OFF"
             Case 1
-                analysis_type = "ATS"
+                ats_scheme = "ATS"
         End Select
-        theUserData.WriteString(analysis_type)
+        theUserData.WriteString(ats_scheme)
 
         ' define Time Control
-        Dim NUMBER_OF_TIME_STEP As Integer
-        Dim INITIAL_TIME_STEP, MINIMUM_TIME_STEP As Double
+        Dim MAX_SUBDIVISIONS As Integer
+        Dim MAX_TIME_STEP_FACTOR, TIME_STEP_DIVIDING_FACTOR As Double
         Dim MODIFY_TIME_STEP As String
 
-        NUMBER_OF_TIME_STEP = 15
-        INITIAL_TIME_STEP = 3
-        MINIMUM_TIME_STEP = 2.0
+        MAX_SUBDIVISIONS = 15
+        MAX_TIME_STEP_FACTOR = 3
+        TIME_STEP_DIVIDING_FACTOR = 2.0
         MODIFY_TIME_STEP = "AUTOMATIC"
 
         ' Val rules apply: the step count is rounded to an Integer, and an overflowing value keeps
         ' the preset 15.
-        NUMBER_OF_TIME_STEP = Val(TextBox_melvarel_implicit1.Text)
-        INITIAL_TIME_STEP = Val(TextBox_melvarel_implicit2.Text)
-        MINIMUM_TIME_STEP = Val(TextBox_melvarel_implicit3.Text)
+        MAX_SUBDIVISIONS = Val(TextBox_melvarel_implicit1.Text)
+        MAX_TIME_STEP_FACTOR = Val(TextBox_melvarel_implicit2.Text)
+        TIME_STEP_DIVIDING_FACTOR = Val(TextBox_melvarel_implicit3.Text)
 
         Select Case ComboBox_melvarel_implicit2.SelectedIndex
             Case 0
@@ -629,18 +629,18 @@ Partial Public Class Form1
                 MODIFY_TIME_STEP = "ORIGINAL"
         End Select
 
-        theUserData.WriteLong(NUMBER_OF_TIME_STEP)
-        theUserData.WriteDouble(INITIAL_TIME_STEP)
-        theUserData.WriteDouble(MINIMUM_TIME_STEP)
+        theUserData.WriteLong(MAX_SUBDIVISIONS)
+        theUserData.WriteDouble(MAX_TIME_STEP_FACTOR)
+        theUserData.WriteDouble(TIME_STEP_DIVIDING_FACTOR)
         theUserData.WriteString(MODIFY_TIME_STEP)
 
         ' define Method
         Dim MTHOD As String
-        Dim Gamma, B, YITA As Double
+        Dim DELTA, ALPHA, GAMMA As Double
         MTHOD = "COMPOSITE"
-        Gamma = 0.5
-        B = 0.25
-        YITA = 0.5
+        DELTA = 0.5
+        ALPHA = 0.25
+        GAMMA = 0.5
 
         ' Index 0 is "NEWMARK" and 1 is "COMPOSITE". The load shows "COMPOSITE" as "Bathe", so the
         ' item order must keep Newmark first.
@@ -652,55 +652,55 @@ Partial Public Class Form1
         End Select
         ' The three parameters are saved whichever method is selected, so the record layout does
         ' not depend on the choice.
-        Gamma = Val(TextBox_melvarel_implicit4.Text)
-        B = Val(TextBox_melvarel_implicit5.Text)
-        YITA = Val(TextBox_melvarel_implicit6.Text)
+        DELTA = Val(TextBox_melvarel_implicit4.Text)
+        ALPHA = Val(TextBox_melvarel_implicit5.Text)
+        GAMMA = Val(TextBox_melvarel_implicit6.Text)
         theUserData.WriteString(MTHOD)
-        theUserData.WriteDouble(Gamma)
-        theUserData.WriteDouble(B)
-        theUserData.WriteDouble(YITA)
+        theUserData.WriteDouble(DELTA)
+        theUserData.WriteDouble(ALPHA)
+        theUserData.WriteDouble(GAMMA)
 
-        ' define Energy Balance
-        Dim ENG As String
-        Dim Energy_Param As Double
-        ENG = "NO"
-        Energy_Param = 0.0000000001
+        ' define Model Stabilization
+        Dim STIFFNESS_MATRIX_STABILIZATION As String
+        Dim STABILIZATION_FACTOR As Double
+        STIFFNESS_MATRIX_STABILIZATION = "NO"
+        STABILIZATION_FACTOR = 0.0000000001
         ' Index order No, Yes, Automatic must match the item order and the keyword cases in
         ' melvarel_implicit_load.
         Select Case ComboBox_melvarel_implicit4.SelectedIndex
             Case 0
-                ENG = "NO"
+                STIFFNESS_MATRIX_STABILIZATION = "NO"
             Case 1
-                ENG = "YES"
+                STIFFNESS_MATRIX_STABILIZATION = "YES"
             Case 2
-                ENG = "AUTOMATIC"
+                STIFFNESS_MATRIX_STABILIZATION = "AUTOMATIC"
         End Select
-        Energy_Param = Val(TextBox_melvarel_implicit7.Text)
-        theUserData.WriteString(ENG)
-        theUserData.WriteDouble(Energy_Param)
+        STABILIZATION_FACTOR = Val(TextBox_melvarel_implicit7.Text)
+        theUserData.WriteString(STIFFNESS_MATRIX_STABILIZATION)
+        theUserData.WriteDouble(STABILIZATION_FACTOR)
 
-        ' define Arc_length
-        Dim ARC_LENGTH_METHOD As String
-        Dim STEP_SIZE_ABSOLUTE, STEP_SIZE_RELATIVE As Double
-        ARC_LENGTH_METHOD = "NO"
-        STEP_SIZE_ABSOLUTE = 0.0
-        STEP_SIZE_RELATIVE = 0.0
+        ' define Contact Damping
+        Dim CONTACT_DAMPING As String
+        Dim CONTACT_DAMPING_NORMAL, CONTACT_DAMPING_TANGENTIAL As Double
+        CONTACT_DAMPING = "NO"
+        CONTACT_DAMPING_NORMAL = 0.0
+        CONTACT_DAMPING_TANGENTIAL = 0.0
 
         Select Case ComboBox_melvarel_implicit5.SelectedIndex
             Case 0
-                ARC_LENGTH_METHOD = "NO"
+                CONTACT_DAMPING = "NO"
             Case 1
-                ARC_LENGTH_METHOD = "INITIAL"
+                CONTACT_DAMPING = "INITIAL"
             Case 2
-                ARC_LENGTH_METHOD = "CONSTANT"
+                CONTACT_DAMPING = "CONSTANT"
         End Select
 
-        STEP_SIZE_ABSOLUTE = Val(TextBox_melvarel_implicit8.Text)
-        STEP_SIZE_RELATIVE = Val(TextBox_melvarel_implicit9.Text)
+        CONTACT_DAMPING_NORMAL = Val(TextBox_melvarel_implicit8.Text)
+        CONTACT_DAMPING_TANGENTIAL = Val(TextBox_melvarel_implicit9.Text)
 
-        theUserData.WriteString(ARC_LENGTH_METHOD)
-        theUserData.WriteDouble(STEP_SIZE_ABSOLUTE)
-        theUserData.WriteDouble(STEP_SIZE_RELATIVE)
+        theUserData.WriteString(CONTACT_DAMPING)
+        theUserData.WriteDouble(CONTACT_DAMPING_NORMAL)
+        theUserData.WriteDouble(CONTACT_DAMPING_TANGENTIAL)
 
         'save the data
         Dim mReturnCode As Integer
