@@ -711,7 +711,7 @@ Partial Public Class Form1
     End Sub
     ''' <summary>
     ''' Fills the explicit controls from the "melvarel_explicit" record, or from defaults. The record
-    ''' is six fields: the stop-criterion string first, then one long and four doubles, matching
+    ''' is six fields: the time-step mode string first, then one long and four doubles, matching
     ''' melvarel_explicit_save.
     ''' </summary>
     Private Sub melvarel_explicit_load()
@@ -736,27 +736,27 @@ Partial Public Class Form1
 
         If rc = femap.zReturnCode.FE_OK Then
             ' The title was found retrieve all the data from the title and reassign it to the form
-            Dim NUMBER_OF_TIME_STEP As Integer
-            Dim INITIAL_TIME_STEP, STOP_TIME, EXPECTED_STAGNATION_TIME, KEOFF As Double
-            Dim STOP_CRITERION As String
+            Dim TIME_STEP_UPDATE_FREQUENCY As Integer
+            Dim TIME_STEP_SCALING_FACTOR, MASS_SCALING_FACTOR, MIN_TIME_STEP_MASS_SCALING, MIN_TIME_STEP_ELEMENT_REMOVAL As Double
+            Dim TIME_STEP_MODE As String
 
-            NUMBER_OF_TIME_STEP = 1
-            INITIAL_TIME_STEP = 0.0
-            STOP_TIME = 1.0
-            EXPECTED_STAGNATION_TIME = 0.0
-            KEOFF = 0.0
-            STOP_CRITERION = "TOTALTIME"
+            TIME_STEP_UPDATE_FREQUENCY = 1
+            TIME_STEP_SCALING_FACTOR = 0.0
+            MASS_SCALING_FACTOR = 1.0
+            MIN_TIME_STEP_MASS_SCALING = 0.0
+            MIN_TIME_STEP_ELEMENT_REMOVAL = 0.0
+            TIME_STEP_MODE = "TOTALTIME"
 
             ' The string is read first because melvarel_explicit_save writes it ahead of the numbers.
-            theUserData.ReadString(STOP_CRITERION)
-            theUserData.ReadLong(NUMBER_OF_TIME_STEP)
-            theUserData.ReadDouble(INITIAL_TIME_STEP)
-            theUserData.ReadDouble(STOP_TIME)
-            theUserData.ReadDouble(EXPECTED_STAGNATION_TIME)
-            theUserData.ReadDouble(KEOFF)
+            theUserData.ReadString(TIME_STEP_MODE)
+            theUserData.ReadLong(TIME_STEP_UPDATE_FREQUENCY)
+            theUserData.ReadDouble(TIME_STEP_SCALING_FACTOR)
+            theUserData.ReadDouble(MASS_SCALING_FACTOR)
+            theUserData.ReadDouble(MIN_TIME_STEP_MASS_SCALING)
+            theUserData.ReadDouble(MIN_TIME_STEP_ELEMENT_REMOVAL)
 
             ' A stored keyword not listed here leaves the combo box text as it was.
-            Select Case STOP_CRITERION
+            Select Case TIME_STEP_MODE
                 Case "USER"
                     ComboBox_melvarel_explicit1.Text = "As Specified in the Time Step Control"
                 Case "AUTOMATIC"
@@ -765,11 +765,11 @@ Partial Public Class Form1
                     ComboBox_melvarel_explicit1.Text = "Automatic (Use Total Time Specified)"
             End Select
 
-            TextBox_melvarel_explicit1.Text = NUMBER_OF_TIME_STEP
-            TextBox_melvarel_explicit2.Text = INITIAL_TIME_STEP
-            TextBox_melvarel_explicit3.Text = STOP_TIME
-            TextBox_melvarel_explicit4.Text = EXPECTED_STAGNATION_TIME
-            TextBox_melvarel_explicit5.Text = KEOFF
+            TextBox_melvarel_explicit1.Text = TIME_STEP_UPDATE_FREQUENCY
+            TextBox_melvarel_explicit2.Text = TIME_STEP_SCALING_FACTOR
+            TextBox_melvarel_explicit3.Text = MASS_SCALING_FACTOR
+            TextBox_melvarel_explicit4.Text = MIN_TIME_STEP_MASS_SCALING
+            TextBox_melvarel_explicit5.Text = MIN_TIME_STEP_ELEMENT_REMOVAL
         Else
             'Title doesn't exist -> assign default values
             ComboBox_melvarel_explicit1.Text = "Automatic (Use Total Time Specified)"
@@ -782,8 +782,8 @@ Partial Public Class Form1
 
     End Sub
     ''' <summary>
-    ''' Writes the explicit controls to the "melvarel_explicit" record. The stop-criterion string goes
-    ''' first, ahead of the step count, so melvarel_explicit_load must read it first too.
+    ''' Writes the explicit controls to the "melvarel_explicit" record. The time-step mode string goes
+    ''' first, ahead of the update frequency, so melvarel_explicit_load must read it first too.
     ''' </summary>
     Private Sub melvarel_explicit_save()
 
@@ -799,41 +799,41 @@ Partial Public Class Form1
         theUserData = myModel.feUserData()
 
         ' define the Time Step Control
-        Dim NUMBER_OF_TIME_STEP As Integer
-        Dim INITIAL_TIME_STEP, STOP_TIME, EXPECTED_STAGNATION_TIME, KEOFF As Double
-        Dim STOP_CRITERION As String
+        Dim TIME_STEP_UPDATE_FREQUENCY As Integer
+        Dim TIME_STEP_SCALING_FACTOR, MASS_SCALING_FACTOR, MIN_TIME_STEP_MASS_SCALING, MIN_TIME_STEP_ELEMENT_REMOVAL As Double
+        Dim TIME_STEP_MODE As String
 
-        STOP_CRITERION = "TOTALTIME"
-        NUMBER_OF_TIME_STEP = 1
-        INITIAL_TIME_STEP = 0.0
-        STOP_TIME = 1.0
-        EXPECTED_STAGNATION_TIME = 0.0
-        KEOFF = 0.0
+        TIME_STEP_MODE = "TOTALTIME"
+        TIME_STEP_UPDATE_FREQUENCY = 1
+        TIME_STEP_SCALING_FACTOR = 0.0
+        MASS_SCALING_FACTOR = 1.0
+        MIN_TIME_STEP_MASS_SCALING = 0.0
+        MIN_TIME_STEP_ELEMENT_REMOVAL = 0.0
 
         ' Index order USER, AUTOMATIC, TOTALTIME must match the item order and the keyword cases
         ' in melvarel_explicit_load. An index of -1 keeps "TOTALTIME".
         Select Case ComboBox_melvarel_explicit1.SelectedIndex
             Case 0
-                STOP_CRITERION = "USER"
+                TIME_STEP_MODE = "USER"
             Case 1
-                STOP_CRITERION = "AUTOMATIC"
+                TIME_STEP_MODE = "AUTOMATIC"
             Case 2
-                STOP_CRITERION = "TOTALTIME"
+                TIME_STEP_MODE = "TOTALTIME"
         End Select
 
-        ' Val rules apply: the count is rounded to an Integer, and non-numeric text becomes 0.
-        NUMBER_OF_TIME_STEP = Val(TextBox_melvarel_explicit1.Text)
-        INITIAL_TIME_STEP = Val(TextBox_melvarel_explicit2.Text)
-        STOP_TIME = Val(TextBox_melvarel_explicit3.Text)
-        EXPECTED_STAGNATION_TIME = Val(TextBox_melvarel_explicit4.Text)
-        KEOFF = Val(TextBox_melvarel_explicit5.Text)
+        ' Val rules apply: the frequency is rounded to an Integer, and non-numeric text becomes 0.
+        TIME_STEP_UPDATE_FREQUENCY = Val(TextBox_melvarel_explicit1.Text)
+        TIME_STEP_SCALING_FACTOR = Val(TextBox_melvarel_explicit2.Text)
+        MASS_SCALING_FACTOR = Val(TextBox_melvarel_explicit3.Text)
+        MIN_TIME_STEP_MASS_SCALING = Val(TextBox_melvarel_explicit4.Text)
+        MIN_TIME_STEP_ELEMENT_REMOVAL = Val(TextBox_melvarel_explicit5.Text)
 
-        theUserData.WriteString(STOP_CRITERION)
-        theUserData.WriteLong(NUMBER_OF_TIME_STEP)
-        theUserData.WriteDouble(INITIAL_TIME_STEP)
-        theUserData.WriteDouble(STOP_TIME)
-        theUserData.WriteDouble(EXPECTED_STAGNATION_TIME)
-        theUserData.WriteDouble(KEOFF)
+        theUserData.WriteString(TIME_STEP_MODE)
+        theUserData.WriteLong(TIME_STEP_UPDATE_FREQUENCY)
+        theUserData.WriteDouble(TIME_STEP_SCALING_FACTOR)
+        theUserData.WriteDouble(MASS_SCALING_FACTOR)
+        theUserData.WriteDouble(MIN_TIME_STEP_MASS_SCALING)
+        theUserData.WriteDouble(MIN_TIME_STEP_ELEMENT_REMOVAL)
 
 
         'save the data
