@@ -52,8 +52,8 @@ Public Class Form1
 
 
         Dim udata As femap.UserData = App.feUserData
-        Dim title As Integer = udata.GetTitle("analyze_data")
-        If title = femap.zReturnCode.FE_OK Then
+        Dim rc As Integer = udata.GetTitle("analyze_data")
+        If rc = femap.zReturnCode.FE_OK Then
             udata.ReadString(melvarel_path_name)
             udata.ReadString(melvarel_model_name)
             If melvarel_path_name = "" Then
@@ -64,8 +64,8 @@ Public Class Form1
         End If
 
         Dim udata1 As femap.UserData = App.feUserData
-        title = udata1.GetTitle("zalmeria_analyze_data")
-        If title = femap.zReturnCode.FE_OK Then
+        rc = udata1.GetTitle("zalmeria_analyze_data")
+        If rc = femap.zReturnCode.FE_OK Then
             udata1.ReadString(zalmeria_path_name)
             udata1.ReadString(zalmeria_model_name)
             If zalmeria_path_name = "" Then
@@ -77,10 +77,10 @@ Public Class Form1
 
 
         Dim udata2 As femap.UserData = App.feUserData
-        title = udata2.GetTitle("fsi_analyze_data")
+        rc = udata2.GetTitle("fsi_analyze_data")
         ' The combined record is read after the two single-file records, so when it exists its
         ' paths replace theirs. Its read sequence must stay in step with save().
-        If title = femap.zReturnCode.FE_OK Then
+        If rc = femap.zReturnCode.FE_OK Then
 
             udata2.ReadString(melvarel_path_name)
             udata2.ReadString(melvarel_model_name)
@@ -591,7 +591,7 @@ Public Class Form1
 
         udata.WriteDouble(TextBox2_Text)
         udata.WriteDouble(TextBox3_Text)
-        Dim title2 As Integer = udata.PutTitle("fsi_analyze_data")
+        Dim rc As Integer = udata.PutTitle("fsi_analyze_data")
 
 
     End Sub
