@@ -30,11 +30,11 @@ Public Class Form1
 
         'Check MELVAREL installation and environment path
         If MELVAREL_HOME = "" Then
-            MsgBox("Please add %ADINAHOME87% to your PATH environment variable", 16, "Error")
+            MsgBox("Please add %ADINAHOME87% to your PATH environment variable", vbCritical, "Error")
             End
         End If
         If My.Computer.FileSystem.DirectoryExists(MELVAREL_HOME) = False Then
-            MsgBox("Cannnot find MELVAREL system under " & Chr(34) & MELVAREL_HOME & Chr(34) & ". Please reinstall it.", 16, "Error")
+            MsgBox("Cannnot find MELVAREL system under " & Chr(34) & MELVAREL_HOME & Chr(34) & ". Please reinstall it.", vbCritical, "Error")
             End
         End If
 
@@ -42,10 +42,10 @@ Public Class Form1
         Dim pUserData As femap.UserData
         pUserData = femap_model.feUserData()
         Dim ireturn As Integer
-        ' GetTitle returns -1 when a block with this title exists in the model. Reads must follow
+        ' GetTitle returns FE_OK when a block with this title exists in the model. Reads must follow
         ' the order the block was written in.
         ireturn = pUserData.GetTitle("analyze_data")
-        If ireturn = -1 Then
+        If ireturn = femap.zReturnCode.FE_OK Then
             pUserData.ReadString(melvarel_path_name)
             pUserData.ReadString(melvarel_model_name)
             If melvarel_path_name = "" Then
@@ -59,7 +59,7 @@ Public Class Form1
         pUserDataf = femap_model.feUserData()
         Dim ireturnf As Integer
         ireturnf = pUserDataf.GetTitle("zalmeria_analyze_data")
-        If ireturnf = -1 Then
+        If ireturnf = femap.zReturnCode.FE_OK Then
             pUserDataf.ReadString(zalmeria_path_name)
             pUserDataf.ReadString(zalmeria_model_name)
             If zalmeria_path_name = "" Then
@@ -77,7 +77,7 @@ Public Class Form1
         ' must match save() exactly: four strings, ncpu, mode index, two unit strings, the
         ' Automatic flag, two doubles.
         ireturnFSI = pUserDataFSI.GetTitle("fsi_analyze_data")
-        If ireturnFSI = -1 Then
+        If ireturnFSI = femap.zReturnCode.FE_OK Then
             ' All four strings are read before any text box is set, because setting TextBox4 or
             ' TextBox5 re-derives the path and name fields through their TextChanged handlers.
             pUserDataFSI.ReadString(melvarel_path_name)
@@ -184,12 +184,12 @@ Public Class Form1
         ' missing.
         If My.Computer.FileSystem.FileExists(melvarel_path_name + "\" + melvarel_model_name + ".dat") = False Then
             femap_model.feAppMessage(femap.zMessageColor.FCM_Error, "MELVAREL data input file " + melvarel_model_name + ".dat does not exists.")
-            MsgBox("MELVAREL data input file " + melvarel_model_name + ".dat does not exists.", 16, "Error")
+            MsgBox("MELVAREL data input file " + melvarel_model_name + ".dat does not exists.", vbCritical, "Error")
             Exit Sub
         End If
         If My.Computer.FileSystem.FileExists(zalmeria_path_name + "\" + zalmeria_model_name + ".dat") = False Then
             femap_model.feAppMessage(femap.zMessageColor.FCM_Error, "MELVAREL CFD data input file " + zalmeria_model_name + ".dat does not exists.")
-            MsgBox("MELVAREL CFD data input file " + zalmeria_model_name + ".dat does not exists.", 16, "Error")
+            MsgBox("MELVAREL CFD data input file " + zalmeria_model_name + ".dat does not exists.", vbCritical, "Error")
             Exit Sub
         End If
 
@@ -246,7 +246,7 @@ Public Class Form1
                 ElseIf My.Computer.FileSystem.DirectoryExists(MELVAREL_HOME & "\x32") = True Then
                     Shell(MELVAREL_HOME & "\x32\adfsi.exe -xf " & opt_mm & " " & Chr(34) & melvarel_path_name & "\" & melvarel_model_name & ".dat" & Chr(34) & " " & Chr(34) & zalmeria_path_name & "\" & zalmeria_model_name & ".dat" & Chr(34), 1, True)
                 Else
-                    MsgBox("Cannnot find MELVAREL FSI (adfsi.exe) under " & Chr(34) & MELVAREL_HOME & "\x32" & Chr(34) & " or " & Chr(34) & MELVAREL_HOME & "\x64" & Chr(34) & ". Please reinstall it.", 16, "Error")
+                    MsgBox("Cannnot find MELVAREL FSI (adfsi.exe) under " & Chr(34) & MELVAREL_HOME & "\x32" & Chr(34) & " or " & Chr(34) & MELVAREL_HOME & "\x64" & Chr(34) & ". Please reinstall it.", vbCritical, "Error")
                     End
                 End If
             Case 1
@@ -255,7 +255,7 @@ Public Class Form1
                 ElseIf My.Computer.FileSystem.DirectoryExists(MELVAREL_HOME & "\x32") = True Then
                     Shell(MELVAREL_HOME & "\x32\adfsi.exe -xa " & opt_mm & " " & Chr(34) & melvarel_path_name & "\" & melvarel_model_name & ".dat" & Chr(34) & " " & Chr(34) & zalmeria_path_name & "\" & zalmeria_model_name & ".dat" & Chr(34), 1, True)
                 Else
-                    MsgBox("Cannnot find MELVAREL FSI (adfsi.exe) under " & Chr(34) & MELVAREL_HOME & "\x32" & Chr(34) & " or " & Chr(34) & MELVAREL_HOME & "\x64" & Chr(34) & ". Please reinstall it.", 16, "Error")
+                    MsgBox("Cannnot find MELVAREL FSI (adfsi.exe) under " & Chr(34) & MELVAREL_HOME & "\x32" & Chr(34) & " or " & Chr(34) & MELVAREL_HOME & "\x64" & Chr(34) & ". Please reinstall it.", vbCritical, "Error")
                     End
                 End If
             Case Else
