@@ -171,7 +171,7 @@ Public Class Form1
 
     Private Sub Run_model_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Run_model.Click
         Dim femap_model As femap.model
-        Dim optM, optM_sp, optC, optC_mm, opt_mm As String
+        Dim optM, optM_sp, optC_mm, opt_mm As String
         Try
             femap_model = GetObject(, "femap.model")
         Catch ex As Exception

@@ -175,8 +175,8 @@ Public Class Form1
     End Sub
 
     Private Sub system_info_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles system_info.Click
-        Using MemoInfo1 As MemoInfo = New MemoInfo()
-            MemoInfo1.ShowDialog()
+        Using m As New MemoInfo
+            m.ShowDialog()
         End Using
 
     End Sub
