@@ -727,16 +727,16 @@ leave_edit:
                 Select Case ComboBox_2D.SelectedIndex
 
                     Case 0
-                        Dim data_type As Integer
+                        Dim rc As Integer
                         Dim curve_Set As femap.Set
                         curve_Set = model.feSet
-                        data_type = curve_Set.Select(femap.zDataType.FT_CURVE, True, _
+                        rc = curve_Set.Select(femap.zDataType.FT_CURVE, True, _
                                                     "Please select curve to apply boundary conditions to")
                         ' A cancelled pick leaves the grid as it was.
-                        If (data_type = femap.zReturnCode.FE_CANCEL) Then Exit Select
+                        If (rc = femap.zReturnCode.FE_CANCEL) Then Exit Select
                         ' After the message the loop below still runs on the empty set, leaving
                         ' the curve table cleared.
-                        If (data_type = femap.zReturnCode.FE_NOT_EXIST) Then
+                        If (rc = femap.zReturnCode.FE_NOT_EXIST) Then
                             MsgBox("No entities of the selected type exist", _
                                 MsgBoxStyle.Critical, "Error")
                             model.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -772,13 +772,13 @@ leave_edit:
                 Select Case ComboBox_3D.SelectedIndex
                     Case 0
 
-                        Dim data_type As Integer
+                        Dim rc As Integer
                         Dim surface_Set As femap.Set
                         surface_Set = model.feSet
-                        data_type = surface_Set.Select(femap.zDataType.FT_SURFACE, True, _
+                        rc = surface_Set.Select(femap.zDataType.FT_SURFACE, True, _
                                                     "Please select surface to apply boundary conditions to")
-                        If (data_type = femap.zReturnCode.FE_CANCEL) Then Exit Select
-                        If (data_type = femap.zReturnCode.FE_NOT_EXIST) Then
+                        If (rc = femap.zReturnCode.FE_CANCEL) Then Exit Select
+                        If (rc = femap.zReturnCode.FE_NOT_EXIST) Then
                             MsgBox("No entities of the selected type exist", _
                                 MsgBoxStyle.Critical, "Error")
                             model.feAppMessage(femap.zMessageColor.FCM_ERROR, _
