@@ -70,13 +70,13 @@ Public Class Form1
         Dim n_surface As Integer
         Dim n_elemID_3d As Integer
 
-        ' A return of -1 is treated as the header record being found. The header holds the
+        ' A return of FE_OK is treated as the header record being found. The header holds the
         ' boundary count, then index, then an id and a type for each boundary.
         ret = fsi_data.GetTitle("fsi_data")
         fsi_data.ReadLong(n_fsi)
         ' Restores the highest number used, so new boundaries keep unique ids after a reload.
         fsi_data.ReadLong(index)
-        If ret = -1 And n_fsi > 0 Then
+        If ret = femap.zReturnCode.FE_OK And n_fsi > 0 Then
 
             ' Each boundary's lists come from their own record, read in the exact field order
             ' OK_Button_Click writes them: count and array of curves or surfaces, count and array
