@@ -68,7 +68,7 @@ Partial Public Class Form1
         Dim temp_bot_bc_fsi As Double
         Dim flux_bc_fsi As Double
         Dim direction_bc_fsi As Integer
-        Dim book As Integer
+        Dim fsi_boundary_bc_fsi As Integer
         Dim bc_type_bc_fsi As String
         Dim heat_type_bc_fsi As String
         Dim porous_switch_bc_fsi As Integer
@@ -376,10 +376,10 @@ Partial Public Class Form1
                         user_data_4.ReadLong(num_pressure_function)
                         user_data_4.ReadLongArray(num_pressure_function, arrayEls1_bc_fsi)
                         user_data_4.ReadLong(porous_switch_bc_fsi)
-                        ' FSI records carry an extra value, book, between the porous switch and
+                        ' FSI records carry an extra value, the FSI boundary, between the porous switch and
                         ' the type string. They end with direction and edge, with no face value as
                         ' the wall layout has.
-                        user_data_4.ReadLong(book)
+                        user_data_4.ReadLong(fsi_boundary_bc_fsi)
                         user_data_4.ReadString(bc_type_bc_fsi)
                         user_data_4.ReadDouble(factor_velocity)
                         user_data_4.ReadLong(newRef_bc_fsi)
@@ -399,7 +399,7 @@ Partial Public Class Form1
                                                              arrayEls2_bc_fsi,
                                                              arrayEls1_bc_fsi,
                                                              porous_switch_bc_fsi,
-                                                             book,
+                                                             fsi_boundary_bc_fsi,
                                                              bc_type_bc_fsi,
                                                              factor_velocity,
                                                              newRef_bc_fsi,
