@@ -24,7 +24,7 @@ Partial Public Class Form1
         Dim user_data_11 As femap.UserData
 
         Dim i As Integer
-        Dim table_index As Integer
+        Dim rc As Integer
         Dim num_cells As Integer
         Dim cell_temp As Integer
         Dim ID_bc As Integer
@@ -174,10 +174,10 @@ Partial Public Class Form1
         ' The FSI flag and the flow flags are read before any group box is enabled, because the
         ' group boxes below depend on them.
         user_data_2 = app.feUserData
-        table_index = user_data_2.GetTitle("zalmeria_fsi")
+        rc = user_data_2.GetTitle("zalmeria_fsi")
         user_data_2.ReadString(fsi_interaction)
         user_data = app.feUserData
-        table_index = user_data.GetTitle("zalmeria_flow_assumption")
+        rc = user_data.GetTitle("zalmeria_flow_assumption")
         user_data.ReadString(flow_dimension)
         user_data.ReadString(compressible)
         user_data.ReadString(turbulent)
@@ -202,7 +202,7 @@ Partial Public Class Form1
         ' The cell table holds a count, followed by one title per cell, "boundary_cell_table_1" up
         ' to the count. A count of zero or less adds no cells and leaves only the 0 entry.
         user_data_7 = app.feUserData
-        table_index = user_data_7.GetTitle("boundary_cell_table")
+        rc = user_data_7.GetTitle("boundary_cell_table")
         user_data_7.ReadLong(num_cells)
 
         ' 0 is added first so it is always the first choice. Example: a count of 2 with cells 5
@@ -276,14 +276,14 @@ Partial Public Class Form1
 
         ' The header is the record count, then index, then an ID and type pair per record, read in
         ' that order inside the loop.
-        table_index = user_data.GetTitle("special_bc_2D")
+        rc = user_data.GetTitle("special_bc_2D")
         user_data.ReadLong(num_of_bc)
         user_data.ReadLong(index)
 
 
         ' Records are loaded only when the title lookup returned -1 and the count is positive.
         ' Otherwise every editing control is disabled.
-        If table_index = -1 And num_of_bc > 0 Then
+        If rc = -1 And num_of_bc > 0 Then
             ' Per-type record titles use the loop position i, not ID_bc. Example: if the third
             ' entry has ID 12 and type 1, its data comes from "bc_wall_2D_3".
             For i = 1 To num_of_bc
@@ -294,7 +294,7 @@ Partial Public Class Form1
                 ' fewer entries than num_of_bc.
                 Select Case type_bc
                     Case 1 'Wall
-                        table_index = user_data_3.GetTitle("bc_wall_2D_" & i)
+                        rc = user_data_3.GetTitle("bc_wall_2D_" & i)
 
                         ' Arrays are reset so a skipped ReadLongArray leaves Nothing rather than
                         ' the previous record's values. The strings get defaults that remain if
@@ -363,7 +363,7 @@ Partial Public Class Form1
                             bc_id.SelectedItem = ID_bc
                         End If
                     Case 2 'FSI
-                        table_index = user_data_4.GetTitle("bc_fsi_2D_" & i)
+                        rc = user_data_4.GetTitle("bc_fsi_2D_" & i)
                         arrayNodes_bc_fsi = Nothing
                         arrayEls2_bc_fsi = Nothing
                         arrayEls1_bc_fsi = Nothing
@@ -421,7 +421,7 @@ Partial Public Class Form1
                             bc_id.SelectedItem = ID_bc
                         End If
                     Case 3 'boundary pressure
-                        table_index = user_data_5.GetTitle("bc_boundary_pressure_2D_" & i)
+                        rc = user_data_5.GetTitle("bc_boundary_pressure_2D_" & i)
 
                         arrayNodes_bc_boundary_pressure = Nothing
                         arrayEls2_bc_boundary_pressure = Nothing
@@ -455,7 +455,7 @@ Partial Public Class Form1
                             bc_id.SelectedItem = ID_bc
                         End If
                     Case 4 'Fixed pressure
-                        table_index = user_data_6.GetTitle("bc_fixed_pressure_2D_" & i)
+                        rc = user_data_6.GetTitle("bc_fixed_pressure_2D_" & i)
 
                         arrayNodes_bc_fixed_pressure = Nothing
                         arrayEls2_bc_fixed_pressure = Nothing
@@ -491,7 +491,7 @@ Partial Public Class Form1
                             bc_id.SelectedItem = ID_bc
                         End If
                     Case 5 'inlet velocity
-                        table_index = user_data_8.GetTitle("bc_inlet_velocity_2D_" & i)
+                        rc = user_data_8.GetTitle("bc_inlet_velocity_2D_" & i)
                         arrayNodes_bc_inlet_velocity = Nothing
                         arrayEls2_bc_inlet_velocity = Nothing
                         arrayEls1_bc_inlet_velocity = Nothing
@@ -559,7 +559,7 @@ Partial Public Class Form1
                         End If
 
                     Case 6 'inlet_turbulence
-                        table_index = user_data_9.GetTitle("bc_inlet_turbulence_2D_" & i)
+                        rc = user_data_9.GetTitle("bc_inlet_turbulence_2D_" & i)
                         arrayNodes_bc_inlet_turbulence = Nothing
                         arrayEls2_bc_inlet_turbulence = Nothing
                         arrayEls1_bc_inlet_turbulence = Nothing
@@ -622,7 +622,7 @@ Partial Public Class Form1
                         End If
 
                     Case 7 'gap
-                        table_index = user_data_10.GetTitle("bc_gap_2D_" & i)
+                        rc = user_data_10.GetTitle("bc_gap_2D_" & i)
                         arrayNodes_bc_gap = Nothing
                         arrayEls2_bc_gap = Nothing
                         arrayEls1_bc_gap = Nothing
@@ -664,7 +664,7 @@ Partial Public Class Form1
                         End If
 
                     Case 8 'moving wall
-                        table_index = user_data_11.GetTitle("bc_moving_wall_2D_" & i)
+                        rc = user_data_11.GetTitle("bc_moving_wall_2D_" & i)
 
                         arrayNodes_bc_moving_wall = Nothing
                         arrayEls2_bc_moving_wall = Nothing

@@ -24,18 +24,18 @@ Partial Public Class Form1
         ' The form stays hidden for the whole interactive selection and is shown again after the
         ' Select Case.
         Me.Hide()
-        Dim set_id As Integer
+        Dim rc As Integer
         Select Case ComboBox_inlet_turbulence_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
+                rc = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
                 ' A cancelled pick leaves the grid as it was.
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 ' When Select returns 4, the message is shown both in a dialog and in the host's
                 ' message pane. Execution still goes on, so the table below is cleared either way.
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -54,10 +54,10 @@ Partial Public Class Form1
             Case 1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -70,10 +70,10 @@ Partial Public Class Form1
             Case 2
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -86,10 +86,10 @@ Partial Public Class Form1
             Case 3
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -114,15 +114,15 @@ Partial Public Class Form1
         Dim femap As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
-        Dim set_id As Integer
+        Dim rc As Integer
         Select Case ComboBox_gap_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -165,17 +165,17 @@ Partial Public Class Form1
         Dim femap As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
-        Dim set_id As Integer
+        Dim rc As Integer
         ' Index order must match ComboBox_moving_wall_1_SelectedIndexChanged, so that the grid
         ' being shown is the one being filled.
         Select Case ComboBox_moving_wall_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -210,15 +210,15 @@ Partial Public Class Form1
         Dim femap As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
-        Dim set_id As Integer
+        Dim rc As Integer
         Select Case ComboBox_wall_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -258,15 +258,15 @@ Partial Public Class Form1
         Dim femap As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
-        Dim set_id As Integer
+        Dim rc As Integer
         Select Case ComboBox_fsi_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -306,15 +306,15 @@ Partial Public Class Form1
         Dim femap As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
-        Dim set_id As Integer
+        Dim rc As Integer
         Select Case ComboBox_boundary_pressure_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -362,17 +362,17 @@ Partial Public Class Form1
         ' The form stays hidden for the whole interactive selection and is shown again after the
         ' Select Case.
         Me.Hide()
-        Dim set_id As Integer
+        Dim rc As Integer
         Select Case ComboBox_fixed_pressure_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 ' When Select returns 4, the message is shown both in a dialog and in the host's
                 ' message pane. Execution still goes on, so the table below is cleared either way.
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -391,10 +391,10 @@ Partial Public Class Form1
             Case 1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -407,10 +407,10 @@ Partial Public Class Form1
             Case 2
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -423,10 +423,10 @@ Partial Public Class Form1
             Case 3
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -455,17 +455,17 @@ Partial Public Class Form1
         ' The form stays hidden for the whole interactive selection and is shown again after the
         ' Select Case.
         Me.Hide()
-        Dim set_id As Integer
+        Dim rc As Integer
         Select Case ComboBox_inlet_velocity_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 ' When Select returns 4, the message is shown both in a dialog and in the host's
                 ' message pane. Execution still goes on, so the table below is cleared either way.
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -484,10 +484,10 @@ Partial Public Class Form1
             Case 1
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -500,10 +500,10 @@ Partial Public Class Form1
             Case 2
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -516,10 +516,10 @@ Partial Public Class Form1
             Case 3
                 Dim entity_selection As [Set]
                 entity_selection = femap.feSet
-                set_id = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
-                If set_id = zReturnCode.FE_CANCEL Then Exit Select
+                rc = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
+                If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If set_id = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
