@@ -281,9 +281,9 @@ Partial Public Class Form1
         user_data.ReadLong(index)
 
 
-        ' Records are loaded only when the title lookup returned -1 and the count is positive.
+        ' Records are loaded only when the title lookup returned FE_OK and the count is positive.
         ' Otherwise every editing control is disabled.
-        If rc = -1 And num_of_bc > 0 Then
+        If rc = femap.zReturnCode.FE_OK And num_of_bc > 0 Then
             ' Per-type record titles use the loop position i, not ID_bc. Example: if the third
             ' entry has ID 12 and type 1, its data comes from "bc_wall_2D_3".
             For i = 1 To num_of_bc

@@ -33,9 +33,9 @@ Partial Public Class Form1
                 ' A cancelled pick leaves the grid as it was.
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                ' When Select returns 4, the message is shown both in a dialog and in the host's
+                ' When Select returns FE_NOT_EXIST, the message is shown both in a dialog and in the host's
                 ' message pane. Execution still goes on, so the table below is cleared either way.
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -57,7 +57,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -73,7 +73,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -89,7 +89,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -122,7 +122,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -175,7 +175,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -218,7 +218,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -266,7 +266,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -314,7 +314,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -370,9 +370,9 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                ' When Select returns 4, the message is shown both in a dialog and in the host's
+                ' When Select returns FE_NOT_EXIST, the message is shown both in a dialog and in the host's
                 ' message pane. Execution still goes on, so the table below is cleared either way.
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -394,7 +394,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -410,7 +410,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -426,7 +426,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -463,9 +463,9 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                ' When Select returns 4, the message is shown both in a dialog and in the host's
+                ' When Select returns FE_NOT_EXIST, the message is shown both in a dialog and in the host's
                 ' message pane. Execution still goes on, so the table below is cleared either way.
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -487,7 +487,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -503,7 +503,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -519,7 +519,7 @@ Partial Public Class Form1
                 rc = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
-                If rc = 4 Then
+                If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
