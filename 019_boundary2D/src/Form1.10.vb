@@ -75,7 +75,7 @@ Partial Public Class Form1
             ' An ID that FEMAP resolves is shown as "ID..title": function 12 titled Ramp gives
             ' "12..Ramp". An ID that does not resolve is shown as the bare number.
             If (that_function.Get(temp_0) = zReturnCode.FE_OK) Then
-                ComboBox_moving_wall_2.Text = CType(that_function.ID, String) + ".." + CType(that_function.title, String)
+                ComboBox_moving_wall_2.Text = CType(that_function.ID, String) + ".." + that_function.title
             Else
                 ComboBox_moving_wall_2.Text = CType(temp_0, String)
             End If
@@ -83,7 +83,7 @@ Partial Public Class Form1
             temp_0 = CType(special_bc.Item(selectedIndex), bc_moving_wall).getDisp_y_func
 
             If (that_function.Get(temp_0) = zReturnCode.FE_OK) Then
-                ComboBox_moving_wall_3.Text = CType(that_function.ID, String) + ".." + CType(that_function.title, String)
+                ComboBox_moving_wall_3.Text = CType(that_function.ID, String) + ".." + that_function.title
             Else
                 ComboBox_moving_wall_3.Text = CType(temp_0, String)
             End If
@@ -91,7 +91,7 @@ Partial Public Class Form1
             temp_0 = CType(special_bc.Item(selectedIndex), bc_moving_wall).getDisp_z_func
 
             If (that_function.Get(temp_0) = zReturnCode.FE_OK) Then
-                ComboBox_moving_wall_4.Text = CType(that_function.ID, String) + ".." + CType(that_function.title, String)
+                ComboBox_moving_wall_4.Text = CType(that_function.ID, String) + ".." + that_function.title
             Else
                 ComboBox_moving_wall_4.Text = CType(temp_0, String)
             End If
@@ -113,7 +113,7 @@ Partial Public Class Form1
             temp_0 = CType(special_bc.Item(selectedIndex), bc_moving_wall).getTangent_velocity_time_func
 
             If (that_function.Get(temp_0) = zReturnCode.FE_OK) Then
-                ComboBox_moving_wall_6.Text = CType(that_function.ID, String) + ".." + CType(that_function.title, String)
+                ComboBox_moving_wall_6.Text = CType(that_function.ID, String) + ".." + that_function.title
             Else
                 ComboBox_moving_wall_6.Text = CType(temp_0, String)
             End If
@@ -143,7 +143,7 @@ Partial Public Class Form1
             k = CType(special_bc.Item(selectedIndex), bc_moving_wall).getThermal_func
 
             If (that_function.Get(k) = zReturnCode.FE_OK) Then
-                ComboBox_moving_wall_8.Text = CType(that_function.ID, String) + ".." + CType(that_function.title, String)
+                ComboBox_moving_wall_8.Text = CType(that_function.ID, String) + ".." + that_function.title
             Else
                 ComboBox_moving_wall_8.Text = CType(k, String)
             End If
