@@ -18,7 +18,7 @@ Partial Public Class Form1
         On Error Resume Next
         ' GetObject with an empty path attaches to an already running model and does not start
         ' one. If none is running, Err is set.
-        Dim femap As femap.model = GetObject(, "femap.model")
+        Dim app As femap.model = GetObject(, "femap.model")
         ' This check comes before Me.Hide, so a failed attach leaves the form on screen.
         If Err.Number <> 0 Then Exit Sub
         ' The form stays hidden for the whole interactive selection and is shown again after the
@@ -28,7 +28,7 @@ Partial Public Class Form1
         Select Case ComboBox_inlet_turbulence_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
                 ' A cancelled pick leaves the grid as it was.
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
@@ -37,7 +37,7 @@ Partial Public Class Form1
                 ' message pane. Execution still goes on, so the table below is cleared either way.
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 ' Clearing first makes a new pick replace earlier rows instead of adding to them.
@@ -53,13 +53,13 @@ Partial Public Class Form1
                 DataGridView_inlet_turbulence_1.DataSource = data_table_inlet_turbulence_1
             Case 1
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_inlet_turbulence_2.Clear()
@@ -69,13 +69,13 @@ Partial Public Class Form1
                 DataGridView_inlet_turbulence_2.DataSource = data_table_inlet_turbulence_2
             Case 2
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_inlet_turbulence_3.Clear()
@@ -85,13 +85,13 @@ Partial Public Class Form1
                 DataGridView_inlet_turbulence_3.DataSource = data_table_inlet_turbulence_3
             Case 3
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_inlet_turbulence_4.Clear()
@@ -111,20 +111,20 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub Pick_Button_gap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_gap.Click
         On Error Resume Next
-        Dim femap As femap.model = GetObject(, "femap.model")
+        Dim app As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
         Dim rc As Integer
         Select Case ComboBox_gap_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_gap_1.Clear()
@@ -143,7 +143,7 @@ Partial Public Class Form1
                 Dim ElemCount As Integer
                 ' ElemCount receives the number of picked element faces. If it stays 0, the loop
                 ' below adds no rows.
-                femap.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
+                app.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
 
                 data_table_gap_2.Clear()
                 For i As Integer = 0 To ElemCount - 1
@@ -162,7 +162,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub Pick_Button_moving_wall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_moving_wall.Click
         On Error Resume Next
-        Dim femap As femap.model = GetObject(, "femap.model")
+        Dim app As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
         Dim rc As Integer
@@ -171,13 +171,13 @@ Partial Public Class Form1
         Select Case ComboBox_moving_wall_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_moving_wall_1.Clear()
@@ -192,7 +192,7 @@ Partial Public Class Form1
                 ElemFaces = Nothing
                 ElemEdges = Nothing
                 Dim ElemCount As Integer
-                femap.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
+                app.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
 
                 data_table_moving_wall_2.Clear()
                 For i As Integer = 0 To ElemCount - 1
@@ -207,20 +207,20 @@ Partial Public Class Form1
     ' As Pick_Button_gap_Click, for the wall tables.
     Private Sub Pick_Button_wall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_wall.Click
         On Error Resume Next
-        Dim femap As femap.model = GetObject(, "femap.model")
+        Dim app As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
         Dim rc As Integer
         Select Case ComboBox_wall_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_wall_1.Clear()
@@ -239,7 +239,7 @@ Partial Public Class Form1
                 Dim ElemCount As Integer
                 ' ElemCount receives the number of picked element faces. If it stays 0, the loop
                 ' below adds no rows.
-                femap.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
+                app.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
 
                 data_table_wall_2.Clear()
                 For i As Integer = 0 To ElemCount - 1
@@ -255,20 +255,20 @@ Partial Public Class Form1
     ' As Pick_Button_gap_Click, for the fsi tables.
     Private Sub Pick_Button_fsi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_fsi.Click
         On Error Resume Next
-        Dim femap As femap.model = GetObject(, "femap.model")
+        Dim app As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
         Dim rc As Integer
         Select Case ComboBox_fsi_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_fsi_1.Clear()
@@ -287,7 +287,7 @@ Partial Public Class Form1
                 Dim ElemCount As Integer
                 ' ElemCount receives the number of picked element faces. If it stays 0, the loop
                 ' below adds no rows.
-                femap.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
+                app.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
 
                 data_table_fsi_2.Clear()
                 For i As Integer = 0 To ElemCount - 1
@@ -303,20 +303,20 @@ Partial Public Class Form1
     ' As Pick_Button_gap_Click, for the boundary pressure tables.
     Private Sub Pick_Button_boundary_pressure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pick_Button_boundary_pressure.Click
         On Error Resume Next
-        Dim femap As femap.model = GetObject(, "femap.model")
+        Dim app As femap.model = GetObject(, "femap.model")
         If Err.Number <> 0 Then Exit Sub
         Me.Hide()
         Dim rc As Integer
         Select Case ComboBox_boundary_pressure_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_boundary_pressure_1.Clear()
@@ -335,7 +335,7 @@ Partial Public Class Form1
                 Dim ElemCount As Integer
                 ' ElemCount receives the number of picked element faces. If it stays 0, the loop
                 ' below adds no rows.
-                femap.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
+                app.feGetElementFaces("Please select element to apply boundary conditions to", 0, 0, 0, ElemCount, ElemFaces, ElemEdges)
 
                 data_table_boundary_pressure_2.Clear()
                 For i As Integer = 0 To ElemCount - 1
@@ -356,7 +356,7 @@ Partial Public Class Form1
         On Error Resume Next
         ' GetObject with an empty path attaches to an already running model and does not start
         ' one. If none is running, Err is set.
-        Dim femap As femap.model = GetObject(, "femap.model")
+        Dim app As femap.model = GetObject(, "femap.model")
         ' This check comes before Me.Hide, so a failed attach leaves the form on screen.
         If Err.Number <> 0 Then Exit Sub
         ' The form stays hidden for the whole interactive selection and is shown again after the
@@ -366,7 +366,7 @@ Partial Public Class Form1
         Select Case ComboBox_fixed_pressure_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
@@ -374,7 +374,7 @@ Partial Public Class Form1
                 ' message pane. Execution still goes on, so the table below is cleared either way.
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 ' Clearing first makes a new pick replace earlier rows instead of adding to them.
@@ -390,13 +390,13 @@ Partial Public Class Form1
                 DataGridView_fixed_pressure_1.DataSource = data_table_fixed_pressure_1
             Case 1
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_fixed_pressure_2.Clear()
@@ -406,13 +406,13 @@ Partial Public Class Form1
                 DataGridView_fixed_pressure_2.DataSource = data_table_fixed_pressure_2
             Case 2
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_fixed_pressure_3.Clear()
@@ -422,13 +422,13 @@ Partial Public Class Form1
                 DataGridView_fixed_pressure_3.DataSource = data_table_fixed_pressure_3
             Case 3
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_fixed_pressure_4.Clear()
@@ -449,7 +449,7 @@ Partial Public Class Form1
         On Error Resume Next
         ' GetObject with an empty path attaches to an already running model and does not start
         ' one. If none is running, Err is set.
-        Dim femap As femap.model = GetObject(, "femap.model")
+        Dim app As femap.model = GetObject(, "femap.model")
         ' This check comes before Me.Hide, so a failed attach leaves the form on screen.
         If Err.Number <> 0 Then Exit Sub
         ' The form stays hidden for the whole interactive selection and is shown again after the
@@ -459,7 +459,7 @@ Partial Public Class Form1
         Select Case ComboBox_inlet_velocity_1.SelectedIndex
             Case 0
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_POINT, True, "Please select point to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
@@ -467,7 +467,7 @@ Partial Public Class Form1
                 ' message pane. Execution still goes on, so the table below is cleared either way.
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 ' Clearing first makes a new pick replace earlier rows instead of adding to them.
@@ -483,13 +483,13 @@ Partial Public Class Form1
                 DataGridView_inlet_velocity_1.DataSource = data_table_inlet_velocity_1
             Case 1
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_CURVE, True, "Please select curve to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_inlet_velocity_2.Clear()
@@ -499,13 +499,13 @@ Partial Public Class Form1
                 DataGridView_inlet_velocity_2.DataSource = data_table_inlet_velocity_2
             Case 2
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_SURFACE, True, "Please select surface to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_inlet_velocity_3.Clear()
@@ -515,13 +515,13 @@ Partial Public Class Form1
                 DataGridView_inlet_velocity_3.DataSource = data_table_inlet_velocity_3
             Case 3
                 Dim entity_selection As [Set]
-                entity_selection = femap.feSet
+                entity_selection = app.feSet
                 rc = entity_selection.Select(zDataType.FT_NODE, True, "Please select node to apply boundary conditions to")
                 If rc = zReturnCode.FE_CANCEL Then Exit Select
 
                 If rc = zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
-                    femap.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
+                    app.feAppMessage(zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
 
                 data_table_inlet_velocity_4.Clear()
