@@ -43,7 +43,7 @@ Public Class Form1
         Dim heat_tol As Double
         Dim tol_conv As Double
         Dim max_iter As Integer
-        Dim SID As Integer
+        Dim rc As Integer
         Dim i As Integer
         Dim over_relax_temp As Double
 
@@ -71,10 +71,10 @@ Public Class Form1
         '---Get user data object
         ent = myModel.feUserData
         '----Retrieve data
-        SID = ent.GetTitle("tmc_set")
+        rc = ent.GetTitle("tmc_set")
         ' When GetTitle returns -1, the stored record is read back. Any other result puts the form
         ' in the Structure Only state with the analysis groups disabled.
-        If SID = -1 Then
+        If rc = -1 Then
 
             ' Preset values give each control a usable setting if a read leaves its variable
             ' unchanged.
@@ -361,7 +361,7 @@ Public Class Form1
         Dim obj As Object
         Dim step_array() As Integer
         Dim magnitude_array() As Double
-        Dim SID2 As Integer
+        Dim rc As Integer
         Dim over_relax_temp As Double
 
 
@@ -614,7 +614,7 @@ Public Class Form1
 
         ' This name must match the one Form1_Load passes to GetTitle, or the saved settings are
         ' not found on the next opening.
-        SID2 = ent.PutTitle("tmc_set")
+        rc = ent.PutTitle("tmc_set")
         Me.Close()
     End Sub
 
