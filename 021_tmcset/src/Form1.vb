@@ -72,9 +72,9 @@ Public Class Form1
         ent = myModel.feUserData
         '----Retrieve data
         rc = ent.GetTitle("tmc_set")
-        ' When GetTitle returns -1, the stored record is read back. Any other result puts the form
+        ' When GetTitle returns FE_OK, the stored record is read back. Any other result puts the form
         ' in the Structure Only state with the analysis groups disabled.
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
 
             ' Preset values give each control a usable setting if a read leaves its variable
             ' unchanged.
