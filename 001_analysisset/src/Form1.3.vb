@@ -5,9 +5,9 @@ Partial Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Sets en-US as the default culture, so threads that take the default format numbers with
         ' a period as the decimal separator when Doubles are turned into text.
-        Dim PreviousCulture As System.Globalization.CultureInfo = New CultureInfo("en-US")
-        System.Globalization.CultureInfo.DefaultThreadCurrentCulture = PreviousCulture
-        System.Globalization.CultureInfo.DefaultThreadCurrentUICulture = PreviousCulture
+        Dim culture As System.Globalization.CultureInfo = New CultureInfo("en-US")
+        System.Globalization.CultureInfo.DefaultThreadCurrentCulture = culture
+        System.Globalization.CultureInfo.DefaultThreadCurrentUICulture = culture
         ' From here on, any failing call or conversion skips to the next statement instead of
         ' ending the load. A missing or bad value therefore leaves its control with whatever it
         ' held before.

@@ -5,16 +5,16 @@ Partial Public Class Form1
         ' While On Error Resume Next is in force, a failing statement is skipped and the next one
         ' runs. Err.Number is checked after GetObject, and later failures go to SaveFailed.
         On Error Resume Next
-        Dim Form1v As femap.model
+        Dim app As femap.model
         ' GetObject with an empty path attaches to an already running FEMAP model. If no model is
         ' open, the call raises an error and Err.Number becomes nonzero.
-        Form1v = GetObject(, "femap.model")
+        app = GetObject(, "femap.model")
 
 
         If Err.Number <> 0 Then Me.Close() : Exit Sub
         On Error GoTo SaveFailed
 
-        Dim rrr As Integer
+        Dim rc As Integer
 
         'local variables for buttons and text boxes
         Dim ftb_anaType As String
@@ -94,7 +94,7 @@ Partial Public Class Form1
         ' degree of freedom flags used in the model file
         Dim illines1() As Integer = {0, 0, 0, 0, 0}
 
-        iDatasets12 = Form1v.feUserData()
+        iDatasets12 = app.feUserData()
         'default settings for general tab 1
         ftb_anaType = "EULER"
         cb_anaType = "1.0"
@@ -137,12 +137,12 @@ Partial Public Class Form1
 
         ' PutTitle runs after all writes. The title, not the variable name, is the key a later
         ' step uses to find this set.
-        rrr = iDatasets12.PutTitle("zalmeria_analysis_type")
+        rc = iDatasets12.PutTitle("zalmeria_analysis_type")
 
         '''''''end of general part of tab 1
 
         'tab2
-        iDatasets22 = Form1v.feUserData()
+        iDatasets22 = app.feUserData()
 
         'default settings for tab2
         ftb_flowAssump = "General 3D"
@@ -247,10 +247,10 @@ Partial Public Class Form1
 
         iDatasets22.WriteString(ccb_solver_boundCond)
 
-        rrr = iDatasets22.PutTitle("zalmeria_flow_assumption")
+        rc = iDatasets22.PutTitle("zalmeria_flow_assumption")
 
         ' tab 3
-        iDatasets32 = Form1v.feUserData()
+        iDatasets32 = app.feUserData()
         'default settings for fluid structure interaction
         gb_fsi = "NO"
         ftb_solver_boundCond = "ITERATIVE"
@@ -326,11 +326,11 @@ Partial Public Class Form1
         iDatasets32.WriteDouble(fstb_heatAssump1)
         iDatasets32.WriteDouble(ftb_heatAssump2)
 
-        rrr = iDatasets32.PutTitle("zalmeria_fsi")
+        rc = iDatasets32.PutTitle("zalmeria_fsi")
 
         ''' tab4 general tab
 
-        iDatasets42 = Form1v.feUserData()
+        iDatasets42 = app.feUserData()
 
         'default settings
 
@@ -391,20 +391,20 @@ Partial Public Class Form1
         iDatasets42.WriteDouble(sparse_epsilon)
         iDatasets42.WriteDouble(sparse_eta)
 
-        rrr = iDatasets42.PutTitle("zalmeria_solver")
+        rc = iDatasets42.PutTitle("zalmeria_solver")
 
-        iDatasets52 = Form1v.feUserData()
+        iDatasets52 = app.feUserData()
 
         'degree of freedom flags
         iDatasets52.WriteLongArray(5, illines1)
 
-        rrr = iDatasets52.PutTitle("zalmeria_idof")
+        rc = iDatasets52.PutTitle("zalmeria_idof")
 
 
 
         ' This set holds, in order: the outer iterations, the inner iterations, nine process flags
         ' and four tolerances.
-        iDatasets72 = Form1v.feUserData()
+        iDatasets72 = app.feUserData()
 
         'outer iteration part - default settings
         outer_max_iters = 999
@@ -543,11 +543,11 @@ Partial Public Class Form1
         iDatasets72.WriteDouble(seg_absenergytol)
 
 
-        rrr = iDatasets72.PutTitle("zalmeria_segregated_solver")
+        rc = iDatasets72.PutTitle("zalmeria_segregated_solver")
 
         ' The miscellaneous set is titled last, although its variable number is lower. Sets are
         ' told apart by title only.
-        iDatasets62 = Form1v.feUserData()
+        iDatasets62 = app.feUserData()
 
         'setting for miscellaneous part
         vof_orderer = 1
@@ -625,7 +625,7 @@ Partial Public Class Form1
 
         iDatasets62.WriteString(gb_multi_boolean_status)
 
-        rrr = iDatasets62.PutTitle("zalmeria_miscellaneous")
+        rc = iDatasets62.PutTitle("zalmeria_miscellaneous")
 
 
 
