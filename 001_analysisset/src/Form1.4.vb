@@ -83,18 +83,18 @@ Partial Public Class Form1
         'user data for settings
 
         'tab1
-        Dim iDatasets12 As femap.UserData
-        Dim iDatasets22 As femap.UserData
-        Dim iDatasets32 As femap.UserData
-        Dim iDatasets42 As femap.UserData
-        Dim iDatasets52 As femap.UserData
-        Dim iDatasets62 As femap.UserData
-        Dim iDatasets72 As femap.UserData
+        Dim ud_analysis_type As femap.UserData
+        Dim ud_flow_assumption As femap.UserData
+        Dim ud_fsi As femap.UserData
+        Dim ud_solver As femap.UserData
+        Dim ud_idof As femap.UserData
+        Dim ud_miscellaneous As femap.UserData
+        Dim ud_segregated_solver As femap.UserData
 
         ' degree of freedom flags used in the model file
-        Dim illines1() As Integer = {0, 0, 0, 0, 0}
+        Dim idof() As Integer = {0, 0, 0, 0, 0}
 
-        iDatasets12 = app.feUserData()
+        ud_analysis_type = app.feUserData()
         'default settings for general tab 1
         ftb_anaType = "EULER"
         cb_anaType = "1.0"
@@ -129,20 +129,20 @@ Partial Public Class Form1
 
         ' Values are written one after another, and the export step reads them back in the same
         ' order. Reordering, inserting or removing a Write call changes the layout of the set.
-        iDatasets12.WriteString(analysis_type)
-        iDatasets12.WriteString(ftb_anaType)
-        iDatasets12.WriteDouble(cb_anaType)
-        iDatasets12.WriteString(cb_initTime)
-        iDatasets12.WriteDouble(fcb_initTime)
+        ud_analysis_type.WriteString(analysis_type)
+        ud_analysis_type.WriteString(ftb_anaType)
+        ud_analysis_type.WriteDouble(cb_anaType)
+        ud_analysis_type.WriteString(cb_initTime)
+        ud_analysis_type.WriteDouble(fcb_initTime)
 
         ' PutTitle runs after all writes. The title, not the variable name, is the key a later
         ' step uses to find this set.
-        rc = iDatasets12.PutTitle("zalmeria_analysis_type")
+        rc = ud_analysis_type.PutTitle("zalmeria_analysis_type")
 
         '''''''end of general part of tab 1
 
         'tab2
-        iDatasets22 = app.feUserData()
+        ud_flow_assumption = app.feUserData()
 
         'default settings for tab2
         ftb_flowAssump = "General 3D"
@@ -155,9 +155,9 @@ Partial Public Class Form1
                 ftb_flowAssump = "General 3D"
             Case 1 '2d in yz
                 ftb_flowAssump = "2D in YZ"
-                ' illines1 holds five flags. Only slots 0 and 4 are ever changed here, and the
+                ' idof holds five flags. Only slots 0 and 4 are ever changed here, and the
                 ' other three are always written as 0.
-                illines1(0) = 1
+                idof(0) = 1
 
             Case 2 'no flow
                 ftb_flowAssump = "No Flow"
@@ -188,15 +188,15 @@ Partial Public Class Form1
         If Tab2_CheckBox1.Checked = True Then
             ' A checked box gives 0 and an unchecked box gives 1. This is the inverse of the usual
             ' mapping.
-            illines1(4) = 0 'no arrangement
+            idof(4) = 0 'no arrangement
         Else
-            illines1(4) = 1 'use full arrangement
+            idof(4) = 1 'use full arrangement
         End If
 
 
-        iDatasets22.WriteString(ftb_flowAssump)
-        iDatasets22.WriteString(cgb_heatAssump)
-        iDatasets22.WriteString(ccb_flowAssump)
+        ud_flow_assumption.WriteString(ftb_flowAssump)
+        ud_flow_assumption.WriteString(cgb_heatAssump)
+        ud_flow_assumption.WriteString(ccb_flowAssump)
 
         crgb_heatAssump = "HEAT-TRANSFER"
         Select Case Tab2_ComboBox4.SelectedIndex
@@ -208,7 +208,7 @@ Partial Public Class Form1
 
         End Select
 
-        iDatasets22.WriteString(crgb_heatAssump)
+        ud_flow_assumption.WriteString(crgb_heatAssump)
 
         cb_turbFlow = "NO"
         cb_solver_boundCond2 = "NO"
@@ -229,11 +229,11 @@ Partial Public Class Form1
         ' replaces that.
         checkb_solver_boundCond = Val(Tab2_TextBox1.Text)
 
-        iDatasets22.WriteString(cb_turbFlow)
-        iDatasets22.WriteString(cb_solver_boundCond2)
+        ud_flow_assumption.WriteString(cb_turbFlow)
+        ud_flow_assumption.WriteString(cb_solver_boundCond2)
         ' Val returns a Double, so assigning it to an Integer rounds half to even. "2.5" is stored
         ' as 2.
-        iDatasets22.WriteLong(checkb_solver_boundCond)
+        ud_flow_assumption.WriteLong(checkb_solver_boundCond)
 
         ccb_solver_boundCond = "NO"
         Select Case Tab2_ComboBox5.SelectedIndex
@@ -245,12 +245,12 @@ Partial Public Class Form1
                 ccb_solver_boundCond = "ES"
         End Select
 
-        iDatasets22.WriteString(ccb_solver_boundCond)
+        ud_flow_assumption.WriteString(ccb_solver_boundCond)
 
-        rc = iDatasets22.PutTitle("zalmeria_flow_assumption")
+        rc = ud_flow_assumption.PutTitle("zalmeria_flow_assumption")
 
         ' tab 3
-        iDatasets32 = app.feUserData()
+        ud_fsi = app.feUserData()
         'default settings for fluid structure interaction
         gb_fsi = "NO"
         ftb_solver_boundCond = "ITERATIVE"
@@ -313,24 +313,24 @@ Partial Public Class Form1
         fstb_heatAssump1 = Val(Tab3_TextBox4.Text)
         ftb_heatAssump2 = Val(Tab3_TextBox5.Text)
 
-        iDatasets32.WriteString(gb_fsi)
-        iDatasets32.WriteString(ftb_solver_boundCond)
-        iDatasets32.WriteString(cb_solver_boundCond)
+        ud_fsi.WriteString(gb_fsi)
+        ud_fsi.WriteString(ftb_solver_boundCond)
+        ud_fsi.WriteString(cb_solver_boundCond)
         ' Val("15.7") gives 16 after the Integer assignment.
-        iDatasets32.WriteLong(ftb_solver_boundCond2)
-        iDatasets32.WriteString(gb_fsi_location)
-        iDatasets32.WriteString(fscb_solver_boundCond)
-        iDatasets32.WriteString(fscb_heatAssump)
-        iDatasets32.WriteDouble(fscb_heatAssump1)
-        iDatasets32.WriteDouble(fstb_heatAssump)
-        iDatasets32.WriteDouble(fstb_heatAssump1)
-        iDatasets32.WriteDouble(ftb_heatAssump2)
+        ud_fsi.WriteLong(ftb_solver_boundCond2)
+        ud_fsi.WriteString(gb_fsi_location)
+        ud_fsi.WriteString(fscb_solver_boundCond)
+        ud_fsi.WriteString(fscb_heatAssump)
+        ud_fsi.WriteDouble(fscb_heatAssump1)
+        ud_fsi.WriteDouble(fstb_heatAssump)
+        ud_fsi.WriteDouble(fstb_heatAssump1)
+        ud_fsi.WriteDouble(ftb_heatAssump2)
 
-        rc = iDatasets32.PutTitle("zalmeria_fsi")
+        rc = ud_fsi.PutTitle("zalmeria_fsi")
 
         ''' tab4 general tab
 
-        iDatasets42 = app.feUserData()
+        ud_solver = app.feUserData()
 
         'default settings
 
@@ -381,30 +381,30 @@ Partial Public Class Form1
         sparse_epsilon = Val(Tab4_GroupBox1_TextBox5.Text)
         sparse_eta = Val(Tab4_GroupBox1_TextBox6.Text)
 
-        iDatasets42.WriteString(fgb_fsi_method)
-        iDatasets42.WriteString(fgb_solver_type)
-        iDatasets42.WriteLong(sparse_max_iters)
-        iDatasets42.WriteString(sparse_method)
-        iDatasets42.WriteDouble(sparse_kdim)
-        iDatasets42.WriteDouble(sparse_scale_factor)
-        iDatasets42.WriteDouble(sparse_fref)
-        iDatasets42.WriteDouble(sparse_epsilon)
-        iDatasets42.WriteDouble(sparse_eta)
+        ud_solver.WriteString(fgb_fsi_method)
+        ud_solver.WriteString(fgb_solver_type)
+        ud_solver.WriteLong(sparse_max_iters)
+        ud_solver.WriteString(sparse_method)
+        ud_solver.WriteDouble(sparse_kdim)
+        ud_solver.WriteDouble(sparse_scale_factor)
+        ud_solver.WriteDouble(sparse_fref)
+        ud_solver.WriteDouble(sparse_epsilon)
+        ud_solver.WriteDouble(sparse_eta)
 
-        rc = iDatasets42.PutTitle("zalmeria_solver")
+        rc = ud_solver.PutTitle("zalmeria_solver")
 
-        iDatasets52 = app.feUserData()
+        ud_idof = app.feUserData()
 
         'degree of freedom flags
-        iDatasets52.WriteLongArray(5, illines1)
+        ud_idof.WriteLongArray(5, idof)
 
-        rc = iDatasets52.PutTitle("zalmeria_idof")
+        rc = ud_idof.PutTitle("zalmeria_idof")
 
 
 
         ' This set holds, in order: the outer iterations, the inner iterations, nine process flags
         ' and four tolerances.
-        iDatasets72 = app.feUserData()
+        ud_segregated_solver = app.feUserData()
 
         'outer iteration part - default settings
         outer_max_iters = 999
@@ -431,10 +431,10 @@ Partial Public Class Form1
 
         Next
 
-        iDatasets72.WriteLong(outer_max_iters)
+        ud_segregated_solver.WriteLong(outer_max_iters)
         ' The count fixes how many doubles the reader takes. At nine values per row, 99 covers 11
         ' rows.
-        iDatasets72.WriteDoubleArray(99, outer_iteration_parameters)
+        ud_segregated_solver.WriteDoubleArray(99, outer_iteration_parameters)
 
 
         'inner iteration part - default settings
@@ -459,9 +459,9 @@ Partial Public Class Form1
 
         Next
 
-        iDatasets72.WriteLong(inner_max_iters)
+        ud_segregated_solver.WriteLong(inner_max_iters)
         ' At nine values per row, 36 covers 4 rows.
-        iDatasets72.WriteDoubleArray(36, inner_iteration_parameters)
+        ud_segregated_solver.WriteDoubleArray(36, inner_iteration_parameters)
 
         'variables default setting
 
@@ -512,15 +512,15 @@ Partial Public Class Form1
             sparse_process_structure = "NO"
         End If
 
-        iDatasets72.WriteString(sparse_process_computationa_flow)
-        iDatasets72.WriteString(sparse_process_temperature)
-        iDatasets72.WriteString(sparse_process_concentration)
-        iDatasets72.WriteString(sparse_process_vof_tracking)
-        iDatasets72.WriteString(sparse_process_turbulence)
-        iDatasets72.WriteString(sparse_process_ale_formulation)
-        iDatasets72.WriteString(sparse_process_electrical)
-        iDatasets72.WriteString(sparse_process_pressurewave)
-        iDatasets72.WriteString(sparse_process_structure)
+        ud_segregated_solver.WriteString(sparse_process_computationa_flow)
+        ud_segregated_solver.WriteString(sparse_process_temperature)
+        ud_segregated_solver.WriteString(sparse_process_concentration)
+        ud_segregated_solver.WriteString(sparse_process_vof_tracking)
+        ud_segregated_solver.WriteString(sparse_process_turbulence)
+        ud_segregated_solver.WriteString(sparse_process_ale_formulation)
+        ud_segregated_solver.WriteString(sparse_process_electrical)
+        ud_segregated_solver.WriteString(sparse_process_pressurewave)
+        ud_segregated_solver.WriteString(sparse_process_structure)
 
 
         'Variables for tolerances
@@ -537,17 +537,17 @@ Partial Public Class Form1
         seg_absenergytol = Val(Tab4_GroupBox2d_TextBox4.Text)
 
 
-        iDatasets72.WriteDouble(seg_normaltol)
-        iDatasets72.WriteDouble(seg_relputol)
-        iDatasets72.WriteDouble(seg_relcontol)
-        iDatasets72.WriteDouble(seg_absenergytol)
+        ud_segregated_solver.WriteDouble(seg_normaltol)
+        ud_segregated_solver.WriteDouble(seg_relputol)
+        ud_segregated_solver.WriteDouble(seg_relcontol)
+        ud_segregated_solver.WriteDouble(seg_absenergytol)
 
 
-        rc = iDatasets72.PutTitle("zalmeria_segregated_solver")
+        rc = ud_segregated_solver.PutTitle("zalmeria_segregated_solver")
 
-        ' The miscellaneous set is titled last, although its variable number is lower. Sets are
+        ' The miscellaneous set is titled last, after the segregated solver set. Sets are
         ' told apart by title only.
-        iDatasets62 = app.feUserData()
+        ud_miscellaneous = app.feUserData()
 
         'setting for miscellaneous part
         vof_orderer = 1
@@ -575,10 +575,10 @@ Partial Public Class Form1
         vof_max_iters = Val(Tab5_TextBox1.Text)
         vof_error = Val(Tab5_TextBox2.Text)
 
-        iDatasets62.WriteString(VOF)
-        iDatasets62.WriteLong(vof_orderer)
-        iDatasets62.WriteLong(vof_max_iters)
-        iDatasets62.WriteDouble(vof_error)
+        ud_miscellaneous.WriteString(VOF)
+        ud_miscellaneous.WriteLong(vof_orderer)
+        ud_miscellaneous.WriteLong(vof_max_iters)
+        ud_miscellaneous.WriteDouble(vof_error)
 
 
         gb_multi_model_status = "ORIGINAL"
@@ -589,7 +589,7 @@ Partial Public Class Form1
         If Tab5_RadioButton2.Checked Then
             gb_multi_model_status = "CURRENT"
         End If
-        iDatasets62.WriteString(gb_multi_model_status)
+        ud_miscellaneous.WriteString(gb_multi_model_status)
 
         bc_value_location = "NODE"
         bc_evaluation_time = 0.0
@@ -609,10 +609,10 @@ Partial Public Class Form1
         bc_time_step = Val(Tab5_ComboBox4.Text)
         bc_dist_orderer = Val(Tab5_TextBox3.Text)
 
-        iDatasets62.WriteString(bc_value_location)
-        iDatasets62.WriteDouble(bc_evaluation_time)
-        iDatasets62.WriteLong(bc_time_step)
-        iDatasets62.WriteLong(bc_dist_orderer)
+        ud_miscellaneous.WriteString(bc_value_location)
+        ud_miscellaneous.WriteDouble(bc_evaluation_time)
+        ud_miscellaneous.WriteLong(bc_time_step)
+        ud_miscellaneous.WriteLong(bc_dist_orderer)
 
 
 
@@ -623,9 +623,9 @@ Partial Public Class Form1
             gb_multi_boolean_status = "NO"
         End If
 
-        iDatasets62.WriteString(gb_multi_boolean_status)
+        ud_miscellaneous.WriteString(gb_multi_boolean_status)
 
-        rc = iDatasets62.PutTitle("zalmeria_miscellaneous")
+        rc = ud_miscellaneous.PutTitle("zalmeria_miscellaneous")
 
 
 
