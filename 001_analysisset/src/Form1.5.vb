@@ -80,8 +80,7 @@ Partial Public Class Form1
     ''' controls and VOF unchanged.
     ''' </summary>
     Private Sub Tab5_ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Tab5_ComboBox1.SelectedIndexChanged
-        Dim vofIndex As Integer = Tab5_ComboBox1.SelectedIndex
-        Select Case vofIndex
+        Select Case Tab5_ComboBox1.SelectedIndex
             Case 0
                 Tab4_GroupBox2a_TextBox9.Enabled = False
                 Tab4_GroupBox2b_TextBox9.Enabled = False
@@ -127,8 +126,7 @@ Partial Public Class Form1
     ''' Enabled state.
     ''' </summary>
     Private Sub Tab5_ComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Tab5_ComboBox3.SelectedIndexChanged
-        Dim airvalve As Integer = Tab5_ComboBox3.SelectedIndex
-        Select Case airvalve
+        Select Case Tab5_ComboBox3.SelectedIndex
             Case 0
                 Tab5_TextBox3.Enabled = True
             Case 1
