@@ -34,9 +34,9 @@ Partial Public Class Form1
 
         AppData = app.feUserData
         rc = AppData.GetTitle("zalmeria_analysis_type")
-        ' A block is read only when GetTitle returns -1 (True). A block that was never saved
+        ' A block is read only when GetTitle returns FE_OK. A block that was never saved
         ' leaves its controls as they are.
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
             Dim analysis_type As String
             Dim integration_method As String = "EULER"
             Dim time_step As Double = "1.0"
@@ -78,7 +78,7 @@ Partial Public Class Form1
 
         AppData = app.feUserData
         rc = AppData.GetTitle("zalmeria_flow_assumption")
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
             Dim flow_assumption As String = "General 3D"
             Dim incompressible As String = "NO"
             Dim turbulence As String = "NO"
@@ -253,7 +253,7 @@ Partial Public Class Form1
 
         AppData = app.feUserData
         rc = AppData.GetTitle("zalmeria_fsi")
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
             Dim fsi As String = "NO"
             Dim algorithm As String = "ITERATIVE"
             Dim j As String = "FD"
@@ -333,7 +333,7 @@ Partial Public Class Form1
 
         AppData = app.feUserData
         rc = AppData.GetTitle("zalmeria_solver")
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
             Dim method_str As String = "YES"
             Dim P As String = "SPARSE"
             Dim num_increments As Integer = 15
@@ -390,7 +390,7 @@ Partial Public Class Form1
 
         AppData = app.feUserData
         rc = AppData.GetTitle("zalmeria_segregated_solver")
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
             Dim outerParameters_size As Integer = 999
             Dim param() As Double
             Dim i As Integer
@@ -523,7 +523,7 @@ Partial Public Class Form1
         AppData = app.feUserData
         rc = AppData.GetTitle("zalmeria_miscellaneous")
 
-        If rc = -1 Then
+        If rc = femap.zReturnCode.FE_OK Then
             Dim free_surface As String = "NO"
             Dim level_set As Integer = 1
             Dim max_itera As Integer = 15

@@ -16,7 +16,7 @@ Partial Public Class Form2
         Dim AppData As femap.UserData
         AppData = app.feUserData
         ' The title is spelled as the translator reads it.
-        If AppData.GetTitle("outer_iteration_advanced_setings") = -1 Then
+        If AppData.GetTitle("outer_iteration_advanced_setings") = femap.zReturnCode.FE_OK Then
             Dim equation_residual_type As String = "MASS"
             Dim equation_residual_tolerance As Double = 0.0001
             Dim variable_residual_type As String = "ALL"
