@@ -52,7 +52,7 @@ Public Class boundary_cell_form
 
         Dim n_table, i As Integer
 
-        ' The sets are read only when this returns -1 and the header holds a positive count.
+        ' The sets are read only when this returns FE_OK and the header holds a positive count.
         ret1 = UD.GetTitle("boundary_cell_table")
 
         ' Get first integer and title back.
@@ -61,7 +61,7 @@ Public Class boundary_cell_form
         UD.Truncate(0) ' Truncate to get rid of junk at end.
 
 
-        If ret1 = -1 And n_table > 0 Then
+        If ret1 = zReturnCode.FE_OK And n_table > 0 Then
 
             For i = 1 To n_table
 
