@@ -37,18 +37,18 @@ Public Class boundary_cell_form
         System.Globalization.CultureInfo.DefaultThreadCurrentCulture = enCulture
         System.Globalization.CultureInfo.DefaultThreadCurrentUICulture = enCulture
 
-        Dim Femp_model As femap.model
+        Dim app As femap.model
         Dim UD As femap.UserData
         ' Failing calls below are skipped silently. If no running model is found, loading stops
         ' with the list empty.
         On Error Resume Next
 
         Dim ret1 As Integer ' Declare variables.
-        Femp_model = GetObject(, "femap.model") ' Get active object.
+        app = GetObject(, "femap.model") ' Get active object.
 
         If Err.Number <> 0 Then Exit Sub ' Make sure no error.
 
-        UD = Femp_model.feUserData
+        UD = app.feUserData
 
         Dim n_table, i As Integer
 
@@ -123,13 +123,13 @@ Public Class boundary_cell_form
 
 
     Private Sub Table_OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Table_OK_Button.Click
-        Dim Femp_model As femap.model
+        Dim app As femap.model
         Dim UD As femap.UserData
 
         On Error Resume Next
 
         Dim ret1 ' Declare variables.
-        Femp_model = GetObject(, "femap.model") ' Get active object.
+        app = GetObject(, "femap.model") ' Get active object.
 
         If Err.Number <> 0 Then
             MsgBox("The FEMAP model could not be reached; the boundary cell tables were not saved.", MsgBoxStyle.Critical, "Error")
@@ -142,7 +142,7 @@ Public Class boundary_cell_form
             Call bcell_table_save(table_number.SelectedIndex + 1)
         End If
 
-        UD = Femp_model.feUserData
+        UD = app.feUserData
 
         'Write all bcell_table
 
