@@ -35,7 +35,7 @@ Public Class bolt_plane_form
   Private Sub bolt_plane_Load(ByVal sender As System.Object, _
                   ByVal e As System.EventArgs) Handles MyBase.Load
     'local declaration
-    Dim i, bolt_plane_access As Integer
+    Dim i, rc As Integer
     Dim no_bolt_plane As Integer
     Dim title_result As Integer
     Dim plane_id As Integer
@@ -47,11 +47,11 @@ Public Class bolt_plane_form
     Dim femapModel As femap.model
 
     'Force the decimal separator to .
-    Dim sensitive = New CultureInfo("en-US")
+    Dim culture = New CultureInfo("en-US")
     ' Sets the domain-wide default culture to en-US so numbers use a period as the decimal
     ' separator.
-    CultureInfo.DefaultThreadCurrentCulture = sensitive
-    CultureInfo.DefaultThreadCurrentUICulture = sensitive
+    CultureInfo.DefaultThreadCurrentCulture = culture
+    CultureInfo.DefaultThreadCurrentUICulture = culture
 
     ' On Error Resume Next stays active for the rest of this method.
     On Error Resume Next
@@ -65,7 +65,7 @@ Public Class bolt_plane_form
     ' The header record holds the plane count, then plane_index. The OK handler writes them in the
     ' same order.
     With femapModel.feUserData
-      bolt_plane_access = .GetTitle("bolt_plane")
+      rc = .GetTitle("bolt_plane")
       .ReadLong(no_bolt_plane)
       .ReadLong(plane_index) 'overwrite
       ' Truncate(0) empties the buffer before the next title is read.
@@ -73,7 +73,7 @@ Public Class bolt_plane_form
 
       ' Per-plane records are read only when the header title was found and holds at least one
       ' plane.
-      If bolt_plane_access = -1 And no_bolt_plane > 0 Then
+      If rc = -1 And no_bolt_plane > 0 Then
         'Read Bolt_Plane stored at femap
         For i = 1 To no_bolt_plane
           ' Records are titled "bolt_plane_1" to "bolt_plane_N" by list position, not by plane id.

@@ -34,7 +34,7 @@ Public Class bolt_table_form
     Private Sub bolt_table_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim myFemap As femap.model
         Dim i As Integer
-        Dim endThread As New CultureInfo("en-US")
+        Dim culture As New CultureInfo("en-US")
         Dim result As Integer
         Dim tmp_collection_num As Integer
         Dim tmp_array_num As Integer
@@ -43,8 +43,8 @@ Public Class bolt_table_form
         Dim tmp_bolt_table_time As Double
 
         ' Setup for correct decimal delimiter
-        CultureInfo.DefaultThreadCurrentCulture = endThread
-        CultureInfo.DefaultThreadCurrentUICulture = endThread
+        CultureInfo.DefaultThreadCurrentCulture = culture
+        CultureInfo.DefaultThreadCurrentUICulture = culture
 
         ' From here on, failing Femap calls fall through to the next statement. Err.Number is
         ' checked only after GetObject.
