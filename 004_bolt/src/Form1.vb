@@ -80,9 +80,9 @@ Public Class Form1
 
         Dim tmpID As Integer
         Dim tmpA, tmpC As Double
-        ' Only a GetTitle return of -1 is treated as the record being present; otherwise the
+        ' Only a GetTitle return of FE_OK is treated as the record being present; otherwise the
         ' per-bolt controls stay disabled until Add is pressed.
-        If i = -1 And cu_index > 0 Then
+        If i = FEMAP.zReturnCode.FE_OK And cu_index > 0 Then
             For tmpIndex = 1 To cu_index
                 i = udLocal.GetTitle("bolt_" & tmpIndex)
                 tmpA = 0.0
@@ -122,7 +122,7 @@ Public Class Form1
 
         i = udLocal.GetTitle("bolt_option")
 
-        If i = -1 Then
+        If i = FEMAP.zReturnCode.FE_OK Then
             ' These presets are the same defaults shown when no "bolt_option" record exists.
             Dim A_1, dampting, bolt_tolerance, minFactor, maxFactor, bolt_factor As Double
             Dim typeofBolt, Step_tmp As Integer
@@ -196,7 +196,7 @@ Public Class Form1
         Dim planeNumnber As Integer
 
         ' "bolt_plane" holds the plane count; each "bolt_plane_N" holds one plane number.
-        If i = -1 And numberOfPlanes > 0 Then
+        If i = FEMAP.zReturnCode.FE_OK And numberOfPlanes > 0 Then
             For tmpID_plane = 1 To numberOfPlanes
                 i = udLocal_1.GetTitle("bolt_plane_" & tmpID_plane)
                 udLocal_1.ReadLong(planeNumnber)

@@ -73,7 +73,7 @@ Public Class bolt_plane_form
 
       ' Per-plane records are read only when the header title was found and holds at least one
       ' plane.
-      If rc = -1 And no_bolt_plane > 0 Then
+      If rc = femap.zReturnCode.FE_OK And no_bolt_plane > 0 Then
         'Read Bolt_Plane stored at femap
         For i = 1 To no_bolt_plane
           ' Records are titled "bolt_plane_1" to "bolt_plane_N" by list position, not by plane id.

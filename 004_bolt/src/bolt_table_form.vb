@@ -66,9 +66,9 @@ Public Class bolt_table_form
             ' Empties the buffer so values of this entry are not read as part of the next one.
             .Truncate(0)
 
-            ' -1 is the success code of GetTitle. With no stored entry or zero tables, every
+            ' With no stored entry or zero tables, every
             ' editing control stays disabled until Add.
-            If result = -1 And tmp_collection_num > 0 Then
+            If result = femap.zReturnCode.FE_OK And tmp_collection_num > 0 Then
                 For i = 1 To tmp_collection_num
                     ' Read entries from memory into temporary variables
                     result = .GetTitle(("bolt_table_" & i))
