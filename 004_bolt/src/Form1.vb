@@ -30,7 +30,7 @@ Public Class Form1
         System.Globalization.CultureInfo.DefaultThreadCurrentCulture = ci
         System.Globalization.CultureInfo.DefaultThreadCurrentUICulture = ci
 
-        Dim i As Integer ' general counter
+        Dim rc As Integer ' return code
         Dim tmpName As String
         Dim feo As FEMAP.Prop
         Dim udLocal As FEMAP.UserData 'user defined data variable
@@ -65,7 +65,7 @@ Public Class Form1
 
         'reading from history
         udLocal = MyModel.feUserData
-        i = udLocal.GetTitle("bolt")
+        rc = udLocal.GetTitle("bolt")
 
         Dim tmpIndex As Integer
         Dim cu_index As Integer
@@ -82,9 +82,9 @@ Public Class Form1
         Dim tmpA, tmpC As Double
         ' Only a GetTitle return of FE_OK is treated as the record being present; otherwise the
         ' per-bolt controls stay disabled until Add is pressed.
-        If i = FEMAP.zReturnCode.FE_OK And cu_index > 0 Then
+        If rc = FEMAP.zReturnCode.FE_OK And cu_index > 0 Then
             For tmpIndex = 1 To cu_index
-                i = udLocal.GetTitle("bolt_" & tmpIndex)
+                rc = udLocal.GetTitle("bolt_" & tmpIndex)
                 tmpA = 0.0
                 tmpName = ""
                 numberOfBoltApplication = 0
@@ -120,9 +120,9 @@ Public Class Form1
             index = 0
         End If
 
-        i = udLocal.GetTitle("bolt_option")
+        rc = udLocal.GetTitle("bolt_option")
 
-        If i = FEMAP.zReturnCode.FE_OK Then
+        If rc = FEMAP.zReturnCode.FE_OK Then
             ' These presets are the same defaults shown when no "bolt_option" record exists.
             Dim A_1, dampting, bolt_tolerance, minFactor, maxFactor, bolt_factor As Double
             Dim typeofBolt, Step_tmp As Integer
@@ -190,15 +190,15 @@ Public Class Form1
         Dim tmpID_plane As Integer
         Dim numberOfPlanes As Integer
         udLocal_1 = MyModel.feUserData
-        i = udLocal_1.GetTitle("bolt_plane")
+        rc = udLocal_1.GetTitle("bolt_plane")
         udLocal_1.ReadLong(numberOfPlanes)
         udLocal_1.Truncate(0)
         Dim planeNumnber As Integer
 
         ' "bolt_plane" holds the plane count; each "bolt_plane_N" holds one plane number.
-        If i = FEMAP.zReturnCode.FE_OK And numberOfPlanes > 0 Then
+        If rc = FEMAP.zReturnCode.FE_OK And numberOfPlanes > 0 Then
             For tmpID_plane = 1 To numberOfPlanes
-                i = udLocal_1.GetTitle("bolt_plane_" & tmpID_plane)
+                rc = udLocal_1.GetTitle("bolt_plane_" & tmpID_plane)
                 udLocal_1.ReadLong(planeNumnber)
                 'reading from history
                 plane_number.Items.Add(planeNumnber)
@@ -211,7 +211,7 @@ Public Class Form1
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
 
-        Dim i As Integer ' general counter
+        Dim rc As Integer ' return code
         Dim tmpName As String ' general string
         On Error Resume Next
         Dim MyModel As FEMAP.model
@@ -239,7 +239,7 @@ Public Class Form1
         ' bolt number.
         udLocal.WriteLong(bolt.Count)
         udLocal.WriteLong(index)
-        i = udLocal.PutTitle("bolt")
+        rc = udLocal.PutTitle("bolt")
 
         udLocal.Truncate(0)
 
@@ -265,7 +265,7 @@ Public Class Form1
             udLocal.WriteString(tmpName)
             udLocal.WriteLong(numberOfBoltApplication)
             udLocal.WriteDouble(tmpC)
-            i = udLocal.PutTitle("bolt_" & tmpIndex)
+            rc = udLocal.PutTitle("bolt_" & tmpIndex)
             udLocal.Truncate(0)
         Next
 
@@ -319,7 +319,7 @@ Public Class Form1
         udLocal.WriteDouble(maxFactor)
         udLocal.WriteDouble(bolt_factor)
 
-        i = udLocal.PutTitle("bolt_option")
+        rc = udLocal.PutTitle("bolt_option")
         udLocal.Truncate(0)
         If Err.Number Then
             MsgBox("The bolt settings could not be saved to the model.", MsgBoxStyle.Critical, "Error")
