@@ -60,7 +60,7 @@ Public Class bolt_table_form
         With myFemap.feUserData
             ' Read entry from memory and get counts
             result = .GetTitle(("bolt_table"))
-            ' Count first, then last used id, as written at 368 and 369.
+            ' Count first, then last used id, as Table_OK_Button_Click writes them.
             .ReadLong(tmp_collection_num)
             .ReadLong(table_index)
             ' Empties the buffer so values of this entry are not read as part of the next one.
