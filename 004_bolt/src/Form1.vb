@@ -124,7 +124,7 @@ Public Class Form1
 
         If rc = FEMAP.zReturnCode.FE_OK Then
             ' These presets are the same defaults shown when no "bolt_option" record exists.
-            Dim A_1, dampting, bolt_tolerance, minFactor, maxFactor, bolt_factor As Double
+            Dim A_1, damping, bolt_tolerance, minFactor, maxFactor, bolt_factor As Double
             Dim typeofBolt, Step_tmp As Integer
             Dim bolt_table_tmp As Boolean
 
@@ -132,7 +132,7 @@ Public Class Form1
             typeofBolt = 0
             Step_tmp = 1
             A_1 = 0.0
-            dampting = 0.01
+            damping = 0.01
             bolt_tolerance = 0.0
             minFactor = 0.000001
             maxFactor = 1000000.0
@@ -142,7 +142,7 @@ Public Class Form1
             udLocal.ReadLong(typeofBolt)
             udLocal.ReadLong(Step_tmp)
             udLocal.ReadDouble(A_1)
-            udLocal.ReadDouble(dampting)
+            udLocal.ReadDouble(damping)
             udLocal.ReadDouble(bolt_tolerance)
             udLocal.ReadDouble(minFactor)
             udLocal.ReadDouble(maxFactor)
@@ -163,7 +163,7 @@ Public Class Form1
 
             TextBox3.Text = Step_tmp
             TextBox4.Text = A_1
-            TextBox5.Text = dampting
+            TextBox5.Text = damping
             TextBox6.Text = bolt_tolerance
             TextBox7.Text = bolt_factor
             TextBox8.Text = minFactor
@@ -193,15 +193,15 @@ Public Class Form1
         rc = udLocal_1.GetTitle("bolt_plane")
         udLocal_1.ReadLong(numberOfPlanes)
         udLocal_1.Truncate(0)
-        Dim planeNumnber As Integer
+        Dim planeNumber As Integer
 
         ' "bolt_plane" holds the plane count; each "bolt_plane_N" holds one plane number.
         If rc = FEMAP.zReturnCode.FE_OK And numberOfPlanes > 0 Then
             For tmpID_plane = 1 To numberOfPlanes
                 rc = udLocal_1.GetTitle("bolt_plane_" & tmpID_plane)
-                udLocal_1.ReadLong(planeNumnber)
+                udLocal_1.ReadLong(planeNumber)
                 'reading from history
-                plane_number.Items.Add(planeNumnber)
+                plane_number.Items.Add(planeNumber)
                 udLocal_1.Truncate(0)
             Next
         End If
@@ -271,13 +271,13 @@ Public Class Form1
 
         Dim bolt_table_tmp As Boolean ' checkbox
         Dim typeofBolt, Step_tmp As Integer ' radiobutton
-        Dim A_1, dampting, bolt_tolerance, bolt_factor, minFactor, maxFactor As Double ' texttbox
+        Dim A_1, damping, bolt_tolerance, bolt_factor, minFactor, maxFactor As Double ' texttbox
 
         bolt_table_tmp = False
         typeofBolt = 0
         Step_tmp = 1
         A_1 = 0.0
-        dampting = 0.01
+        damping = 0.01
         bolt_tolerance = 0.0
         minFactor = 0.000001
         maxFactor = 1000000.0
@@ -301,7 +301,7 @@ Public Class Form1
 
         Step_tmp = Val(TextBox3.Text)
         A_1 = Val(TextBox4.Text)
-        dampting = Val(TextBox5.Text)
+        damping = Val(TextBox5.Text)
         bolt_tolerance = Val(TextBox6.Text)
         minFactor = Val(TextBox8.Text)
         maxFactor = Val(TextBox9.Text)
@@ -313,7 +313,7 @@ Public Class Form1
         udLocal.WriteLong(typeofBolt)
         udLocal.WriteLong(Step_tmp)
         udLocal.WriteDouble(A_1)
-        udLocal.WriteDouble(dampting)
+        udLocal.WriteDouble(damping)
         udLocal.WriteDouble(bolt_tolerance)
         udLocal.WriteDouble(minFactor)
         udLocal.WriteDouble(maxFactor)
@@ -397,13 +397,13 @@ Public Class Form1
     Private Sub Delete_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Delete_Button.Click
         Dim BoxIndex As Integer = bolt_number.SelectedIndex
         Dim boxPrompt As String = "OK to delete selected bolt?"
-        Dim boxTital As String = "Confirm Delete"
-        Dim boxStastic As MsgBoxStyle = MsgBoxStyle.OkCancel
+        Dim boxTitle As String = "Confirm Delete"
+        Dim boxStyle As MsgBoxStyle = MsgBoxStyle.OkCancel
         Dim boxResult As MsgBoxResult
         ' With one bolt or none left, deleting clears the list, the Collection and the numbering
         ' and disables the per-bolt controls.
         If bolt_number.Items.Count <= 1 Then
-            boxResult = MsgBox(boxPrompt, boxStastic, boxTital)
+            boxResult = MsgBox(boxPrompt, boxStyle, boxTitle)
             If boxResult = MsgBoxResult.Ok Then
                 bolt_number.Text = ""
                 bolt_number.Items.Clear()
@@ -422,7 +422,7 @@ Public Class Form1
 
         Else
             If BoxIndex = bolt_number.Items.Count - 1 Then
-                boxResult = MsgBox(boxPrompt, boxStastic, boxTital)
+                boxResult = MsgBox(boxPrompt, boxStyle, boxTitle)
                 If boxResult = MsgBoxResult.Ok Then
                     bolt_number.Items.RemoveAt(BoxIndex)
                     ' previousIndex is cleared before the selection changes so the selection
@@ -439,7 +439,7 @@ Public Class Form1
                     index -= 1
                 End If
             Else
-                boxResult = MsgBox(boxPrompt, boxStastic, boxTital)
+                boxResult = MsgBox(boxPrompt, boxStyle, boxTitle)
                 If boxResult = MsgBoxResult.Ok Then
                     bolt_number.Items.RemoveAt(BoxIndex)
                     bolt.Remove(BoxIndex + 1)

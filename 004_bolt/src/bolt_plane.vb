@@ -60,7 +60,7 @@ Public Class bolt_plane
     Public Function getCoordinate() As Double
         Return coordinate
     End Function
-    Public Function getFacor() As Double
+    Public Function getFactor() As Double
         Return factor
     End Function
     Public Function getNormalx() As Double

@@ -176,14 +176,13 @@ Public Class bolt_plane_form
       For i = 1 To bolt_plane.Count
         'export bolt_plane from collection
         plane_id = (CType(bolt_plane(i), bolt_plane)).getID()
-        ' getFacor is spelled as it stands in the plane type.
         plane_type = (CType(bolt_plane(i), bolt_plane)).getPlaneType()
         pnt1 = (CType(bolt_plane(i), bolt_plane)).getPoint1()
         pnt2 = (CType(bolt_plane(i), bolt_plane)).getPoint2()
         node1 = (CType(bolt_plane(i), bolt_plane)).getNode1()
         node2 = (CType(bolt_plane(i), bolt_plane)).getNode2()
         coord = (CType(bolt_plane(i), bolt_plane)).getCoordinate()
-        factor = (CType(bolt_plane(i), bolt_plane)).getFacor()
+        factor = (CType(bolt_plane(i), bolt_plane)).getFactor()
         normalx = (CType(bolt_plane(i), bolt_plane)).getNormalx()
         normaly = (CType(bolt_plane(i), bolt_plane)).getNormaly()
         normalz = (CType(bolt_plane(i), bolt_plane)).getNormalz()
@@ -257,7 +256,7 @@ Public Class bolt_plane_form
     TextBox3.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getNode1()
     TextBox4.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getNode2()
     TextBox5.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getCoordinate()
-    TextBox6.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getFacor()
+    TextBox6.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getFactor()
     TextBox7.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getNormalx()
     TextBox8.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getNormaly()
     TextBox9.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getNormalz()
@@ -550,7 +549,7 @@ Public Class bolt_plane_form
     End If
   End Sub
   Private Sub TextBox6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox6.TextChanged
-    If TextBox6.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getFacor().ToString Then
+    If TextBox6.Text = (CType(bolt_plane(plane_selectedIndex), bolt_plane)).getFactor().ToString Then
       Plane_Save_Button.Enabled = False
     Else
       Plane_Save_Button.Enabled = True
