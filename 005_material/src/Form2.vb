@@ -63,10 +63,10 @@ Public Class Form2
         Dim userData1 As femap.UserData
         userData1 = model.feUserData
         Dim number_materials As Integer
-        Dim titleint As Integer
+        Dim rc As Integer
 
         'read back the material properties
-        titleint = userData1.GetTitle("material_turbulent_KE")
+        rc = userData1.GetTitle("material_turbulent_KE")
         ' Header layout is material count, then highest material number, in that order.
         ' OK_Button_Click writes them the same way.
         userData1.ReadLong(number_materials)
@@ -76,7 +76,7 @@ Public Class Form2
 
         ' The code treats -1 from GetTitle as the header having been found. A header holding zero
         ' materials falls into the Else branch like a missing one.
-        If (titleint = -1) And number_materials > 0 Then
+        If (rc = -1) And number_materials > 0 Then
 
             Dim count As Integer
             Dim density As Double
@@ -117,7 +117,7 @@ Public Class Form2
             ' number. Only the first N are read, so records left from an earlier save with more
             ' materials are ignored.
             For count = 1 To number_materials
-                titleint = userData1.GetTitle("material_turbulent_KE_" & count)
+                rc = userData1.GetTitle("material_turbulent_KE_" & count)
                 ' The field order below must match the write order in OK_Button_Click exactly. The
                 ' buffer is read in sequence, so one field out of place shifts every later value.
                 userData1.ReadLong(id)
