@@ -74,9 +74,9 @@ Public Class Form2
         ' Empties the buffer so the next GetTitle starts from a clean record.
         userData1.Truncate(0)
 
-        ' The code treats -1 from GetTitle as the header having been found. A header holding zero
+        ' The code treats FE_OK from GetTitle as the header having been found. A header holding zero
         ' materials falls into the Else branch like a missing one.
-        If (rc = -1) And number_materials > 0 Then
+        If (rc = zReturnCode.FE_OK) And number_materials > 0 Then
 
             Dim count As Integer
             Dim density As Double
