@@ -42,8 +42,8 @@ Public Class Form1
 
         ' Read from FEMAP database
         iRet = f.GetTitle("model_set")
-        ' -1 is taken as "record found"; any other return goes to the defaults below.
-        If (iRet = -1) Then ' Only set dialog values if issetID is present
+        ' FE_OK is taken as "record found"; any other return goes to the defaults below.
+        If (iRet = femap.zReturnCode.FE_OK) Then ' Only set dialog values if issetID is present
 
             ' Read CS DOF from database
             Dim i As Object = Nothing
@@ -398,7 +398,7 @@ Public Class Form1
         iRet = f.GetTitle("rigid_element_set")
         ' There is no Else. Without this record the designer values remain: index 0 in both combo
         ' boxes and "0.0" in the four text boxes.
-        If (iRet = -1) Then ' Only set dialog values if issetID is present
+        If (iRet = femap.zReturnCode.FE_OK) Then ' Only set dialog values if issetID is present
             Dim RBE2_SPCFTN As Integer = 0
             Dim FMSTR As Integer = 0
             Dim effAr As Double = 0.0
