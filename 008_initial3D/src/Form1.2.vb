@@ -6,8 +6,8 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim mod_melvarel As femap.model
-        Dim tag As Integer
+        Dim app As femap.model
+        Dim rc As Integer
         Dim sort_f, sort_th, sort_p, sort_t, sort_v, bulk As femap.UserData
 
         ' Numbers are read and shown with en-US conventions ("." as the decimal mark), whatever
@@ -19,11 +19,11 @@ Partial Public Class Form1
         ' From here on, any failing call is skipped silently. Only the session lookup below checks
         ' Err.
         On Error Resume Next
-        mod_melvarel = GetObject(, "femap.model")
+        app = GetObject(, "femap.model")
         If Err.Number Then Exit Sub
 
-        bulk = mod_melvarel.feUserData
-        tag = bulk.GetTitle("zalmeria_solver")
+        bulk = app.feUserData
+        rc = bulk.GetTitle("zalmeria_solver")
         bulk.ReadString(fcbi)
 
         ' "YES" takes Element out of every target list, and "CENTER" adds it. Any other value
@@ -43,11 +43,11 @@ Partial Public Class Form1
 
         ' Each record type gets its own UserData object. Opening a per-type title then moves only
         ' that object's read position, and bulk and sort_f stay where they are.
-        sort_f = mod_melvarel.feUserData
-        sort_v = mod_melvarel.feUserData
-        sort_p = mod_melvarel.feUserData
-        sort_t = mod_melvarel.feUserData
-        sort_th = mod_melvarel.feUserData
+        sort_f = app.feUserData
+        sort_v = app.feUserData
+        sort_p = app.feUserData
+        sort_t = app.feUserData
+        sort_th = app.feUserData
 
         ' Each table has one ID column. Tables _1 hold solids, _2 volumes and _3 elements, for
         ' each of the four quantities.
@@ -69,7 +69,7 @@ Partial Public Class Form1
 
         ' Header layout: record count, last condition number, then a (classId, type) pair per
         ' record. OK_Button_Click writes it in the same order.
-        tag = sort_f.GetTitle("initial_data_3D")
+        rc = sort_f.GetTitle("initial_data_3D")
         Dim rec_count As Integer
         sort_f.ReadLong(rec_count)
         Dim initial_type As Integer
@@ -77,7 +77,7 @@ Partial Public Class Form1
         sort_f.ReadLong(index)
         ' -1 is FEMAP's success code, so entries load only when the header title exists and holds
         ' at least one record.
-        If tag = -1 And rec_count > 0 Then
+        If rc = -1 And rec_count > 0 Then
             For i = 1 To rec_count
                 Dim classId As Integer
                 Dim SolidId As Integer()
@@ -92,7 +92,7 @@ Partial Public Class Form1
                 ' "_" & i titles.
                 sort_f.ReadLong(initial_type)
                 If initial_type = 1 Then
-                    tag = sort_v.GetTitle("initial_velocity_3D_" & i)
+                    rc = sort_v.GetTitle("initial_velocity_3D_" & i)
                     SolidId = Nothing
                     VolumeId = Nothing
                     ElementId = Nothing
@@ -116,7 +116,7 @@ Partial Public Class Form1
                         initial_condition_number.SelectedItem = classId
                     End If
                 ElseIf initial_type = 2 Then
-                    tag = sort_p.GetTitle("initial_pressure_3D_" & i)
+                    rc = sort_p.GetTitle("initial_pressure_3D_" & i)
                     Dim Magnitude As Double
                     Dim SolidId_p As Integer()
                     Dim VolumeId_p As Integer()
@@ -140,7 +140,7 @@ Partial Public Class Form1
                         initial_condition_number.SelectedItem = classId
                     End If
                 ElseIf initial_type = 3 Then
-                    tag = sort_t.GetTitle("initial_temperature_3D_" & i)
+                    rc = sort_t.GetTitle("initial_temperature_3D_" & i)
                     Dim Magnitude_t As Double
                     Dim SolidId_t As Integer()
                     Dim VolumeId_t As Integer()
@@ -164,7 +164,7 @@ Partial Public Class Form1
                         initial_condition_number.SelectedItem = classId
                     End If
                 ElseIf initial_type = 4 Then
-                    tag = sort_th.GetTitle("initial_turbulence_3D_" & i)
+                    rc = sort_th.GetTitle("initial_turbulence_3D_" & i)
                     Dim E_dissipation, K_energy As Double
                     Dim SolidId_th As Integer()
                     Dim VolumeId_th As Integer()
@@ -213,14 +213,14 @@ Partial Public Class Form1
 
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
         On Error Resume Next
-        Dim femap As femap.model
+        Dim app As femap.model
 
         Dim sort_th, sort_p, sort_t, sort_v, bulk As UserData
 
-        Dim viewTag As Integer
+        Dim rc As Integer
 
         ' Attach to an active FEMAP session.
-        femap = GetObject(, "femap.model")
+        app = GetObject(, "femap.model")
         If Err.Number Then
             MsgBox("No active FEMAP model was found. The changes were not saved.", MsgBoxStyle.Critical, "Error")
             Me.Close()
@@ -245,12 +245,12 @@ Partial Public Class Form1
         End If
 
 
-        bulk = femap.feUserData
+        bulk = app.feUserData
 
-        sort_v = femap.feUserData
-        sort_p = femap.feUserData
-        sort_t = femap.feUserData
-        sort_th = femap.feUserData
+        sort_v = app.feUserData
+        sort_p = app.feUserData
+        sort_t = app.feUserData
+        sort_th = app.feUserData
 
         Dim rec_count As Integer
         Dim classId As Integer
@@ -295,7 +295,7 @@ Partial Public Class Form1
                 sort_v.WriteDouble(Z)
                 sort_v.WriteLong(ApplyTo)
                 ' PutTitle stores everything buffered so far under this title.
-                viewTag = sort_v.PutTitle("initial_velocity_3D_" & i)
+                rc = sort_v.PutTitle("initial_velocity_3D_" & i)
                 ' The buffer is cleared so the next record of the same type does not carry this
                 ' record's values in front of its own.
                 sort_v.Truncate(0)
@@ -316,7 +316,7 @@ Partial Public Class Form1
                 sort_p.WriteLongArray(ElementId.Length, ElementId)
                 sort_p.WriteDouble(Magnitude)
                 sort_p.WriteLong(ApplyTo)
-                viewTag = sort_p.PutTitle("initial_pressure_3D_" & i)
+                rc = sort_p.PutTitle("initial_pressure_3D_" & i)
                 sort_p.Truncate(0)
             ElseIf initial_type = 3 Then
                 Dim SolidId, VolumeId, ElementId As Integer()
@@ -335,7 +335,7 @@ Partial Public Class Form1
                 sort_t.WriteLongArray(ElementId.Length, ElementId)
                 sort_t.WriteDouble(Magnitude)
                 sort_t.WriteLong(ApplyTo)
-                viewTag = sort_t.PutTitle("initial_temperature_3D_" & i)
+                rc = sort_t.PutTitle("initial_temperature_3D_" & i)
                 sort_t.Truncate(0)
             ElseIf initial_type = 4 Then
                 Dim SolidId, VolumeId, ElementId As Integer()
@@ -357,13 +357,13 @@ Partial Public Class Form1
                 sort_th.WriteDouble(K_energy)
                 sort_th.WriteDouble(E_dissipation)
                 sort_th.WriteLong(ApplyTo)
-                viewTag = sort_th.PutTitle("initial_turbulence_3D_" & i)
+                rc = sort_th.PutTitle("initial_turbulence_3D_" & i)
                 sort_th.Truncate(0)
             End If
         Next
 
         ' Titled last, so the header carries all per-record pairs written during the loop.
-        viewTag = bulk.PutTitle("initial_data_3D")
+        rc = bulk.PutTitle("initial_data_3D")
 
 
         Me.Close()
