@@ -8,7 +8,7 @@ Partial Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim app As femap.model
         Dim rc As Integer
-        Dim sort_f, sort_th, sort_p, sort_t, sort_v, bulk As femap.UserData
+        Dim master_data, turbulence_data, pressure_data, temperature_data, velocity_data, solver_data As femap.UserData
 
         ' Numbers are read and shown with en-US conventions ("." as the decimal mark), whatever
         ' the machine's regional settings are.
@@ -22,9 +22,9 @@ Partial Public Class Form1
         app = GetObject(, "femap.model")
         If Err.Number Then Exit Sub
 
-        bulk = app.feUserData
-        rc = bulk.GetTitle("zalmeria_solver")
-        bulk.ReadString(fcbi)
+        solver_data = app.feUserData
+        rc = solver_data.GetTitle("zalmeria_solver")
+        solver_data.ReadString(fcbi)
 
         ' "YES" takes Element out of every target list, and "CENTER" adds it. Any other value
         ' leaves the lists as designed.
@@ -42,12 +42,12 @@ Partial Public Class Form1
 
 
         ' Each record type gets its own UserData object. Opening a per-type title then moves only
-        ' that object's read position, and bulk and sort_f stay where they are.
-        sort_f = app.feUserData
-        sort_v = app.feUserData
-        sort_p = app.feUserData
-        sort_t = app.feUserData
-        sort_th = app.feUserData
+        ' that object's read position, and solver_data and master_data stay where they are.
+        master_data = app.feUserData
+        velocity_data = app.feUserData
+        pressure_data = app.feUserData
+        temperature_data = app.feUserData
+        turbulence_data = app.feUserData
 
         ' Each table has one ID column. Tables _1 hold solids, _2 volumes and _3 elements, for
         ' each of the four quantities.
@@ -69,12 +69,12 @@ Partial Public Class Form1
 
         ' Header layout: record count, last condition number, then a (classId, type) pair per
         ' record. OK_Button_Click writes it in the same order.
-        rc = sort_f.GetTitle("initial_data_3D")
+        rc = master_data.GetTitle("initial_data_3D")
         Dim rec_count As Integer
-        sort_f.ReadLong(rec_count)
+        master_data.ReadLong(rec_count)
         Dim initial_type As Integer
 
-        sort_f.ReadLong(index)
+        master_data.ReadLong(index)
         ' -1 is FEMAP's success code, so entries load only when the header title exists and holds
         ' at least one record.
         If rc = -1 And rec_count > 0 Then
@@ -86,28 +86,28 @@ Partial Public Class Form1
                 Dim ApplyTo As Integer
                 Dim Nelement As Integer
                 Dim X, Y, Z As Double
-                sort_f.ReadLong(classId)
+                master_data.ReadLong(classId)
                 ' Type codes are 1 velocity, 2 pressure, 3 temperature and 4 turbulence. An
                 ' unknown code is read but adds no entry, which shifts later positions against the
                 ' "_" & i titles.
-                sort_f.ReadLong(initial_type)
+                master_data.ReadLong(initial_type)
                 If initial_type = 1 Then
-                    rc = sort_v.GetTitle("initial_velocity_3D_" & i)
+                    rc = velocity_data.GetTitle("initial_velocity_3D_" & i)
                     SolidId = Nothing
                     VolumeId = Nothing
                     ElementId = Nothing
                     ' Each target list is stored as a count followed by that many IDs, in the
                     ' order solids, volumes, elements. The count variable is reused for all three.
-                    sort_v.ReadLong(Nelement)
-                    sort_v.ReadLongArray(Nelement, SolidId)
-                    sort_v.ReadLong(Nelement)
-                    sort_v.ReadLongArray(Nelement, VolumeId)
-                    sort_v.ReadLong(Nelement)
-                    sort_v.ReadLongArray(Nelement, ElementId)
-                    sort_v.ReadDouble(X)
-                    sort_v.ReadDouble(Y)
-                    sort_v.ReadDouble(Z)
-                    sort_v.ReadLong(ApplyTo)
+                    velocity_data.ReadLong(Nelement)
+                    velocity_data.ReadLongArray(Nelement, SolidId)
+                    velocity_data.ReadLong(Nelement)
+                    velocity_data.ReadLongArray(Nelement, VolumeId)
+                    velocity_data.ReadLong(Nelement)
+                    velocity_data.ReadLongArray(Nelement, ElementId)
+                    velocity_data.ReadDouble(X)
+                    velocity_data.ReadDouble(Y)
+                    velocity_data.ReadDouble(Z)
+                    velocity_data.ReadLong(ApplyTo)
                     initial.Add(New initial_velocity(classId, SolidId, VolumeId, ElementId, X, Y, Z, ApplyTo))
                     initial_condition_number.Items.Add(classId)
                     ' Only the last record is selected, so the dialog opens on the most recent
@@ -116,7 +116,7 @@ Partial Public Class Form1
                         initial_condition_number.SelectedItem = classId
                     End If
                 ElseIf initial_type = 2 Then
-                    rc = sort_p.GetTitle("initial_pressure_3D_" & i)
+                    rc = pressure_data.GetTitle("initial_pressure_3D_" & i)
                     Dim Magnitude As Double
                     Dim SolidId_p As Integer()
                     Dim VolumeId_p As Integer()
@@ -126,21 +126,21 @@ Partial Public Class Form1
                     SolidId_p = Nothing
                     VolumeId_p = Nothing
                     ElementId_p = Nothing
-                    sort_p.ReadLong(Nelement_p)
-                    sort_p.ReadLongArray(Nelement_p, SolidId_p)
-                    sort_p.ReadLong(Nelement_p)
-                    sort_p.ReadLongArray(Nelement_p, VolumeId_p)
-                    sort_p.ReadLong(Nelement_p)
-                    sort_p.ReadLongArray(Nelement_p, ElementId_p)
-                    sort_p.ReadDouble(Magnitude)
-                    sort_p.ReadLong(ApplyTo_p)
+                    pressure_data.ReadLong(Nelement_p)
+                    pressure_data.ReadLongArray(Nelement_p, SolidId_p)
+                    pressure_data.ReadLong(Nelement_p)
+                    pressure_data.ReadLongArray(Nelement_p, VolumeId_p)
+                    pressure_data.ReadLong(Nelement_p)
+                    pressure_data.ReadLongArray(Nelement_p, ElementId_p)
+                    pressure_data.ReadDouble(Magnitude)
+                    pressure_data.ReadLong(ApplyTo_p)
                     initial.Add(New initial_pressure(classId, SolidId_p, VolumeId_p, ElementId_p, Magnitude, ApplyTo_p))
                     initial_condition_number.Items.Add(classId)
                     If i = rec_count Then
                         initial_condition_number.SelectedItem = classId
                     End If
                 ElseIf initial_type = 3 Then
-                    rc = sort_t.GetTitle("initial_temperature_3D_" & i)
+                    rc = temperature_data.GetTitle("initial_temperature_3D_" & i)
                     Dim Magnitude_t As Double
                     Dim SolidId_t As Integer()
                     Dim VolumeId_t As Integer()
@@ -150,21 +150,21 @@ Partial Public Class Form1
                     SolidId_t = Nothing
                     VolumeId_t = Nothing
                     ElementId_t = Nothing
-                    sort_t.ReadLong(Nelement_t)
-                    sort_t.ReadLongArray(Nelement_t, SolidId_t)
-                    sort_t.ReadLong(Nelement_t)
-                    sort_t.ReadLongArray(Nelement_t, VolumeId_t)
-                    sort_t.ReadLong(Nelement_t)
-                    sort_t.ReadLongArray(Nelement_t, ElementId_t)
-                    sort_t.ReadDouble(Magnitude_t)
-                    sort_t.ReadLong(ApplyTo_t)
+                    temperature_data.ReadLong(Nelement_t)
+                    temperature_data.ReadLongArray(Nelement_t, SolidId_t)
+                    temperature_data.ReadLong(Nelement_t)
+                    temperature_data.ReadLongArray(Nelement_t, VolumeId_t)
+                    temperature_data.ReadLong(Nelement_t)
+                    temperature_data.ReadLongArray(Nelement_t, ElementId_t)
+                    temperature_data.ReadDouble(Magnitude_t)
+                    temperature_data.ReadLong(ApplyTo_t)
                     initial.Add(New initial_temperature(classId, SolidId_t, VolumeId_t, ElementId_t, Magnitude_t, ApplyTo_t))
                     initial_condition_number.Items.Add(classId)
                     If i = rec_count Then
                         initial_condition_number.SelectedItem = classId
                     End If
                 ElseIf initial_type = 4 Then
-                    rc = sort_th.GetTitle("initial_turbulence_3D_" & i)
+                    rc = turbulence_data.GetTitle("initial_turbulence_3D_" & i)
                     Dim E_dissipation, K_energy As Double
                     Dim SolidId_th As Integer()
                     Dim VolumeId_th As Integer()
@@ -174,16 +174,16 @@ Partial Public Class Form1
                     SolidId_th = Nothing
                     VolumeId_th = Nothing
                     ElementId_th = Nothing
-                    sort_th.ReadLong(Nelement_th)
-                    sort_th.ReadLongArray(Nelement_th, SolidId_th)
-                    sort_th.ReadLong(Nelement_th)
-                    sort_th.ReadLongArray(Nelement_th, VolumeId_th)
-                    sort_th.ReadLong(Nelement_th)
-                    sort_th.ReadLongArray(Nelement_th, ElementId_th)
+                    turbulence_data.ReadLong(Nelement_th)
+                    turbulence_data.ReadLongArray(Nelement_th, SolidId_th)
+                    turbulence_data.ReadLong(Nelement_th)
+                    turbulence_data.ReadLongArray(Nelement_th, VolumeId_th)
+                    turbulence_data.ReadLong(Nelement_th)
+                    turbulence_data.ReadLongArray(Nelement_th, ElementId_th)
                     ' Turbulence stores K before E. Write order must match this read order.
-                    sort_th.ReadDouble(K_energy)
-                    sort_th.ReadDouble(E_dissipation)
-                    sort_th.ReadLong(ApplyTo_th)
+                    turbulence_data.ReadDouble(K_energy)
+                    turbulence_data.ReadDouble(E_dissipation)
+                    turbulence_data.ReadLong(ApplyTo_th)
                     initial.Add(New initial_turbulence(classId, SolidId_th, VolumeId_th, ElementId_th, K_energy, E_dissipation, ApplyTo_th))
                     initial_condition_number.Items.Add(classId)
                     If i = rec_count Then
@@ -215,7 +215,7 @@ Partial Public Class Form1
         On Error Resume Next
         Dim app As femap.model
 
-        Dim sort_th, sort_p, sort_t, sort_v, bulk As UserData
+        Dim turbulence_data, pressure_data, temperature_data, velocity_data, master_data As UserData
 
         Dim rc As Integer
 
@@ -245,21 +245,21 @@ Partial Public Class Form1
         End If
 
 
-        bulk = app.feUserData
+        master_data = app.feUserData
 
-        sort_v = app.feUserData
-        sort_p = app.feUserData
-        sort_t = app.feUserData
-        sort_th = app.feUserData
+        velocity_data = app.feUserData
+        pressure_data = app.feUserData
+        temperature_data = app.feUserData
+        turbulence_data = app.feUserData
 
         Dim rec_count As Integer
         Dim classId As Integer
         Dim initial_type As Integer
         rec_count = initial.Count
-        ' The header values are buffered in bulk here. They are titled only after the loop, so
+        ' The header values are buffered in master_data. They are titled only after the loop, so
         ' each record's (classId, type) pair lands behind them in order.
-        bulk.WriteLong((rec_count))
-        bulk.WriteLong((index))
+        master_data.WriteLong((rec_count))
+        master_data.WriteLong((index))
 
         ' Titles are rebuilt from position 1 to Count. After a delete, entry 3 becomes entry 2 and
         ' is saved under "_3D_2".
@@ -267,8 +267,8 @@ Partial Public Class Form1
             classId = CType(initial(i), initial).getID()
             initial_type = CType(initial(i), initial).getInitialType()
 
-            bulk.WriteLong(classId)
-            bulk.WriteLong(initial_type)
+            master_data.WriteLong(classId)
+            master_data.WriteLong(initial_type)
 
             If initial_type = 1 Then
                 Dim SolidId, VolumeId, ElementId As Integer()
@@ -284,21 +284,21 @@ Partial Public Class Form1
 
                 ' A length is written before each array, because Form1_Load reads the count first
                 ' and then that many IDs.
-                sort_v.WriteLong(SolidId.Length)
-                sort_v.WriteLongArray(SolidId.Length, SolidId)
-                sort_v.WriteLong(VolumeId.Length)
-                sort_v.WriteLongArray(VolumeId.Length, VolumeId)
-                sort_v.WriteLong(ElementId.Length)
-                sort_v.WriteLongArray(ElementId.Length, ElementId)
-                sort_v.WriteDouble(X)
-                sort_v.WriteDouble(Y)
-                sort_v.WriteDouble(Z)
-                sort_v.WriteLong(ApplyTo)
+                velocity_data.WriteLong(SolidId.Length)
+                velocity_data.WriteLongArray(SolidId.Length, SolidId)
+                velocity_data.WriteLong(VolumeId.Length)
+                velocity_data.WriteLongArray(VolumeId.Length, VolumeId)
+                velocity_data.WriteLong(ElementId.Length)
+                velocity_data.WriteLongArray(ElementId.Length, ElementId)
+                velocity_data.WriteDouble(X)
+                velocity_data.WriteDouble(Y)
+                velocity_data.WriteDouble(Z)
+                velocity_data.WriteLong(ApplyTo)
                 ' PutTitle stores everything buffered so far under this title.
-                rc = sort_v.PutTitle("initial_velocity_3D_" & i)
+                rc = velocity_data.PutTitle("initial_velocity_3D_" & i)
                 ' The buffer is cleared so the next record of the same type does not carry this
                 ' record's values in front of its own.
-                sort_v.Truncate(0)
+                velocity_data.Truncate(0)
             ElseIf initial_type = 2 Then
                 Dim SolidId, VolumeId, ElementId As Integer()
                 Dim Magnitude As Double
@@ -308,16 +308,16 @@ Partial Public Class Form1
                 ElementId = CType(initial(i), initial_pressure).getElement()
                 Magnitude = CType(initial(i), initial_pressure).getMagnitude()
                 ApplyTo = CType(initial(i), initial_pressure).getApply_to
-                sort_p.WriteLong(SolidId.Length)
-                sort_p.WriteLongArray(SolidId.Length, SolidId)
-                sort_p.WriteLong(VolumeId.Length)
-                sort_p.WriteLongArray(VolumeId.Length, VolumeId)
-                sort_p.WriteLong(ElementId.Length)
-                sort_p.WriteLongArray(ElementId.Length, ElementId)
-                sort_p.WriteDouble(Magnitude)
-                sort_p.WriteLong(ApplyTo)
-                rc = sort_p.PutTitle("initial_pressure_3D_" & i)
-                sort_p.Truncate(0)
+                pressure_data.WriteLong(SolidId.Length)
+                pressure_data.WriteLongArray(SolidId.Length, SolidId)
+                pressure_data.WriteLong(VolumeId.Length)
+                pressure_data.WriteLongArray(VolumeId.Length, VolumeId)
+                pressure_data.WriteLong(ElementId.Length)
+                pressure_data.WriteLongArray(ElementId.Length, ElementId)
+                pressure_data.WriteDouble(Magnitude)
+                pressure_data.WriteLong(ApplyTo)
+                rc = pressure_data.PutTitle("initial_pressure_3D_" & i)
+                pressure_data.Truncate(0)
             ElseIf initial_type = 3 Then
                 Dim SolidId, VolumeId, ElementId As Integer()
                 Dim Magnitude As Double
@@ -327,16 +327,16 @@ Partial Public Class Form1
                 ElementId = CType(initial(i), initial_temperature).getElement()
                 Magnitude = CType(initial(i), initial_temperature).getMagnitude()
                 ApplyTo = CType(initial(i), initial_temperature).getApply_to
-                sort_t.WriteLong(SolidId.Length)
-                sort_t.WriteLongArray(SolidId.Length, SolidId)
-                sort_t.WriteLong(VolumeId.Length)
-                sort_t.WriteLongArray(VolumeId.Length, VolumeId)
-                sort_t.WriteLong(ElementId.Length)
-                sort_t.WriteLongArray(ElementId.Length, ElementId)
-                sort_t.WriteDouble(Magnitude)
-                sort_t.WriteLong(ApplyTo)
-                rc = sort_t.PutTitle("initial_temperature_3D_" & i)
-                sort_t.Truncate(0)
+                temperature_data.WriteLong(SolidId.Length)
+                temperature_data.WriteLongArray(SolidId.Length, SolidId)
+                temperature_data.WriteLong(VolumeId.Length)
+                temperature_data.WriteLongArray(VolumeId.Length, VolumeId)
+                temperature_data.WriteLong(ElementId.Length)
+                temperature_data.WriteLongArray(ElementId.Length, ElementId)
+                temperature_data.WriteDouble(Magnitude)
+                temperature_data.WriteLong(ApplyTo)
+                rc = temperature_data.PutTitle("initial_temperature_3D_" & i)
+                temperature_data.Truncate(0)
             ElseIf initial_type = 4 Then
                 Dim SolidId, VolumeId, ElementId As Integer()
                 Dim E_dissipation, K_energy As Double
@@ -348,22 +348,22 @@ Partial Public Class Form1
                 E_dissipation = CType(initial(i), initial_turbulence).getE_dissipation()
                 ApplyTo = CType(initial(i), initial_turbulence).getApply_to
 
-                sort_th.WriteLong(SolidId.Length)
-                sort_th.WriteLongArray(SolidId.Length, SolidId)
-                sort_th.WriteLong(VolumeId.Length)
-                sort_th.WriteLongArray(VolumeId.Length, VolumeId)
-                sort_th.WriteLong(ElementId.Length)
-                sort_th.WriteLongArray(ElementId.Length, ElementId)
-                sort_th.WriteDouble(K_energy)
-                sort_th.WriteDouble(E_dissipation)
-                sort_th.WriteLong(ApplyTo)
-                rc = sort_th.PutTitle("initial_turbulence_3D_" & i)
-                sort_th.Truncate(0)
+                turbulence_data.WriteLong(SolidId.Length)
+                turbulence_data.WriteLongArray(SolidId.Length, SolidId)
+                turbulence_data.WriteLong(VolumeId.Length)
+                turbulence_data.WriteLongArray(VolumeId.Length, VolumeId)
+                turbulence_data.WriteLong(ElementId.Length)
+                turbulence_data.WriteLongArray(ElementId.Length, ElementId)
+                turbulence_data.WriteDouble(K_energy)
+                turbulence_data.WriteDouble(E_dissipation)
+                turbulence_data.WriteLong(ApplyTo)
+                rc = turbulence_data.PutTitle("initial_turbulence_3D_" & i)
+                turbulence_data.Truncate(0)
             End If
         Next
 
         ' Titled last, so the header carries all per-record pairs written during the loop.
-        rc = bulk.PutTitle("initial_data_3D")
+        rc = master_data.PutTitle("initial_data_3D")
 
 
         Me.Close()
