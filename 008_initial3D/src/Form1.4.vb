@@ -353,14 +353,14 @@ Partial Public Class Form1
                 Dim solids As femap.Set                ' Create return object
                 solids = app.feSet                     ' Creates empty set object
 
-                Dim count As Integer
+                Dim rc As Integer
 
-                count = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
-                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
+                rc = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
                 ' Only a return of 4 is reported, both in a message box and in the session's
                 ' message pane. The table below is cleared in every case but a cancel, so
                 ' after this message the grid is empty.
-                If count = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                           MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -384,11 +384,11 @@ Partial Public Class Form1
                 Dim volumes As femap.Set               ' Set for holding volume IDs
                 volumes = app.feSet                    ' Create set object
 
-                Dim count As Integer
+                Dim rc As Integer
 
-                count = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
-                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If count = 4 Then
+                rc = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -406,10 +406,10 @@ Partial Public Class Form1
                 Dim elements As femap.Set              ' Set for holding elem IDs
                 elements = app.feSet                   ' Create set object
 
-                Dim count As Integer
-                count = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
-                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If count = 4 Then
+                Dim rc As Integer
+                rc = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -447,12 +447,12 @@ Partial Public Class Form1
                 Dim solids As femap.Set                ' Create return object
                 solids = app.feSet                     ' Creates empty set object
 
-                Dim count As Integer
-                count = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
-                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
+                Dim rc As Integer
+                rc = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
                 ' As in the velocity pick, only a return of 4 is reported, and the table is
                 ' cleared anyway.
-                If count = 4 Then
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                           MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -471,11 +471,11 @@ Partial Public Class Form1
                 Dim volumes As femap.Set               ' Set for holding volume IDs
                 volumes = app.feSet                    ' Create set object
 
-                Dim count As Integer
+                Dim rc As Integer
 
-                count = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
-                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If count = 4 Then
+                rc = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -493,10 +493,10 @@ Partial Public Class Form1
                 Dim elements As femap.Set              ' Set for holding elem IDs
                 elements = app.feSet                   ' Create set object
 
-                Dim count As Integer
-                count = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
-                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If count = 4 Then
+                Dim rc As Integer
+                rc = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -534,10 +534,10 @@ Partial Public Class Form1
                 Dim solids As femap.Set                ' Create return object
                 solids = app.feSet                     ' Creates empty set object
 
-                Dim count As Integer
-                count = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
-                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If count = 4 Then
+                Dim rc As Integer
+                rc = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                           MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -556,11 +556,11 @@ Partial Public Class Form1
                 Dim volumes As femap.Set               ' Set for holding volume IDs
                 volumes = app.feSet                    ' Create set object
 
-                Dim count As Integer
+                Dim rc As Integer
 
-                count = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
-                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If count = 4 Then
+                rc = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -578,10 +578,10 @@ Partial Public Class Form1
                 Dim elements As femap.Set              ' Set for holding elem IDs
                 elements = app.feSet                   ' Create set object
 
-                Dim count As Integer
-                count = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
-                If count = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If count = 4 Then
+                Dim rc As Integer
+                rc = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = 4 Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _

@@ -25,7 +25,7 @@ Partial Public Class Form1
         Dim set_solid As femap.Set
         Dim set_volume As femap.Set
         Dim set_element As femap.Set
-        Dim nID As Integer
+        Dim rc As Integer
 
         ' A SelectedIndex of -1 (nothing chosen) matches no case. The form is then only hidden and
         ' shown again, and no table changes.
@@ -33,13 +33,13 @@ Partial Public Class Form1
             Case 0
                 'Create set object and select existing solids
                 set_solid = app.feSet
-                nID = set_solid.Select(femap.zDataType.FT_SOLID, True, _
+                rc = set_solid.Select(femap.zDataType.FT_SOLID, True, _
                                                      "Please select solid to apply boundary conditions to")
                 ' A cancelled pick leaves the grid as it was.
-                If nID = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
                 ' After the message, execution still falls through to the Clear below. The IDs
                 ' from any earlier pick are dropped from this table.
-                If nID = femap.zReturnCode.FE_NOT_EXIST Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -60,10 +60,10 @@ Partial Public Class Form1
                 'Create set object and select existing volume
                 set_volume = app.feSet
                 ' Same steps as the solid case. Here volume IDs go into the second table and grid.
-                nID = set_volume.Select(femap.zDataType.FT_VOLUME, True, _
+                rc = set_volume.Select(femap.zDataType.FT_VOLUME, True, _
                                                      "Please select volume to apply boundary conditions to")
-                If nID = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If nID = femap.zReturnCode.FE_NOT_EXIST Then
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
@@ -79,10 +79,10 @@ Partial Public Class Form1
                 'Create set object and select existing element
                 set_element = app.feSet
                 ' Same steps as the solid case. Here element IDs go into the third table and grid.
-                nID = set_element.Select(femap.zDataType.FT_ELEM, True, _
+                rc = set_element.Select(femap.zDataType.FT_ELEM, True, _
                                                      "Please select element to apply boundary conditions to")
-                If nID = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If nID = femap.zReturnCode.FE_NOT_EXIST Then
+                If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, "No entities of the selected type exist.")
                 End If
