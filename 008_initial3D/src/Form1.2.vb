@@ -75,9 +75,9 @@ Partial Public Class Form1
         Dim initial_type As Integer
 
         master_data.ReadLong(index)
-        ' -1 is FEMAP's success code, so entries load only when the header title exists and holds
+        ' Entries load only when the header title exists and holds
         ' at least one record.
-        If rc = -1 And rec_count > 0 Then
+        If rc = femap.zReturnCode.FE_OK And rec_count > 0 Then
             For i = 1 To rec_count
                 Dim classId As Integer
                 Dim SolidId As Integer()

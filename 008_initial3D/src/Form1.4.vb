@@ -357,10 +357,10 @@ Partial Public Class Form1
 
                 rc = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
                 If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
-                ' Only a return of 4 is reported, both in a message box and in the session's
+                ' Only FE_NOT_EXIST is reported, both in a message box and in the session's
                 ' message pane. The table below is cleared in every case but a cancel, so
                 ' after this message the grid is empty.
-                If rc = 4 Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                           MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -388,7 +388,7 @@ Partial Public Class Form1
 
                 rc = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
                 If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If rc = 4 Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -409,7 +409,7 @@ Partial Public Class Form1
                 Dim rc As Integer
                 rc = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
                 If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If rc = 4 Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -450,9 +450,9 @@ Partial Public Class Form1
                 Dim rc As Integer
                 rc = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
                 If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
-                ' As in the velocity pick, only a return of 4 is reported, and the table is
+                ' As in the velocity pick, only FE_NOT_EXIST is reported, and the table is
                 ' cleared anyway.
-                If rc = 4 Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                           MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -475,7 +475,7 @@ Partial Public Class Form1
 
                 rc = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
                 If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If rc = 4 Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -496,7 +496,7 @@ Partial Public Class Form1
                 Dim rc As Integer
                 rc = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
                 If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If rc = 4 Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -537,7 +537,7 @@ Partial Public Class Form1
                 Dim rc As Integer
                 rc = solids.Select(femap.zDataType.FT_SOLID, True, "Please select solid to apply boundary conditions to")
                 If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If rc = 4 Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                           MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -560,7 +560,7 @@ Partial Public Class Form1
 
                 rc = volumes.Select(femap.zDataType.FT_VOLUME, True, "Please select volume to apply boundary conditions to")
                 If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If rc = 4 Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
@@ -581,7 +581,7 @@ Partial Public Class Form1
                 Dim rc As Integer
                 rc = elements.Select(femap.zDataType.FT_ELEM, True, "Please select element to apply boundary conditions to")
                 If rc = femap.zReturnCode.FE_CANCEL Then Exit Select
-                If rc = 4 Then
+                If rc = femap.zReturnCode.FE_NOT_EXIST Then
                     MsgBox("No entities of the selected type exist", MsgBoxStyle.Critical Or _
                                                              MsgBoxStyle.OkOnly, "Error")
                     app.feAppMessage(femap.zMessageColor.FCM_ERROR, _
