@@ -102,6 +102,7 @@ Public Class TableFormTests
             Type(g, Keys.Tab, "2.5")
             Assert.Equal(New Drawing.Point(0, 0), g.CurrentCellAddress)
             Assert.Equal("Please enter a whole number", g.Rows(0).ErrorText)
+            f.Dispose()
         End Using
     End Sub
 
