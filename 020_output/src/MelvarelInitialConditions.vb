@@ -102,7 +102,7 @@ Module MelvarelInitialConditions
                                         ' Such nodes go into one node set and share a single
                                         ' value. Any other node gets its own record in the
                                         ' per-node lists that are written further down.
-                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse SameVector(vload_mesh, vload_csys)) Then
                                             If [global] = True Then
                                                 ' The node set header is written once per
                                                 ' definition, on its first global load. [global] =
@@ -166,7 +166,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse SameVector(vload_mesh, vload_csys)) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -207,7 +207,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse SameVector(vload_mesh, vload_csys)) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -248,7 +248,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse SameVector(vload_mesh, vload_csys)) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -289,7 +289,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse SameVector(vload_mesh, vload_csys)) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -329,7 +329,7 @@ Module MelvarelInitialConditions
                                 Do Until vload_def.NextLoad(vload_mesh) = 0
                                     node.Get(vload_mesh.meshID)
                                     If node.outCSys = 0 Then
-                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse (vload_mesh.x = vload_csys(0) AndAlso vload_mesh.y = vload_csys(1) AndAlso vload_mesh.z = vload_csys(2))) Then
+                                        If vload_mesh.CSys = 0 AndAlso ([global] = True OrElse SameVector(vload_mesh, vload_csys)) Then
                                             If [global] = True Then
                                                 w.WriteLine("NODESET NAME=" & nodeset & " OPTION=NODE")
                                                 w.WriteLine("*")
@@ -636,4 +636,9 @@ Module MelvarelInitialConditions
             End If
         End If
     End Sub
+
+    ' True when the load's vector equals first, the first global load's vector of the definition.
+    Private Function SameVector(load As femap.LoadMesh, first As Object) As Boolean
+        Return load.x = first(0) AndAlso load.y = first(1) AndAlso load.z = first(2)
+    End Function
 End Module
