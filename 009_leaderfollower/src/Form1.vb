@@ -638,23 +638,23 @@ Public Class Form1
             Select Case ComboBox_3D.SelectedIndex
                 Case 0
                     If (CType(lf(saveIndex), leader_follower).getDefineType <> 0) Then
-                        lf.Remove(saveIndex)
                         lf.Add(New leader_follower_node(lf_id, 0, 0, 0.0, 0.0, 1, Nothing, Nothing), , saveIndex)
+                        lf.Remove(saveIndex + 1)
                     End If
                 Case 1
                     If (CType(lf(saveIndex), leader_follower).getDefineType <> 1) Then
-                        lf.Remove(saveIndex)
                         lf.Add(New leader_follower_point(lf_id, 1, 0, 0.0, 0.0, 1, Nothing, Nothing), , saveIndex)
+                        lf.Remove(saveIndex + 1)
                     End If
                 Case 2
                     If (CType(lf(saveIndex), leader_follower).getDefineType <> 2) Then
-                        lf.Remove(saveIndex)
                         lf.Add(New leader_follower_line(lf_id, 2, 0, 0.0, 0.0, 1, Nothing, Nothing), , saveIndex)
+                        lf.Remove(saveIndex + 1)
                     End If
                 Case 3
                     If (CType(lf(saveIndex), leader_follower).getDefineType <> 3) Then
-                        lf.Remove(saveIndex)
                         lf.Add(New leader_follower_surface(lf_id, 3, 0, 0.0, 0.0, 1, Nothing, Nothing), , saveIndex)
+                        lf.Remove(saveIndex + 1)
                     End If
             End Select
 

@@ -775,8 +775,8 @@ Public Class Form1
         ' or the entry was just appended. It is replaced by a fresh prop_truss with the same ID so
         ' the casts below match its class.
         If melvarel_truss.IndexOf(apply_to_id) < 0 Then
-            prop.Remove(saveIndex)
             prop.Add(New prop_truss(prop_ID, Nothing, 0.0, 0.0), Before:=saveIndex)
+            prop.Remove(saveIndex + 1)
 
         End If
 
@@ -812,8 +812,8 @@ Public Class Form1
         apply_to_id = CInt(Val(applyToText))
 
         If melvarel_beam.IndexOf(apply_to_id) < 0 Then
-            prop.Remove(saveIndex)
             prop.Add(New prop_beam(prop_ID, Nothing, 0.0, 0.0), Before:=saveIndex)
+            prop.Remove(saveIndex + 1)
 
         End If
 
@@ -844,8 +844,8 @@ Public Class Form1
         apply_to_id = CInt(Val(applyToText))
 
         If melvarel_2D_solid.IndexOf(apply_to_id) < 0 Then
-            prop.Remove(saveIndex)
             prop.Add(New prop_2d_solid(prop_ID, Nothing, 0.0, 0.0, 0.0, 0), Before:=saveIndex)
+            prop.Remove(saveIndex + 1)
 
         End If
 
@@ -890,8 +890,8 @@ Public Class Form1
         apply_to_id = CInt(Val(applyToText))
 
         If melvarel_3D_solid.IndexOf(apply_to_id) < 0 Then
-            prop.Remove(saveIndex)
             prop.Add(New prop_3d_solid(prop_ID, Nothing, 0.0, 0.0, 0.0, 0), Before:=saveIndex)
+            prop.Remove(saveIndex + 1)
 
         End If
 
@@ -929,8 +929,8 @@ Public Class Form1
         apply_to_id = CInt(Val(applyToText))
 
         If melvarel_shell.IndexOf(apply_to_id) < 0 Then
-            prop.Remove(saveIndex)
             prop.Add(New prop_shell(prop_ID, Nothing, 0.0, 0.0, 0.0), Before:=saveIndex)
+            prop.Remove(saveIndex + 1)
 
         End If
 
@@ -962,8 +962,8 @@ Public Class Form1
         apply_to_id = CInt(Val(applyToText))
 
         If melvarel_spring.IndexOf(apply_to_id) < 0 Then
-            prop.Remove(saveIndex)
             prop.Add(New prop_spring(prop_ID, Nothing, 0.0, 0.0), Before:=saveIndex)
+            prop.Remove(saveIndex + 1)
 
         End If
 

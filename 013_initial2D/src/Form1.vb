@@ -911,16 +911,16 @@ Public Class Form1
             End If
         End If
 
-        ' When the stored type differs from the type combo, the entry is removed and a blank one
-        ' of this type with the same ID is inserted before position saveIndex. Switching type
+        ' When the stored type differs from the type combo, a blank entry of this type with the
+        ' same ID is inserted before position saveIndex and the old entry removed. Switching type
         ' therefore discards the old values. The check also runs right after Add, where the entry
         ' being left may have had its type changed on screen.
             Dim initialID As Integer = CType(initial(saveIndex), initial).getID()
             Dim initialType As Integer = CType(initial(saveIndex), initial).getInitialType()
 
             If initialType <> 1 Then
-                initial.Remove(saveIndex)
                 initial.Add(New initial_velocity(initialID, Nothing, Nothing, 0.0, 0.0, 0.0, 0), Before:=saveIndex)
+                initial.Remove(saveIndex + 1)
             End If
 
         Dim comp_surface As Object = Nothing
@@ -1005,8 +1005,8 @@ Public Class Form1
             Dim initialType As Integer = CType(initial(saveIndex), initial).getInitialType()
 
             If initialType <> 2 Then
-                initial.Remove(saveIndex)
                 initial.Add(New initial_pressure(initialID, Nothing, Nothing, 0.0, 0), Before:=saveIndex)
+                initial.Remove(saveIndex + 1)
             End If
 
         Dim comp_surface As Object = Nothing
@@ -1079,8 +1079,8 @@ Public Class Form1
             Dim initialType As Integer = CType(initial(saveIndex), initial).getInitialType()
 
             If initialType <> 3 Then
-                initial.Remove(saveIndex)
                 initial.Add(New initial_temperature(initialID, Nothing, Nothing, 0.0, 0), Before:=saveIndex)
+                initial.Remove(saveIndex + 1)
             End If
 
         Dim comp_surface As Object = Nothing
@@ -1152,8 +1152,8 @@ Public Class Form1
             Dim initialType As Integer = CType(initial(saveIndex), initial).getInitialType()
 
             If initialType <> 4 Then
-                initial.Remove(saveIndex)
                 initial.Add(New initial_turbulence(initialID, Nothing, Nothing, 0.0, 0.0, 0), Before:=saveIndex)
+                initial.Remove(saveIndex + 1)
             End If
 
         Dim comp_surface As Object = Nothing

@@ -554,8 +554,8 @@ leave_edit:
             fsi_id = CType(fsi(saveIndex), fsi).getID
             fsi_type = CType(fsi(saveIndex), fsi).getFSItype
             If fsi_type <> 1 Then
-                fsi.Remove(saveIndex)
                 fsi.Add(New fsi_2D(fsi_id, Nothing, Nothing, Nothing, Nothing), , saveIndex)
+                fsi.Remove(saveIndex + 1)
             End If
 
 
@@ -634,8 +634,8 @@ leave_edit:
             fsi_id = CType(fsi(saveIndex), fsi).getID
             fsi_type = CType(fsi(saveIndex), fsi).getFSItype
             If fsi_type <> 2 Then
-                fsi.Remove(saveIndex)
                 fsi.Add(New fsi_3D(fsi_id, Nothing, Nothing, Nothing, Nothing), , saveIndex)
+                fsi.Remove(saveIndex + 1)
             End If
 
         Dim elementID As ArrayList
