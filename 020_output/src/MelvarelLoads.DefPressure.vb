@@ -9,7 +9,7 @@ Partial Module MelvarelLoads
         Dim id As Integer, elem As femap.Elem, load As femap.LoadMesh
         Dim ps As Integer, pe As Integer
         Dim fp(3) As Integer, wp(4) As Integer, bp(5) As Integer
-        Dim pressure As Double, constant As Boolean
+        Dim pressure As Double, constant As Boolean, uniform_written As Boolean
 
         load = App.feLoadMesh
         elem = App.feElem
@@ -174,10 +174,11 @@ Partial Module MelvarelLoads
                         pressure = load.Pressure
                 End Select
 
-                ' id and constant are overwritten on every pass, so only the last load's values
-                ' reach the lines after the loop.
+                ' id is overwritten on every pass, so only the last load's function reaches the
+                ' lines after the loop; constant stays False once a uniform row is written.
                 id = load(0)
                 constant = False
+                uniform_written = True
             Else
                 Select Case elem.topology
                     ' Faces 1 and 2 map to face codes 3 and -3 as in the uniform case, but here
@@ -239,7 +240,7 @@ Partial Module MelvarelLoads
                 ' load that added a row above. For example, load(0) = 4 stores 5.
                 If ePressure_func.Count < ePressure_id.Count Then ePressure_func.Add(load(0) + 1) 'OK
                 id = load(0)
-                constant = True
+                constant = Not uniform_written
             End If
 
             ' Cleared so the next GetFaceNormal call fills a fresh variable.
@@ -250,7 +251,7 @@ Partial Module MelvarelLoads
         If id > 0 Then load_func_array.Add(id)
         w.WriteLine("*")
         ' One magnitude serves the whole set: the rows carry none, and pressure holds the last
-        ' uniform load's value. If the last load was a corner pressure, constant is True and no
+        ' uniform load's value. If every load was a corner pressure, constant is True and no
         ' line is written. With no loads it is False and a magnitude of 0 is written. The &
         ' conversion formats pressure with the current culture.
         If Not constant Then w.WriteLine("LOAD PRESSURE NAME=" & load_def.ID & " MAGNITUD=" & pressure)

@@ -369,6 +369,19 @@ Public Class MelvarelOutputTests
         Assert.Equal("****END:SUMMARY", r.Lines.Last())
     End Sub
 
+    ' One pressure definition: a uniform pressure on face 1 of element 1, then a corner pressure
+    ' on element 2. The uniform row keeps its magnitude line.
+    <Fact>
+    Public Sub UniformPressureBeforeACornerPressureKeepsItsMagnitude()
+        Dim xml = Plates & "<loadset ID=""1"" active=""1"" />" &
+            "<loaddefinition ID=""6"" setID=""1"" loadType=""42"" />" &
+            "<loadmesh ID=""1"" setID=""1"" LoadDefinitionID=""6"" meshID=""1"" type=""42"" FaceNumber=""1"" Pressure=""5"" />" &
+            "<loadmesh ID=""2"" setID=""1"" LoadDefinitionID=""6"" meshID=""2"" type=""42"" FaceNumber=""2"" CornerPressure=""1"" vload=""7"" />"
+        Dim r = Translate(xml, "mixedp")
+        AssertInOrder(r.Lines, "ELFACESET NAME=1 OPTION=ELFACE", "           3           1           1", "*",
+            "LOAD PRESSURE NAME=6 MAGNITUD=-5", "*")
+    End Sub
+
     ' Pressures on plate faces: one on an edge face, which plates refuse, then one on face 1.
     ' Only the accepted face makes a row, with its own element, group and face.
     <Fact>
