@@ -41,8 +41,8 @@ Partial Public Class Form1
             nodeVals = DirectCast(special_bc(selectedIndex), bc_inlet_velocity).getNode
 
 
-            ' A table is cleared only when its array is present, so a Nothing array leaves the
-            ' rows of the previously shown condition in place.
+            ' A table is cleared only when its array is present; a Nothing array leaves it as
+            ' handed in, and the selection handler hands in new, empty tables.
             If pointVals IsNot Nothing Then
                 ' The table parameters are untyped, so Clear and Rows.Add are bound at run time.
                 ' Each value goes into the first column of a new row.

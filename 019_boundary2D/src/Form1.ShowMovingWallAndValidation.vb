@@ -36,8 +36,8 @@ Partial Public Class Form1
         ' selectedIndex equal to Count.
         If selectedIndex <= special_bc.Count Then
             temp = CType(special_bc.Item(selectedIndex), bc_moving_wall).getCurve
-            ' The curve grid is cleared only when a curve array exists. With Nothing, the rows
-            ' from the previous selection stay.
+            ' The curve table is cleared only when a curve array exists. With Nothing it stays
+            ' as handed in: the selection handler hands in new, empty tables.
             If Not temp Is Nothing Then
                 data_table_moving_wall_1.Clear()
                 For i = 0 To temp.Length - 1

@@ -29,8 +29,8 @@ Partial Public Class Form1
 
             'curve
             curve = CType(special_bc.Item(selectedIndex), bc_wall).getCurve
-            ' A Nothing list skips the Clear, so the table keeps the rows of the previously shown
-            ' condition.
+            ' A Nothing list skips the Clear and leaves the table as handed in; the selection
+            ' handler hands in new, empty tables.
             If Not (curve Is Nothing) Then
 
                 ' Cleared before filling so rows from the previous selection do not pile up.
