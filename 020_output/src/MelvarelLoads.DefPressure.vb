@@ -9,7 +9,7 @@ Partial Module MelvarelLoads
         Dim id As Integer, elem As femap.Elem, load As femap.LoadMesh
         Dim ps As Integer, pe As Integer
         Dim fp(3) As Integer, wp(4) As Integer, bp(5) As Integer
-        Dim pressure As Double, constant As Boolean, uniform_written As Boolean
+        Dim pressure As Double, constant As Boolean, uniform_load As Boolean
 
         load = App.feLoadMesh
         elem = App.feElem
@@ -175,10 +175,10 @@ Partial Module MelvarelLoads
                 End Select
 
                 ' id is overwritten on every pass, so only the last load's function reaches the
-                ' lines after the loop; constant stays False once a uniform row is written.
+                ' lines after the loop; constant stays False once a uniform load is met.
                 id = load(0)
                 constant = False
-                uniform_written = True
+                uniform_load = True
             Else
                 Select Case elem.topology
                     ' Faces 1 and 2 map to face codes 3 and -3 as in the uniform case, but here
@@ -240,7 +240,7 @@ Partial Module MelvarelLoads
                 ' load that added a row above. For example, load(0) = 4 stores 5.
                 If ePressure_func.Count < ePressure_id.Count Then ePressure_func.Add(load(0) + 1) 'OK
                 id = load(0)
-                constant = Not uniform_written
+                constant = Not uniform_load
             End If
 
             ' Cleared so the next GetFaceNormal call fills a fresh variable.
